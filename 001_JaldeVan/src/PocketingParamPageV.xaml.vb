@@ -1,0 +1,3 @@
+Public Class PocketingParamPageV
+
+End Class

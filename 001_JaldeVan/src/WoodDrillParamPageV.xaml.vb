@@ -1,0 +1,15 @@
+Partial Public Class WoodDrillParamPageV
+    Inherits System.Windows.Controls.UserControl
+    ''' <summary>
+    ''' Designer-only page whose whole content is the DrawTxBx TextBlock.
+    ''' </summary>
+    Public Sub New()
+
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+
+    End Sub
+
+End Class

@@ -1,0 +1,137 @@
+namespace CydeRio
+{
+
+	using System;
+	using System.Collections;
+	using System.Runtime.InteropServices;
+	using System.Threading;
+
+
+	internal sealed partial class IDCurrentBlockEvents_EventProvider : IDCurrentBlockEvents_Event, IDisposable
+	{
+		/// <summary>
+		/// This is a weak reference to the server, so the provider does not extend the server's
+		/// lifetime. Once it has been collected, Init cannot attach.
+		/// </summary>
+		private WeakReference m_wkConnectionPointContainer;
+
+		private ArrayList m_aEventSinkHelpers;
+
+		private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+
+		/// <summary>
+		/// Init runs only when no connection point is held, which is on the first add and on the
+		/// first add after the last remove. Each run starts a new, empty sink list.
+		/// </summary>
+		private void Init()
+		{
+            System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
+			// This is the connection point interface identifier for the current-block events, and
+			// it must match the server's type library.
+			Guid guidConnectionPoint = new Guid(new byte[]
+			{
+				38,
+				48,
+				54,
+				162,
+				128,
+				83,
+				101,
+				65,
+				130,
+				252,
+				225,
+				232,
+				176,
+				202,
+				214,
+				133
+			});
+			((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref guidConnectionPoint, out connectionPoint);
+			this.m_ConnectionPoint = connectionPoint;
+			this.m_aEventSinkHelpers = new ArrayList();
+		}
+
+		public void add_ValuesChanged(IDCurrentBlockEvents_ValuesChangedEventHandler handler)
+		{
+			object obj;
+			// The lock on the provider instance keeps the lazy Init, Advise and the list update
+			// atomic with respect to concurrent add and remove calls.
+			Monitor.Enter(obj = this);
+			try
+			{
+				if (this.m_ConnectionPoint == null)
+				{
+					this.Init();
+				}
+				IDCurrentBlockEvents_SinkHelper groupImportEvents_SinkHelper = new IDCurrentBlockEvents_SinkHelper();
+                int pdwCookie = 0;
+                // The cookie from Advise is saved on the sink, because it is needed later for
+                // Unadvise.
+                this.m_ConnectionPoint.Advise(groupImportEvents_SinkHelper, out pdwCookie);
+				groupImportEvents_SinkHelper.m_dwCookie = pdwCookie;
+				groupImportEvents_SinkHelper.m_ValuesChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(groupImportEvents_SinkHelper);
+			}
+			finally
+			{
+				Monitor.Exit(obj);
+			}
+		}
+
+		/// <summary>
+		/// Only the first matching sink is detached, and a handler that is not found is ignored.
+		/// </summary>
+		public void remove_ValuesChanged(IDCurrentBlockEvents_ValuesChangedEventHandler handler)
+		{
+			object obj;
+			Monitor.Enter(obj = this);
+			try
+			{
+                if (this.m_aEventSinkHelpers != null)
+                {
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
+                    {
+                        IDCurrentBlockEvents_SinkHelper groupImportEvents_SinkHelperObj = (IDCurrentBlockEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (groupImportEvents_SinkHelperObj.m_ValuesChangedDelegate != null && groupImportEvents_SinkHelperObj.m_ValuesChangedDelegate.Equals(handler))
+                        {
+                            this.m_aEventSinkHelpers.RemoveAt(i);
+                            this.m_ConnectionPoint.Unadvise(groupImportEvents_SinkHelperObj.m_dwCookie);
+                            // count is the size before removal, so a value of 1 or less means the
+                            // last sink was just removed. The connection point is released and
+                            // Init runs again on the next add.
+                            if (count <= 1)
+                            {
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                this.m_ConnectionPoint = null;
+                                this.m_aEventSinkHelpers = null;
+                            }
+                            // The loop exits right after RemoveAt, because count is now one larger
+                            // than the list.
+                            break;
+                        }
+                    }
+                }
+            }
+			finally
+			{
+				Monitor.Exit(obj);
+			}
+		}
+
+		public IDCurrentBlockEvents_EventProvider(object objIn)
+		{
+			this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)objIn, false);
+		}
+
+		/// <summary>
+		/// Finalization is forced here and then suppressed, so the cleanup runs only once.
+		/// </summary>
+		public void Dispose()
+		{
+			this.Finalize();
+			GC.SuppressFinalize(this);
+		}
+	}
+}

@@ -1,0 +1,58 @@
+using System.Runtime.InteropServices;
+
+namespace CydeRio
+{
+    /// <summary>
+    /// Only the event interface is exposed to COM, and the type is hidden in the type library.
+    /// </summary>
+    [ClassInterface(ClassInterfaceType.None)]
+    [TypeLibType(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
+    public sealed class IDDripfeedTransferEvents_SinkHelper : IDDripfeedTransferEvents
+    {
+
+        public IDDripfeedTransferEvents_ActivateStatusEventHandler m_ActivateStatusDelegate;
+
+        public IDDripfeedTransferEvents_TransferStatusEventHandler m_TransferStatusDelegate;
+
+        public IDDripfeedTransferEvents_TransferFinishedEventHandler m_TransferFinishedDelegate;
+
+        /// <summary>
+        /// Advise cookie for this sink. It is 0 until assigned.
+        /// </summary>
+        public int m_dwCookie;
+
+        public void ActivateStatus(short activationType, short channelNumber)
+        {
+            // A sink may carry only one of the three delegates. Events with no delegate set are
+            // dropped.
+            if (m_ActivateStatusDelegate != null)
+            {
+                m_ActivateStatusDelegate(activationType, channelNumber);
+            }
+        }
+
+        public void TransferStatus(int credits, short howMuchRead, short channelNumber)
+        {
+            if (m_TransferStatusDelegate != null)
+            {
+                m_TransferStatusDelegate(credits, howMuchRead, channelNumber);
+            }
+        }
+
+        public void TransferFinished(short channelNumber)
+        {
+            if (m_TransferFinishedDelegate != null)
+            {
+                m_TransferFinishedDelegate(channelNumber);
+            }
+        }
+
+        internal IDDripfeedTransferEvents_SinkHelper()
+        {
+            m_dwCookie = 0;
+            m_ActivateStatusDelegate = null;
+            m_TransferStatusDelegate = null;
+            m_TransferFinishedDelegate = null;
+        }
+    }
+}

@@ -1,0 +1,106 @@
+using System;
+using System.Collections;
+using System.Runtime.InteropServices;
+using System.Runtime.InteropServices.ComTypes;
+
+namespace CydeRio
+{
+	sealed internal partial class IDDriveTestpointValueEvents_EventProvider : IDDriveTestpointValueEvents_Event, IDisposable
+	{
+		/// <summary>
+		/// Dispose relies on the Finalize declared in the other part of this partial class, then
+		/// suppresses finalization.
+		/// </summary>
+		public void Dispose() { Finalize(); GC.SuppressFinalize(this); }
+		readonly private System.WeakReference m_wkConnectionPointContainer;
+		/// <summary>
+		/// This is null before the first add and after the last remove.
+		/// </summary>
+		private ArrayList m_aEventSinkHelpers;
+		private IConnectionPoint m_ConnectionPoint;
+
+		/// <summary>
+		/// Connects lazily on first subscribe, using this interface's IID bytes, and starts an
+		/// empty sink list.
+		/// </summary>
+		private void Init()
+		{
+			IConnectionPoint pcp=null;
+			Guid g;
+			byte[] rgb = new byte[]{85, 200, 216, 188, 206, 10, 5, 77, 172, 6, 231, 162, 182, 176, 161, 249 };
+			g = new Guid(rgb);
+			((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref g, out pcp);
+			m_ConnectionPoint = pcp;
+			m_aEventSinkHelpers = new ArrayList();
+		}
+
+		/// <summary>
+		/// Each add advises a new helper with its own cookie, so duplicate handlers are called once
+		/// per add.
+		/// </summary>
+		public void add_ValueChanged(IDDriveTestpointValueEvents_ValueChangedEventHandler value)
+		{
+			IDDriveTestpointValueEvents_SinkHelper sinkHelper;
+			int cookie = 0;
+			lock (this)
+			{
+				if (null == m_ConnectionPoint)
+				{
+					Init();
+				}
+
+				sinkHelper = new IDDriveTestpointValueEvents_SinkHelper();
+				m_ConnectionPoint.Advise(sinkHelper, out cookie);
+				sinkHelper.m_dwCookie = cookie;
+				sinkHelper.m_ValueChangedDelegate = value;
+				m_aEventSinkHelpers.Add(sinkHelper);
+			}
+		}
+
+		/// <summary>
+		/// Removes the first matching helper and unadvises its cookie; an unknown handler does
+		/// nothing.
+		/// </summary>
+		public void remove_ValueChanged(IDDriveTestpointValueEvents_ValueChangedEventHandler value)
+		{
+			if (null == m_aEventSinkHelpers)
+			{
+				return;
+			}
+			lock (this)
+			{
+				if (null == m_aEventSinkHelpers)
+				{
+					return;
+				}
+
+				int count = m_aEventSinkHelpers.Count;
+				for (int index = 0; index < count; index++)
+				{
+					IDDriveTestpointValueEvents_SinkHelper sinkHelper = (IDDriveTestpointValueEvents_SinkHelper)m_aEventSinkHelpers[index];
+					if ((null != sinkHelper.m_ValueChangedDelegate) && (sinkHelper.m_ValueChangedDelegate.Equals(value)))
+					{
+						m_aEventSinkHelpers.RemoveAt(index);
+						m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+						// The count was taken before removal, so a value of 1 means no sinks
+						// remain and the connection point is released.
+						if (count == 1)
+						{
+							Marshal.ReleaseComObject(m_ConnectionPoint); 
+							m_ConnectionPoint = null;
+							m_aEventSinkHelpers = null;
+						}
+						break;
+					}
+				}
+			}
+		}
+		
+		/// <summary>
+		/// The container is held weakly; a non-container argument throws at the cast.
+		/// </summary>
+		public IDDriveTestpointValueEvents_EventProvider(Object objectWithConnectionPoints) {
+			m_wkConnectionPointContainer = new WeakReference((IConnectionPointContainer)objectWithConnectionPoints, false);
+		}
+	}
+} // CydeRio

@@ -1,0 +1,365 @@
+namespace CydeRio
+{ 
+    using System;
+    using System.Collections;
+    using System.Reflection;
+    using System.Runtime.InteropServices;
+    using System.Runtime.InteropServices.ComTypes;
+    /// <summary>
+    /// One sink type serves four events. Each instance has exactly one of the four delegates set by
+    /// the provider, and the other three stay null.
+    /// </summary>
+    [ClassInterface(ClassInterfaceType.None)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    public sealed class IDReadDuplicateAxisEvents_SinkHelper : IDReadDuplicateAxisEvents
+    {
+        public IDReadDuplicateAxisEvents_ValidChangedEventHandler m_ValidChangedDelegate;
+        public IDReadDuplicateAxisEvents_PositionChangedEventHandler m_PositionChangedDelegate;
+        public IDReadDuplicateAxisEvents_DeltaChangedEventHandler m_DeltaChangedDelegate;
+        public IDReadDuplicateAxisEvents_OffsetChangedEventHandler m_OffsetChangedDelegate;
+        public int m_dwCookie;
+        public void ValidChanged(object newVal1, object newVal2)
+        {
+            // Every sink advised on this interface receives all four callbacks. The null check
+            // makes a sink forward only the event it was created for.
+            if (m_ValidChangedDelegate != null)
+            {
+                m_ValidChangedDelegate(newVal1, newVal2);
+                return;
+            }
+        }
+        public void PositionChanged(object newVal1, object newVal2)
+        {
+            // Position callbacks on sinks that were created for another event stop here.
+            if (m_PositionChangedDelegate != null)
+            {
+                m_PositionChangedDelegate(newVal1, newVal2);
+                return;
+            }
+        }
+        public void DeltaChanged(object newVal1, object newVal2)
+        {
+            // Delta callbacks reach only sinks whose DeltaChanged delegate was set.
+            if (m_DeltaChangedDelegate != null)
+            {
+                m_DeltaChangedDelegate(newVal1, newVal2);
+                return;
+            }
+        }
+        public void OffsetChanged(object newVal1, object newVal2)
+        {
+            // Offset callbacks reach only sinks whose OffsetChanged delegate was set.
+            if (m_OffsetChangedDelegate != null)
+            {
+                m_OffsetChangedDelegate(newVal1, newVal2);
+                return;
+            }
+        }
+
+        /// <summary>
+        /// All delegates start null, so an advised sink ignores every event until the provider
+        /// assigns one.
+        /// </summary>
+        internal IDReadDuplicateAxisEvents_SinkHelper()
+        {
+            m_dwCookie = 0;
+            m_ValidChangedDelegate = null;
+            m_PositionChangedDelegate = null;
+            m_DeltaChangedDelegate = null;
+            m_OffsetChangedDelegate = null;
+        }
+    }
+    internal sealed partial class IDReadDuplicateAxisEvents_EventProvider : IDReadDuplicateAxisEvents_Event, IDisposable
+    {
+        /// <summary>
+        /// A weak reference, so subscribing does not keep the server object alive. Init needs the
+        /// target to still exist.
+        /// </summary>
+        private WeakReference m_wkConnectionPointContainer;
+        private ArrayList m_aEventSinkHelpers;
+        /// <summary>
+        /// One connection point and one list are shared by all four events. Subscriptions to
+        /// different events count together toward the release done on last removal.
+        /// </summary>
+        private IConnectionPoint m_ConnectionPoint;
+        /// <summary>
+        /// Called whenever no connection point is held: on the first subscription to any of the
+        /// four events, and again after the shared list has emptied.
+        /// </summary>
+        private void Init()
+        {
+            IConnectionPoint val1 = null;
+            Guid id1;
+            // This is the interface ID of the duplicate-axis event interface, used to locate the
+            // connection point.
+            id1 = new Guid(new Byte[] {24, 243, 224, 125, 132, 243, 59, 73, 148, 60, 106, 92, 191, 7, 140, 15});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
+            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_aEventSinkHelpers = new ArrayList();
+        }
+        /// <summary>
+        /// Advises a new sink for each call. For example, subscribing to ValidChanged and
+        /// PositionChanged gives two sinks and two cookies, and the server calls both sinks for
+        /// each of the four events.
+        /// </summary>
+        public void add_ValidChanged(IDReadDuplicateAxisEvents_ValidChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_ConnectionPoint == null)
+                {
+                    Init();
+                }
+                SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
+                num1 = 0;
+                // The cookie must be kept with the sink because Unadvise needs it.
+                m_ConnectionPoint.Advise(SinkHelper, out num1);
+                SinkHelper.m_dwCookie = num1;
+                SinkHelper.m_ValidChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(SinkHelper);
+            }
+        }
+        /// <summary>
+        /// The search runs over sinks for all four events. Only sinks that carry a ValidChanged
+        /// delegate can match, and only the first match is removed.
+        /// </summary>
+        public void remove_ValidChanged(IDReadDuplicateAxisEvents_ValidChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                int num2;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_aEventSinkHelpers != null)
+                {
+                    num1 = m_aEventSinkHelpers.Count;
+                    num2 = 0;
+                    if (num2 < num1)
+                    {
+                        do
+                        {
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            if ((SinkHelper.m_ValidChangedDelegate != null) && (SinkHelper.m_ValidChangedDelegate.Equals(handler) == true))
+                            {
+                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
+                                // num1 is the shared count before removal. The connection point is
+                                // released only when this was the last sink of any event.
+                                if (num1 <= 1)
+                                {
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    m_ConnectionPoint = null;
+                                    m_aEventSinkHelpers = null;
+                                }
+                                break;
+                            }
+                            num2 = (num2 + 1);
+                        }
+                        while (num2 < num1);
+                    }
+                }
+            }
+        }
+        /// <summary>
+        /// This follows the same pattern as add_ValidChanged, storing the handler in the
+        /// PositionChanged slot.
+        /// </summary>
+        public void add_PositionChanged(IDReadDuplicateAxisEvents_PositionChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_ConnectionPoint == null)
+                {
+                    Init();
+                }
+                SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
+                num1 = 0;
+                m_ConnectionPoint.Advise(SinkHelper, out num1);
+                SinkHelper.m_dwCookie = num1;
+                SinkHelper.m_PositionChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(SinkHelper);
+            }
+        }
+        /// <summary>
+        /// Skips sinks for other events through the null check. An unmatched handler leaves the
+        /// list and the connection untouched.
+        /// </summary>
+        public void remove_PositionChanged(IDReadDuplicateAxisEvents_PositionChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                int num2;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_aEventSinkHelpers != null)
+                {
+                    num1 = m_aEventSinkHelpers.Count;
+                    num2 = 0;
+                    if (num2 < num1)
+                    {
+                        do
+                        {
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            if ((SinkHelper.m_PositionChangedDelegate != null) && (SinkHelper.m_PositionChangedDelegate.Equals(handler) == true))
+                            {
+                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
+                                // Releases only when the whole shared list held a single sink
+                                // before this removal.
+                                if (num1 <= 1)
+                                {
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    m_ConnectionPoint = null;
+                                    m_aEventSinkHelpers = null;
+                                }
+                                break;
+                            }
+                            num2 = (num2 + 1);
+                        }
+                        while (num2 < num1);
+                    }
+                }
+            }
+        }
+        /// <summary>
+        /// This is the Delta variant of the subscription pattern. Duplicate adds produce duplicate
+        /// callbacks.
+        /// </summary>
+        public void add_DeltaChanged(IDReadDuplicateAxisEvents_DeltaChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_ConnectionPoint == null)
+                {
+                    Init();
+                }
+                SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
+                num1 = 0;
+                m_ConnectionPoint.Advise(SinkHelper, out num1);
+                SinkHelper.m_dwCookie = num1;
+                SinkHelper.m_DeltaChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(SinkHelper);
+            }
+        }
+        /// <summary>
+        /// Removes the first sink whose DeltaChanged delegate equals the handler.
+        /// </summary>
+        public void remove_DeltaChanged(IDReadDuplicateAxisEvents_DeltaChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                int num2;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_aEventSinkHelpers != null)
+                {
+                    num1 = m_aEventSinkHelpers.Count;
+                    num2 = 0;
+                    if (num2 < num1)
+                    {
+                        do
+                        {
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            if ((SinkHelper.m_DeltaChangedDelegate != null) && (SinkHelper.m_DeltaChangedDelegate.Equals(handler) == true))
+                            {
+                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
+                                // The whole shared list has just emptied, so the COM connection is
+                                // dropped and state is reset.
+                                if (num1 <= 1)
+                                {
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    m_ConnectionPoint = null;
+                                    m_aEventSinkHelpers = null;
+                                }
+                                break;
+                            }
+                            num2 = (num2 + 1);
+                        }
+                        while (num2 < num1);
+                    }
+                }
+            }
+        }
+        /// <summary>
+        /// This is the Offset variant of the subscription pattern, with one sink and one cookie per
+        /// call.
+        /// </summary>
+        public void add_OffsetChanged(IDReadDuplicateAxisEvents_OffsetChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_ConnectionPoint == null)
+                {
+                    Init();
+                }
+                SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
+                num1 = 0;
+                m_ConnectionPoint.Advise(SinkHelper, out num1);
+                SinkHelper.m_dwCookie = num1;
+                SinkHelper.m_OffsetChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(SinkHelper);
+            }
+        }
+        /// <summary>
+        /// Removes the first sink whose OffsetChanged delegate equals the handler. Removing a
+        /// handler again after that is a no-op.
+        /// </summary>
+        public void remove_OffsetChanged(IDReadDuplicateAxisEvents_OffsetChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                int num2;
+                IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
+                if (m_aEventSinkHelpers != null)
+                {
+                    num1 = m_aEventSinkHelpers.Count;
+                    num2 = 0;
+                    if (num2 < num1)
+                    {
+                        do
+                        {
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            if ((SinkHelper.m_OffsetChangedDelegate != null) && (SinkHelper.m_OffsetChangedDelegate.Equals(handler) == true))
+                            {
+                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
+                                // Same last-sink rule as the other removals, because the list is
+                                // shared.
+                                if (num1 <= 1)
+                                {
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    m_ConnectionPoint = null;
+                                    m_aEventSinkHelpers = null;
+                                }
+                                break;
+                            }
+                            num2 = (num2 + 1);
+                        }
+                        while (num2 < num1);
+                    }
+                }
+            }
+        }
+        public IDReadDuplicateAxisEvents_EventProvider (object container)
+        {
+            m_wkConnectionPointContainer = new WeakReference(((IConnectionPointContainer) container), false);
+        }
+        public void Dispose()
+        {
+            // Invokes the finalizer immediately through reflection. SuppressFinalize then prevents
+            // a second run.
+            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            GC.SuppressFinalize(this);
+        }
+    }
+}

@@ -1,0 +1,132 @@
+namespace CydeRio
+{ 
+    using System;
+    using System.Collections;
+    using System.Reflection;
+    using System.Runtime.InteropServices;
+    using System.Runtime.InteropServices.ComTypes;
+    /// <summary>
+    /// This sink forwards ValueChanged(short, short) from COM to one .NET delegate. It is hidden
+    /// from the type library.
+    /// </summary>
+    [ClassInterface(ClassInterfaceType.None)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    public sealed class IDReadLoopCountEvents_SinkHelper : IDReadLoopCountEvents
+    {
+        public IDReadLoopCountEvents_ValueChangedEventHandler m_ValueChangedDelegate;
+        public int m_dwCookie;
+        public void ValueChanged(short x, short y)
+        {
+            // The event is dropped when no delegate is set, for example right after Advise and
+            // before the provider assigns the handler.
+            if (m_ValueChangedDelegate != null)
+            {
+                m_ValueChangedDelegate(x, y);
+                return;
+            }
+        }
+
+        internal IDReadLoopCountEvents_SinkHelper()
+        {
+            m_dwCookie = 0;
+            m_ValueChangedDelegate = null;
+        }
+    }
+    internal sealed partial class IDReadLoopCountEvents_EventProvider : IDReadLoopCountEvents_Event, IDisposable
+    {
+        /// <summary>
+        /// A weak reference, so subscriptions do not keep the server object alive. Init cannot
+        /// succeed after that object has been collected.
+        /// </summary>
+        private WeakReference m_wkConnectionPointContainer;
+        private ArrayList m_aEventSinkHelpers;
+        private IConnectionPoint m_ConnectionPoint;
+        private void Init()
+        {
+            IConnectionPoint val1 = null;
+            Guid id1;
+            // This is the interface ID of the loop-count event interface, used to find the
+            // matching connection point on the container.
+            id1 = new Guid(new Byte[] {70, 152, 55, 164, 198, 130, 0, 66, 183, 237, 4, 57, 220, 79, 88, 135});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
+            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_aEventSinkHelpers = new ArrayList();
+        }
+        /// <summary>
+        /// Connects lazily on first use. Each handler gets its own sink and cookie, so adding the
+        /// same handler twice yields two callbacks per event.
+        /// </summary>
+        public void add_ValueChanged(IDReadLoopCountEvents_ValueChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                IDReadLoopCountEvents_SinkHelper SinkHelper;
+                if (m_ConnectionPoint == null)
+                {
+                    Init();
+                }
+                SinkHelper = new IDReadLoopCountEvents_SinkHelper();
+                num1 = 0;
+                // The cookie identifies this advise to the server and must be kept for Unadvise.
+                m_ConnectionPoint.Advise(SinkHelper, out num1);
+                SinkHelper.m_dwCookie = num1;
+                SinkHelper.m_ValueChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(SinkHelper);
+            }
+        }
+        /// <summary>
+        /// Matches by delegate equality, which means the same target and method, and removes only
+        /// the first hit.
+        /// </summary>
+        public void remove_ValueChanged(IDReadLoopCountEvents_ValueChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                int num2;
+                IDReadLoopCountEvents_SinkHelper SinkHelper;
+                if (m_aEventSinkHelpers != null)
+                {
+                    num1 = m_aEventSinkHelpers.Count;
+                    num2 = 0;
+                    if (num2 < num1)
+                    {
+                        do
+                        {
+                            SinkHelper = (IDReadLoopCountEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            if ((SinkHelper.m_ValueChangedDelegate != null) && (SinkHelper.m_ValueChangedDelegate.Equals(handler) == true))
+                            {
+                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
+                                // num1 is the count before RemoveAt. When it was 1, the last
+                                // subscriber is gone, so the COM reference is released and state
+                                // returns to uninitialised.
+                                if (num1 <= 1)
+                                {
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    m_ConnectionPoint = null;
+                                    m_aEventSinkHelpers = null;
+                                }
+                                break;
+                            }
+                            num2 = (num2 + 1);
+                        }
+                        while (num2 < num1);
+                    }
+                }
+            }
+        }
+        public IDReadLoopCountEvents_EventProvider (object container)
+        {
+            m_wkConnectionPointContainer = new WeakReference(((IConnectionPointContainer) container), false);
+        }
+        public void Dispose()
+        {
+            // Invokes the finalizer immediately through reflection. SuppressFinalize prevents a
+            // second run by the collector.
+            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            GC.SuppressFinalize(this);
+        }
+    }
+}

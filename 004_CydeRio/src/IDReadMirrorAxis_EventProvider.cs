@@ -1,0 +1,130 @@
+namespace CydeRio
+{
+    using System;
+    using System.Collections;
+    using System.Reflection;
+    using System.Runtime.InteropServices;
+    using System.Runtime.InteropServices.ComTypes;
+    /// <summary>
+    /// This sink forwards ValueChanged with two VARIANT-typed values, received as object, to a
+    /// single delegate.
+    /// </summary>
+    [ClassInterface(ClassInterfaceType.None)]
+    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    public sealed class IDReadMirrorAxisEvents_SinkHelper : IDReadMirrorAxisEvents
+    {
+        public IDReadMirrorAxisEvents_ValueChangedEventHandler m_ValueChangedDelegate;
+        public int m_dwCookie;
+        public void ValueChanged(object newVal1, object newVal2)
+        {
+            // A null delegate means the event is silently ignored.
+            if (m_ValueChangedDelegate != null)
+            {
+                m_ValueChangedDelegate(newVal1, newVal2);
+                return;
+            }
+        }
+
+        internal IDReadMirrorAxisEvents_SinkHelper()
+        {
+            m_dwCookie = 0;
+            m_ValueChangedDelegate = null;
+        }
+    }
+    internal sealed partial class IDReadMirrorAxisEvents_EventProvider : IDReadMirrorAxisEvents_Event, IDisposable
+    {
+        /// <summary>
+        /// Held weakly so the provider does not own the container's lifetime. Init needs the
+        /// container to still be alive.
+        /// </summary>
+        private WeakReference m_wkConnectionPointContainer;
+        private ArrayList m_aEventSinkHelpers;
+        private IConnectionPoint m_ConnectionPoint;
+        private void Init()
+        {
+            IConnectionPoint val1 = null;
+            Guid id1;
+            // This is the interface ID of the mirror-axis event interface, passed to
+            // FindConnectionPoint.
+            id1 = new Guid(new Byte[] {102, 193, 41, 242, 86, 128, 142, 77, 152, 39, 180, 20, 34, 231, 29, 72});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
+            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_aEventSinkHelpers = new ArrayList();
+        }
+        /// <summary>
+        /// Lazily fetches the connection point. Every call then advises a fresh sink, so duplicate
+        /// registrations each receive the events.
+        /// </summary>
+        public void add_ValueChanged(IDReadMirrorAxisEvents_ValueChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                IDReadMirrorAxisEvents_SinkHelper SinkHelper;
+                if (m_ConnectionPoint == null)
+                {
+                    Init();
+                }
+                SinkHelper = new IDReadMirrorAxisEvents_SinkHelper();
+                num1 = 0;
+                // The stored cookie is what the provider later passes to Unadvise.
+                m_ConnectionPoint.Advise(SinkHelper, out num1);
+                SinkHelper.m_dwCookie = num1;
+                SinkHelper.m_ValueChangedDelegate = handler;
+                m_aEventSinkHelpers.Add(SinkHelper);
+            }
+        }
+        /// <summary>
+        /// Only the first sink that matches is unadvised. An unknown handler, or the state after
+        /// the last removal, leaves everything unchanged.
+        /// </summary>
+        public void remove_ValueChanged(IDReadMirrorAxisEvents_ValueChangedEventHandler handler)
+        {
+            lock (this)
+            {
+                int num1;
+                int num2;
+                IDReadMirrorAxisEvents_SinkHelper SinkHelper;
+                if (m_aEventSinkHelpers != null)
+                {
+                    num1 = m_aEventSinkHelpers.Count;
+                    num2 = 0;
+                    if (num2 < num1)
+                    {
+                        do
+                        {
+                            SinkHelper = (IDReadMirrorAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            if ((SinkHelper.m_ValueChangedDelegate != null) && (SinkHelper.m_ValueChangedDelegate.Equals(handler) == true))
+                            {
+                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
+                                // The count was taken before removal, so 1 means the list is now
+                                // empty. The connection point is released and the fields are
+                                // cleared so a later add starts over.
+                                if (num1 <= 1)
+                                {
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    m_ConnectionPoint = null;
+                                    m_aEventSinkHelpers = null;
+                                }
+                                break;
+                            }
+                            num2 = (num2 + 1);
+                        }
+                        while (num2 < num1);
+                    }
+                }
+            }
+        }
+        public IDReadMirrorAxisEvents_EventProvider (object container)
+        {
+            m_wkConnectionPointContainer = new WeakReference(((IConnectionPointContainer) container), false);
+        }
+        public void Dispose()
+        {
+            // Runs the finalizer now and suppresses the collector's later call.
+            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            GC.SuppressFinalize(this);
+        }
+    }
+}

@@ -1,0 +1,10 @@
+namespace CydeRio
+{
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    /// Signature matches IDSystemTimeEvents.TimeWritten.
+    /// </summary>
+    [ComVisible(false)]
+    public delegate void IDSystemTimeEvents_TimeWrittenEventHandler(short nErrorcode);
+}

@@ -1,0 +1,1122 @@
+using System;
+using System.Runtime.CompilerServices;
+using System.Runtime.InteropServices;
+using System.Threading;
+
+namespace FXServer
+{
+	/// <summary>
+	/// This interface is the event source interface. The server calls these methods, and the client
+	/// never calls them.
+	/// </summary>
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ComImport]
+	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+	[Guid("EF87F8E0-17BB-42a7-B5AE-88F41FE06DF0")]
+	public interface IDReadOperatorMessageEvents
+	{
+		/// <summary>
+		/// DispIds 1 and 2 route the server's dispatch calls, so they must stay in step with the
+		/// server.
+		/// </summary>
+		[DispId(1)]
+		void ValueChanged(string a);
+
+		[DispId(2)]
+		void ValueChanged2(object a, object b);
+	}
+	public delegate void IDReadOperatorMessageEvents_ValueChangedEventHandler(string a);
+
+	public delegate void IDReadOperatorMessageEvents_ValueChanged2EventHandler(object a, object b);
+
+	/// <summary>
+	/// The COM server calls this object through IDispatch. Each instance carries one cookie and, in
+	/// practice, one delegate set by an add method.
+	/// </summary>
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class IDReadOperatorMessageEvents_SinkHelper : IDReadOperatorMessageEvents
+	{
+		public IDReadOperatorMessageEvents_ValueChangedEventHandler m_ValueChangedDelegate;
+
+		public IDReadOperatorMessageEvents_ValueChanged2EventHandler m_ValueChanged2Delegate;
+
+		/// <summary>
+		/// This holds the cookie Advise returned, and remove passes it to Unadvise. It stays 0
+		/// until Advise succeeds.
+		/// </summary>
+		public int m_dwCookie;
+
+		public void ValueChanged(string a)
+		{
+			// A null delegate just drops the event, so a sink can be live before its delegate is
+			// set.
+			if (m_ValueChangedDelegate != null)
+			{
+				m_ValueChangedDelegate(a);
+			}
+		}
+
+		public void ValueChanged2(object a, object b)
+		{
+			if (m_ValueChanged2Delegate != null)
+			{
+				m_ValueChanged2Delegate(a, b);
+			}
+		}
+
+		internal IDReadOperatorMessageEvents_SinkHelper()
+		{
+			m_dwCookie = 0;
+			m_ValueChangedDelegate = null;
+			m_ValueChanged2Delegate = null;
+		}
+	}
+
+	internal sealed partial class IDReadOperatorMessageEvents_EventProvider : global::FXServer.IDReadOperatorMessageEvents_Event, IDisposable
+	{
+		private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+
+		private System.Collections.ArrayList m_aEventSinkHelpers;
+
+		private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+
+		private void Init()
+		{
+			// The connection point is looked up only when it is first needed, not in the
+			// constructor.
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			Guid riid = new Guid(new byte[16]
+			{
+				43, 143, 54, 110, 118, 224, 72, 74, 179, 252,
+				212, 185, 144, 158, 65, 79
+			});
+			// The IID passed here picks which outgoing interface the container hands back. The
+			// sink class must implement that same interface.
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
+			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			// A fresh list goes with each new connection point, so cookies from a released
+			// connection never mix with new ones.
+			m_aEventSinkHelpers = new System.Collections.ArrayList();
+		}
+
+		/// <summary>
+		/// Each call advises a fresh sink with its own cookie, so one handler added twice gets two
+		/// separate connections and needs two removes.
+		/// </summary>
+		public void add_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler a)
+		{
+			// All add and remove paths lock this same instance, so the list, the connection point
+			// and the cookies change together.
+			Monitor.Enter(this);
+			try
+			{
+				// A null connection point means either no handler was ever added or the last one
+				// was removed. Either way Init runs again and rebuilds both the connection point
+				// and the list.
+				if (m_ConnectionPoint == null)
+				{
+					Init();
+				}
+				IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = new IDReadOperatorMessageEvents_SinkHelper();
+				int pdwCookie = 0;
+				// Advise runs before the sink goes into the list. If Advise throws, nothing is
+				// recorded, and the finally block still releases the lock.
+				m_ConnectionPoint.Advise(iDReadOperatorMessageEvents_SinkHelper, out pdwCookie);
+				iDReadOperatorMessageEvents_SinkHelper.m_dwCookie = pdwCookie;
+				// The delegate is set only after Advise, so an event that arrives in between finds
+				// it null and is dropped, not thrown.
+				iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate = a;
+				m_aEventSinkHelpers.Add((object)iDReadOperatorMessageEvents_SinkHelper);
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// Delegate.Equals compares target and method, so a new delegate built from the same method
+		/// and object also matches. Only the first matching sink is removed.
+		/// </summary>
+		public void remove_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				// The list is null before the first add and after the last remove. Removing in
+				// either state does nothing.
+				if (m_aEventSinkHelpers == null)
+				{
+					return;
+				}
+				// The count is taken before RemoveAt, so a count of 1 below means the list is now
+				// empty.
+				int count = m_aEventSinkHelpers.Count;
+				int num = 0;
+				if (0 >= count)
+				{
+					return;
+				}
+				while (true)
+				{
+					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
+					// Sinks registered for the other event on this interface hold a null here and
+					// are skipped.
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					{
+						num++;
+						// No sink matched, so an unknown handler leaves every connection in place.
+						if (num >= count)
+						{
+							break;
+						}
+						continue;
+					}
+					// The entry leaves the list before Unadvise, so if Unadvise throws, the sink
+					// is already forgotten.
+					m_aEventSinkHelpers.RemoveAt(num);
+					m_ConnectionPoint.Unadvise(iDReadOperatorMessageEvents_SinkHelper.m_dwCookie);
+					// After the last sink goes, the connection point is released and both fields
+					// are nulled. A later add then runs Init and asks the container again.
+					if (count <= 1)
+					{
+						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						m_ConnectionPoint = null;
+						m_aEventSinkHelpers = null;
+					}
+					break;
+				}
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// Works the same way as add_ValueChanged. The sink gets only the ValueChanged2 delegate,
+		/// so this handler and ValueChanged handlers never share a cookie.
+		/// </summary>
+		public void add_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_ConnectionPoint == null)
+				{
+					Init();
+				}
+				IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = new IDReadOperatorMessageEvents_SinkHelper();
+				int pdwCookie = 0;
+				m_ConnectionPoint.Advise(iDReadOperatorMessageEvents_SinkHelper, out pdwCookie);
+				iDReadOperatorMessageEvents_SinkHelper.m_dwCookie = pdwCookie;
+				iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate = a;
+				m_aEventSinkHelpers.Add((object)iDReadOperatorMessageEvents_SinkHelper);
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// Works the same way as remove_ValueChanged, but matches on the ValueChanged2 delegate.
+		/// Only the first equal sink is dropped.
+		/// </summary>
+		public void remove_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_aEventSinkHelpers == null)
+				{
+					return;
+				}
+				int count = m_aEventSinkHelpers.Count;
+				int num = 0;
+				if (0 >= count)
+				{
+					return;
+				}
+				while (true)
+				{
+					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !((Delegate)iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate).Equals((object)a))
+					{
+						num++;
+						if (num >= count)
+						{
+							break;
+						}
+						continue;
+					}
+					m_aEventSinkHelpers.RemoveAt(num);
+					m_ConnectionPoint.Unadvise(iDReadOperatorMessageEvents_SinkHelper.m_dwCookie);
+					// This is the last sink across both events on this interface. The connection
+					// point is shared, so it is released only here.
+					if (count <= 1)
+					{
+						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						m_ConnectionPoint = null;
+						m_aEventSinkHelpers = null;
+					}
+					break;
+				}
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// The cast throws InvalidCastException at once if the source does not implement
+		/// IConnectionPointContainer, so Init never sees a bad container.
+		/// </summary>
+		public IDReadOperatorMessageEvents_EventProvider(object a)
+		{
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		/// <summary>
+		/// Cleanup runs first. SuppressFinalize then stops a finalizer from repeating that
+		/// teardown.
+		/// </summary>
+		public void Dispose()
+		{
+			Cleanup();
+			GC.SuppressFinalize(this);
+		}
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+	[Guid("1AC3FAEA-1999-4FDC-9380-F65251B8AC49")]
+	[ComImport]
+	public interface IDReadDriveErrorEvents
+	{
+		[DispId(1)]
+		void ValueChanged(object a, object b);
+	}
+	public delegate void IDReadDriveErrorEvents_ValueChangedEventHandler(object a, object b);
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class IDReadDriveErrorEvents_SinkHelper : IDReadDriveErrorEvents
+	{
+		public IDReadDriveErrorEvents_ValueChangedEventHandler m_ValueChangedDelegate;
+
+		public int m_dwCookie;
+
+		public void ValueChanged(object a, object b)
+		{
+			if (m_ValueChangedDelegate != null)
+			{
+				m_ValueChangedDelegate(a, b);
+			}
+		}
+
+		internal IDReadDriveErrorEvents_SinkHelper()
+		{
+			m_dwCookie = 0;
+			m_ValueChangedDelegate = null;
+		}
+	}
+
+	internal sealed partial class IDReadDriveErrorEvents_EventProvider : global::FXServer.IDReadDriveErrorEvents_Event, System.IDisposable
+	{
+		private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+
+		private System.Collections.ArrayList m_aEventSinkHelpers;
+
+		private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+
+		private void Init()
+		{
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			Guid riid = new Guid(new byte[16]
+			{
+				0,
+				164,
+				191,
+				27,
+				25,
+				145,
+				68,
+				75,
+				152,
+				110,
+				216,
+				139,
+				59,
+				128,
+				222,
+				153
+			});
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
+			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_aEventSinkHelpers = new System.Collections.ArrayList();
+		}
+
+		/// <summary>
+		/// This follows the same pattern as the operator message provider: one sink and one cookie
+		/// per handler, with the connection point built on demand.
+		/// </summary>
+		public void add_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_ConnectionPoint == null)
+				{
+					Init();
+				}
+				IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = new IDReadDriveErrorEvents_SinkHelper();
+				int pdwCookie = 0;
+				m_ConnectionPoint.Advise(iDReadDriveErrorEvents_SinkHelper, out pdwCookie);
+				iDReadDriveErrorEvents_SinkHelper.m_dwCookie = pdwCookie;
+				iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate = a;
+				m_aEventSinkHelpers.Add((object)iDReadDriveErrorEvents_SinkHelper);
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// Only the first sink whose delegate equals the argument is unadvised.
+		/// </summary>
+		public void remove_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_aEventSinkHelpers == null)
+				{
+					return;
+				}
+				int count = m_aEventSinkHelpers.Count;
+				int num = 0;
+				if (0 >= count)
+				{
+					return;
+				}
+				while (true)
+				{
+					IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = (IDReadDriveErrorEvents_SinkHelper)m_aEventSinkHelpers[num];
+					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					{
+						num++;
+						if (num >= count)
+						{
+							break;
+						}
+						continue;
+					}
+					m_aEventSinkHelpers.RemoveAt(num);
+					m_ConnectionPoint.Unadvise(iDReadDriveErrorEvents_SinkHelper.m_dwCookie);
+					// The count was taken before removal, so 1 means this was the only sink. The
+					// connection point is released and Init will rebuild it on the next add.
+					if (count <= 1)
+					{
+						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						m_ConnectionPoint = null;
+						m_aEventSinkHelpers = null;
+					}
+					break;
+				}
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		public IDReadDriveErrorEvents_EventProvider(object a)
+		{
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		public void Dispose()
+		{
+			Cleanup();
+			GC.SuppressFinalize(this);
+		}
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+	[ComImport]
+	[Guid("D9005CFE-72A2-4C32-BFC9-543BD74EFFEE")]
+	public interface IDDriveSafetyEvents
+	{
+		[DispId(1)]
+		void ValueChanged(object a, object b);
+	}
+	public delegate void IDDriveSafetyEvents_ValueChangedEventHandler(object a, object b);
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class IDDriveSafetyEvents_SinkHelper : IDDriveSafetyEvents
+	{
+		public IDDriveSafetyEvents_ValueChangedEventHandler m_ValueChangedDelegate;
+
+		public int m_dwCookie;
+
+		public void ValueChanged(object a, object b)
+		{
+			if (m_ValueChangedDelegate != null)
+			{
+				m_ValueChangedDelegate(a, b);
+			}
+		}
+
+		internal IDDriveSafetyEvents_SinkHelper()
+		{
+			m_dwCookie = 0;
+			m_ValueChangedDelegate = null;
+		}
+	}
+
+	internal sealed partial class IDDriveSafetyEvents_EventProvider : global::FXServer.IDDriveSafetyEvents_Event, System.IDisposable
+	{
+		private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+
+		private System.Collections.ArrayList m_aEventSinkHelpers;
+
+		private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+
+		private void Init()
+		{
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			Guid riid = new Guid(new byte[16]
+			{
+				21,
+				10,
+				103,
+				179,
+				182,
+				225,
+				151,
+				72,
+				162,
+				201,
+				255,
+				14,
+				254,
+				140,
+				185,
+				50
+			});
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
+			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_aEventSinkHelpers = new System.Collections.ArrayList();
+		}
+
+		/// <summary>
+		/// This follows the same pattern: one sink and one cookie per handler, with the connection
+		/// point built on demand.
+		/// </summary>
+		public void add_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_ConnectionPoint == null)
+				{
+					Init();
+				}
+				IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = new IDDriveSafetyEvents_SinkHelper();
+				int pdwCookie = 0;
+				m_ConnectionPoint.Advise(iDDriveSafetyEvents_SinkHelper, out pdwCookie);
+				iDDriveSafetyEvents_SinkHelper.m_dwCookie = pdwCookie;
+				iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate = a;
+				m_aEventSinkHelpers.Add((object)iDDriveSafetyEvents_SinkHelper);
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// Only the first sink whose delegate equals the argument is unadvised.
+		/// </summary>
+		public void remove_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_aEventSinkHelpers == null)
+				{
+					return;
+				}
+				int count = m_aEventSinkHelpers.Count;
+				int num = 0;
+				if (0 >= count)
+				{
+					return;
+				}
+				while (true)
+				{
+					IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = (IDDriveSafetyEvents_SinkHelper)m_aEventSinkHelpers[num];
+					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					{
+						num++;
+						if (num >= count)
+						{
+							break;
+						}
+						continue;
+					}
+					m_aEventSinkHelpers.RemoveAt(num);
+					m_ConnectionPoint.Unadvise(iDDriveSafetyEvents_SinkHelper.m_dwCookie);
+					// Removing the only sink releases the connection point and nulls the list.
+					if (count <= 1)
+					{
+						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						m_ConnectionPoint = null;
+						m_aEventSinkHelpers = null;
+					}
+					break;
+				}
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		public IDDriveSafetyEvents_EventProvider(object a)
+		{
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		public void Dispose()
+		{
+			Cleanup();
+			GC.SuppressFinalize(this);
+		}
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[Guid("25BCB1FB-E3F1-4743-8D54-428E7BA3D3B5")]
+	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+	[ComImport]
+	public interface IDMainCncDataEvents
+	{
+		[DispId(1)]
+		void Updated();
+	}
+	public delegate void IDMainCncDataEvents_UpdatedEventHandler();
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class IDMainCncDataEvents_SinkHelper : IDMainCncDataEvents
+	{
+		public IDMainCncDataEvents_UpdatedEventHandler m_UpdatedDelegate;
+
+		public int m_dwCookie;
+
+		public void Updated()
+		{
+			if (m_UpdatedDelegate != null)
+			{
+				m_UpdatedDelegate();
+			}
+		}
+
+		internal IDMainCncDataEvents_SinkHelper()
+		{
+			m_dwCookie = 0;
+			m_UpdatedDelegate = null;
+		}
+	}
+
+	internal sealed partial class IDMainCncDataEvents_EventProvider : global::FXServer.IDMainCncDataEvents_Event, System.IDisposable
+	{
+		private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+
+		private System.Collections.ArrayList m_aEventSinkHelpers;
+
+		private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+
+		private void Init()
+		{
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			Guid riid = new Guid(new byte[16]
+			{
+				37,
+				188,
+				177,
+				251,
+				227,
+				241,
+				71,
+				67,
+				141,
+				84,
+				66,
+				142,
+				123,
+				163,
+				211,
+				181
+			});
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
+			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_aEventSinkHelpers = new System.Collections.ArrayList();
+		}
+
+		/// <summary>
+		/// Updated carries no arguments, so handlers only learn that data changed and must read it
+		/// back themselves.
+		/// </summary>
+		public void add_Updated(IDMainCncDataEvents_UpdatedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_ConnectionPoint == null)
+				{
+					Init();
+				}
+				IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = new IDMainCncDataEvents_SinkHelper();
+				int pdwCookie = 0;
+				m_ConnectionPoint.Advise(iDMainCncDataEvents_SinkHelper, out pdwCookie);
+				iDMainCncDataEvents_SinkHelper.m_dwCookie = pdwCookie;
+				iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate = a;
+				m_aEventSinkHelpers.Add((object)iDMainCncDataEvents_SinkHelper);
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// Only the first sink whose delegate equals the argument is unadvised.
+		/// </summary>
+		public void remove_Updated(IDMainCncDataEvents_UpdatedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_aEventSinkHelpers == null)
+				{
+					return;
+				}
+				int count = m_aEventSinkHelpers.Count;
+				int num = 0;
+				if (0 >= count)
+				{
+					return;
+				}
+				while (true)
+				{
+					IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = (IDMainCncDataEvents_SinkHelper)m_aEventSinkHelpers[num];
+					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !((Delegate)iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate).Equals((object)a))
+					{
+						num++;
+						if (num >= count)
+						{
+							break;
+						}
+						continue;
+					}
+					m_aEventSinkHelpers.RemoveAt(num);
+					m_ConnectionPoint.Unadvise(iDMainCncDataEvents_SinkHelper.m_dwCookie);
+					// Removing the only sink releases the connection point and nulls the list.
+					if (count <= 1)
+					{
+						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						m_ConnectionPoint = null;
+						m_aEventSinkHelpers = null;
+					}
+					break;
+				}
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		public IDMainCncDataEvents_EventProvider(object a)
+		{
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		public void Dispose()
+		{
+			Cleanup();
+			GC.SuppressFinalize(this);
+		}
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ComImport]
+	[Guid("9367E526-C1D6-4F9F-BEE8-172D4839382B")]
+	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+	public interface IDReadEquivalentAddressEvents
+	{
+		[DispId(1)]
+		void ValueChanged(object a, object b);
+	}
+	public delegate void IDReadEquivalentAddressEvents_ValueChangedEventHandler(object a, object b);
+
+	[ClassInterface(ClassInterfaceType.None)]
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	public sealed class IDReadEquivalentAddressEvents_SinkHelper : IDReadEquivalentAddressEvents
+	{
+		public IDReadEquivalentAddressEvents_ValueChangedEventHandler m_ValueChangedDelegate;
+
+		public int m_dwCookie;
+
+		public void ValueChanged(object a, object b)
+		{
+			if (m_ValueChangedDelegate != null)
+			{
+				m_ValueChangedDelegate(a, b);
+			}
+		}
+
+		internal IDReadEquivalentAddressEvents_SinkHelper()
+		{
+			m_dwCookie = 0;
+			m_ValueChangedDelegate = null;
+		}
+	}
+
+	internal sealed partial class IDReadEquivalentAddressEvents_EventProvider : global::FXServer.IDReadEquivalentAddressEvents_Event, System.IDisposable
+	{
+		private System.Runtime.InteropServices.ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
+
+		private System.Collections.ArrayList m_aEventSinkHelpers;
+
+		private System.Runtime.InteropServices.ComTypes.IConnectionPoint m_ConnectionPoint;
+
+		private void Init()
+		{
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			Guid riid = new Guid(new byte[16]
+			{
+				147,
+				103,
+				229,
+				38,
+				193,
+				214,
+				159,
+				76,
+				190,
+				232,
+				23,
+				45,
+				72,
+				57,
+				56,
+				33
+			});
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
+			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_aEventSinkHelpers = new System.Collections.ArrayList();
+		}
+
+		/// <summary>
+		/// This follows the same pattern: one sink and one cookie per handler, with the connection
+		/// point built on demand.
+		/// </summary>
+		public void add_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_ConnectionPoint == null)
+				{
+					Init();
+				}
+				IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = new IDReadEquivalentAddressEvents_SinkHelper();
+				int pdwCookie = 0;
+				m_ConnectionPoint.Advise(iDReadEquivalentAddressEvents_SinkHelper, out pdwCookie);
+				iDReadEquivalentAddressEvents_SinkHelper.m_dwCookie = pdwCookie;
+				iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate = a;
+				m_aEventSinkHelpers.Add((object)iDReadEquivalentAddressEvents_SinkHelper);
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		/// <summary>
+		/// Only the first sink whose delegate equals the argument is unadvised.
+		/// </summary>
+		public void remove_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler a)
+		{
+			Monitor.Enter(this);
+			try
+			{
+				if (m_aEventSinkHelpers == null)
+				{
+					return;
+				}
+				int count = m_aEventSinkHelpers.Count;
+				int num = 0;
+				if (0 >= count)
+				{
+					return;
+				}
+				while (true)
+				{
+					IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = (IDReadEquivalentAddressEvents_SinkHelper)m_aEventSinkHelpers[num];
+					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					{
+						num++;
+						if (num >= count)
+						{
+							break;
+						}
+						continue;
+					}
+					m_aEventSinkHelpers.RemoveAt(num);
+					m_ConnectionPoint.Unadvise(iDReadEquivalentAddressEvents_SinkHelper.m_dwCookie);
+					// Removing the only sink releases the connection point and nulls the list.
+					if (count <= 1)
+					{
+						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						m_ConnectionPoint = null;
+						m_aEventSinkHelpers = null;
+					}
+					break;
+				}
+			}
+			finally
+			{
+				Monitor.Exit(this);
+			}
+		}
+
+		public IDReadEquivalentAddressEvents_EventProvider(object a)
+		{
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		public void Dispose()
+		{
+			Cleanup();
+			GC.SuppressFinalize(this);
+		}
+	}
+
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[Guid("fea6463b-4117-4d6d-8206-547e17674976")]
+	[ComImport]
+	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
+	public interface IDDriveParameterEvents
+	{
+		/// <summary>
+		/// The DispIds must match the server's dispatch numbers, since IDispatch calls are routed
+		/// by number and not by name.
+		/// </summary>
+		[DispId(1)]
+		void ValueChanged(object a, object b);
+
+		[DispId(2)]
+		void ParameterWritten(short a);
+
+		[DispId(3)]
+		void ParameterToMemWritten(short a);
+
+		[DispId(4)]
+		void ChangeStateWritten(short a);
+
+		[DispId(5)]
+		void DriveParameterTableChanged(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j);
+
+		[DispId(6)]
+		void DriveParameterTableMatch(int a, int b);
+
+		[DispId(7)]
+		void DriveParameterTableCompleted(int a, int b);
+
+		[DispId(8)]
+		void ParameterWritten2(int a, int b);
+
+		[DispId(9)]
+		void ChangedParameterStored(int a, int b);
+
+		[DispId(10)]
+		void ChangedParameterValue(int a, int b, object c, object d, object e);
+
+		[DispId(11)]
+		void ParameterPercentCompleted(int a, int b);
+	}
+	public delegate void IDDriveParameterEvents_ValueChangedEventHandler(object a, object b);
+
+	public delegate void IDDriveParameterEvents_ParameterWrittenEventHandler(short a);
+
+	public delegate void IDDriveParameterEvents_ParameterToMemWrittenEventHandler(short a);
+
+	public delegate void IDDriveParameterEvents_ChangeStateWrittenEventHandler(short a);
+
+	public delegate void IDDriveParameterEvents_DriveParameterTableChangedEventHandler(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j);
+
+	public delegate void IDDriveParameterEvents_DriveParameterTableMatchEventHandler(int a, int b);
+
+	public delegate void IDDriveParameterEvents_DriveParameterTableCompletedEventHandler(int a, int b);
+
+	public delegate void IDDriveParameterEvents_ParameterWritten2EventHandler(int a, int b);
+
+	public delegate void IDDriveParameterEvents_ChangedParameterStoredEventHandler(int a, int b);
+
+	public delegate void IDDriveParameterEvents_ChangedParameterValueEventHandler(int a, int b, object c, object d, object e);
+
+	public delegate void IDDriveParameterEvents_ParameterPercentCompletedEventHandler(int a, int b);
+
+	/// <summary>
+	/// One sink implements all eleven callbacks. Any callback whose delegate was never set is
+	/// ignored.
+	/// </summary>
+	[TypeLibType(TypeLibTypeFlags.FHidden)]
+	[ClassInterface(ClassInterfaceType.None)]
+	public sealed class IDDriveParameterEvents_SinkHelper : IDDriveParameterEvents
+	{
+		public IDDriveParameterEvents_ValueChangedEventHandler m_ValueChangedDelegate;
+
+		public IDDriveParameterEvents_ParameterWrittenEventHandler m_ParameterWrittenDelegate;
+
+		public IDDriveParameterEvents_ParameterToMemWrittenEventHandler m_ParameterToMemWrittenDelegate;
+
+		public IDDriveParameterEvents_ChangeStateWrittenEventHandler m_ChangeStateWrittenDelegate;
+
+		public IDDriveParameterEvents_DriveParameterTableChangedEventHandler m_DriveParameterTableChangedDelegate;
+
+		public IDDriveParameterEvents_DriveParameterTableMatchEventHandler m_DriveParameterTableMatchDelegate;
+
+		public IDDriveParameterEvents_DriveParameterTableCompletedEventHandler m_DriveParameterTableCompletedDelegate;
+
+		public IDDriveParameterEvents_ParameterWritten2EventHandler m_ParameterWritten2Delegate;
+
+		public IDDriveParameterEvents_ChangedParameterStoredEventHandler m_ChangedParameterStoredDelegate;
+
+		public IDDriveParameterEvents_ChangedParameterValueEventHandler m_ChangedParameterValueDelegate;
+
+		public IDDriveParameterEvents_ParameterPercentCompletedEventHandler m_ParameterPercentCompletedDelegate;
+
+		public int m_dwCookie;
+
+		/// <summary>
+		/// Each callback below checks for null because a sink usually has only one of its eleven
+		/// delegates set.
+		/// </summary>
+		public void ValueChanged(object a, object b)
+		{
+			if (m_ValueChangedDelegate != null)
+			{
+				m_ValueChangedDelegate(a, b);
+			}
+		}
+
+		public void ParameterWritten(short a)
+		{
+			if (m_ParameterWrittenDelegate != null)
+			{
+				m_ParameterWrittenDelegate(a);
+			}
+		}
+
+		public void ParameterToMemWritten(short a)
+		{
+			if (m_ParameterToMemWrittenDelegate != null)
+			{
+				m_ParameterToMemWrittenDelegate(a);
+			}
+		}
+
+		public void ChangeStateWritten(short a)
+		{
+			if (m_ChangeStateWrittenDelegate != null)
+			{
+				m_ChangeStateWrittenDelegate(a);
+			}
+		}
+
+		public void DriveParameterTableChanged(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j)
+		{
+			if (m_DriveParameterTableChangedDelegate != null)
+			{
+				m_DriveParameterTableChangedDelegate(a, b, c, d, e, f, g, h, i, j);
+			}
+		}
+
+		public void DriveParameterTableMatch(int a, int b)
+		{
+			if (m_DriveParameterTableMatchDelegate != null)
+			{
+				m_DriveParameterTableMatchDelegate(a, b);
+			}
+		}
+
+		public void DriveParameterTableCompleted(int a, int b)
+		{
+			if (m_DriveParameterTableCompletedDelegate != null)
+			{
+				m_DriveParameterTableCompletedDelegate(a, b);
+			}
+		}
+
+		public void ParameterWritten2(int a, int b)
+		{
+			if (m_ParameterWritten2Delegate != null)
+			{
+				m_ParameterWritten2Delegate(a, b);
+			}
+		}
+
+		public void ChangedParameterStored(int a, int b)
+		{
+			if (m_ChangedParameterStoredDelegate != null)
+			{
+				m_ChangedParameterStoredDelegate(a, b);
+			}
+		}
+
+		public void ChangedParameterValue(int a, int b, object c, object d, object e)
+		{
+			if (m_ChangedParameterValueDelegate != null)
+			{
+				m_ChangedParameterValueDelegate(a, b, c, d, e);
+			}
+		}
+
+		public void ParameterPercentCompleted(int a, int b)
+		{
+			if (m_ParameterPercentCompletedDelegate != null)
+			{
+				m_ParameterPercentCompletedDelegate(a, b);
+			}
+		}
+
+		/// <summary>
+		/// Every delegate starts null, so a sink forwards nothing until one is assigned.
+		/// </summary>
+		internal IDDriveParameterEvents_SinkHelper()
+		{
+			m_dwCookie = 0;
+			m_ValueChangedDelegate = null;
+			m_ParameterWrittenDelegate = null;
+			m_ParameterToMemWrittenDelegate = null;
+			m_ChangeStateWrittenDelegate = null;
+			m_DriveParameterTableChangedDelegate = null;
+			m_DriveParameterTableMatchDelegate = null;
+			m_DriveParameterTableCompletedDelegate = null;
+			m_ParameterWritten2Delegate = null;
+			m_ChangedParameterStoredDelegate = null;
+			m_ChangedParameterValueDelegate = null;
+			m_ParameterPercentCompletedDelegate = null;
+		}
+	}
+}
