@@ -581,7 +581,7 @@ namespace ISOCNC
             {
                 program_list[program_count] = program_name;
                 program_count++;
-                return true;
+                return NotifyProgramActionExecuted(ActionsOnPrograms.AddProgramToList);
             }
             else return false;
         }
@@ -616,7 +616,7 @@ namespace ISOCNC
                     }
                     program_list[index] = program_name;
                     program_count++;
-                    return true;
+                    return NotifyProgramActionExecuted(ActionsOnPrograms.AddProgramToListAtIndex);
                 }
                 else return false;
             }
@@ -649,15 +649,17 @@ namespace ISOCNC
 
                         // Every later entry is moved one place left. The loop stops early only on
                         // an empty string, so it otherwise runs to the end of the array, and the
-                        // null slots carry the nulls down.
+                        // null slots carry the nulls down; the last slot, which nothing moves
+                        // into, is then cleared.
                         for (int x = i; x < (1000 - 1); x++)
                         {
                             program_list[x] = program_list[x + 1];
                             if (program_list[x + 1] == "")
-                                return true;
+                                return NotifyProgramActionExecuted(ActionsOnPrograms.RemoveProgramFromList);
                         }
+                        program_list[1000 - 1] = null;
 
-                        return true;
+                        return NotifyProgramActionExecuted(ActionsOnPrograms.RemoveProgramFromList);
                     }
                 }
             }
@@ -687,10 +689,11 @@ namespace ISOCNC
                 {
                     program_list[x] = program_list[x + 1];
                     if (program_list[x + 1] == "")
-                        return true;
+                        return NotifyProgramActionExecuted(ActionsOnPrograms.RemoveProgramFromListAtIndex);
                 }
+                program_list[1000 - 1] = null;
 
-                return true;
+                return NotifyProgramActionExecuted(ActionsOnPrograms.RemoveProgramFromListAtIndex);
             }
 
             return false;
@@ -716,6 +719,55 @@ namespace ISOCNC
             // A fresh array replaces the old one instead of clearing it in place, so any copy a
             // caller already holds keeps the old names.
             program_list = new string[1000];
+            return NotifyProgramActionExecuted(ActionsOnPrograms.RemoveAllProgramsFromList);
+        }
+
+
+        /// <summary>
+        /// Tells the remote clients which program-list action was carried out, as CommandExecuted
+        /// does for commands. Returns true, the result of the action itself.
+        /// </summary>
+        private bool NotifyProgramActionExecuted(ActionsOnPrograms action)
+        {
+            if (ProgramActionExecuted == null)
+                return true;
+
+            bool time_out = false;
+            ProgramActionExecutedEventHandler handler = null;
+            Delegate[] delegate_array = ProgramActionExecuted.GetInvocationList();
+            WriteRemotingDebugFile("NotifyProgramActionExecuted: Sending notification to registered subscribers: " + delegate_array.Length.ToString());
+            foreach (Delegate del in delegate_array)
+            {
+                try
+                {
+                    handler = ((ProgramActionExecutedEventHandler)del);
+                    DateTime timeout = DateTime.Now;
+                    IAsyncResult iar = handler.BeginInvoke((int)action, null, null);
+                    time_out = false;
+                    while (!iar.IsCompleted)
+                    {
+                        if ((DateTime.Now - timeout).TotalMilliseconds > 20)
+                        {
+                            WriteRemotingDebugFile("NotifyProgramActionExecuted: Timeout elapsed while waiting that IAsyncResult was completed.");
+                            time_out = true;
+                            break;
+                        }
+                    }
+                    if (time_out)
+                        continue;
+                    handler.EndInvoke(iar);
+                }
+                catch (Exception ex)
+                {
+                    if (ex is RemotingException)
+                    {
+                        this.ProgramActionExecuted -= handler;
+                        WriteRemotingDebugFile("NotifyProgramActionExecuted: RemotingException has occurred: " + ex.Message);
+                    }
+                    else
+                        WriteRemotingDebugFile("NotifyProgramActionExecuted: Exception has occurred: " + ex.Message);
+                }
+            }
             return true;
         }
 

@@ -85,6 +85,7 @@ namespace ISOCNC.Remoting
         }
     }
 
+    [Serializable]
     public sealed class ServerErrorEventArgs : EventArgs
     {
         private string m_sError;
@@ -193,11 +194,7 @@ namespace ISOCNC.Remoting
             get { return m_time; }
         }
 
-        /// <summary>
-        /// The uint argument is widened into a ulong field. LifetimeTick can therefore never exceed
-        /// uint.MaxValue (4294967295), even though its type suggests it can.
-        /// </summary>
-        public TickUpdateEventArgs(uint time)
+        public TickUpdateEventArgs(ulong time)
         {
             this.m_time = time;
         }
@@ -368,10 +365,10 @@ namespace ISOCNC.Remoting
 
         public event TickUpdateEventHandler TickUpdate;
         /// <summary>
-        /// Ticks arrive as uint, matching the TickUpdateEventArgs constructor. A wider count would
-        /// have to change both.
+        /// Ticks arrive as ulong, as Remoting_Server.UpdateLifetimeTick sends them and the
+        /// TickUpdateEventArgs constructor takes them.
         /// </summary>
-        public void LocallyHandleTickUpdate(uint nTicks)
+        public void LocallyHandleTickUpdate(ulong nTicks)
         {
             if (TickUpdate != null)
                 TickUpdate(nTicks);
