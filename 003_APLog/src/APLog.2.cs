@@ -146,6 +146,8 @@ namespace APLog
 		[MethodImpl(MethodImplOptions.InternalCall)]
 		[DispId(7)]
 		public virtual extern void SetHisFile([MarshalAs(UnmanagedType.BStr), In] string HisFile);
+		public virtual extern event _ILookHistoryEvents_HisLineEventHandler HisLine;
+		public virtual extern event _ILookHistoryEvents_EndOfHisEventHandler EndOfHis;
 	}
 
 	/// <summary>

@@ -65,6 +65,14 @@ namespace APLog
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(7)]
     public virtual extern void LockAllEvent([In] short value);
+
+    public virtual extern event _IErrorHandlerEvents_ErrorFromActiveCncEventHandler ErrorFromActiveCnc;
+
+    public virtual extern event _IErrorHandlerEvents_ErrorOnCncEventHandler ErrorOnCnc;
+
+    public virtual extern event _IErrorHandlerEvents_ErrorOnOtherChannelEventHandler ErrorOnOtherChannel;
+
+    public virtual extern event _IErrorHandlerEvents_ExceptionEventHandler Exception;
   }
   [TypeLibType(TypeLibTypeFlags.FHidden)]
   [ClassInterface(ClassInterfaceType.None)]
@@ -224,7 +232,8 @@ namespace APLog
               // connection point is then released and nulled, and the next add calls Init again.
               if (count <= 1)
               {
-                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                  Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
                 break;
@@ -282,7 +291,8 @@ namespace APLog
               this.m_ConnectionPoint.Unadvise(aEventSinkHelper.m_dwCookie);
               if (count <= 1)
               {
-                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                  Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
                 break;
@@ -340,7 +350,8 @@ namespace APLog
               this.m_ConnectionPoint.Unadvise(aEventSinkHelper.m_dwCookie);
               if (count <= 1)
               {
-                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                  Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
                 break;
@@ -398,7 +409,8 @@ namespace APLog
               this.m_ConnectionPoint.Unadvise(aEventSinkHelper.m_dwCookie);
               if (count <= 1)
               {
-                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                  Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
                 break;
@@ -423,11 +435,26 @@ namespace APLog
       this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In, false);
     }
 
+    private void Cleanup()
+    {
+      lock (this)
+      {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (_IErrorHandlerEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose()
     {
-      // Dispose runs the finalizer logic directly, then suppresses it so the cleanup does not run
-      // a second time.
-      this.Finalize();
+      // Dispose runs the clean-up: every sink is unadvised and the connection point released, so
+      // the next add calls Init again.
+      this.Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -462,6 +489,8 @@ namespace APLog
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(36)]
     public virtual extern void ReInit();
+
+    public virtual extern event _IConfigEvents_ReadCompleteEventHandler ReadComplete;
   }
   [TypeLibType(TypeLibTypeFlags.FHidden)]
   [ClassInterface(ClassInterfaceType.None)]
@@ -571,7 +600,8 @@ namespace APLog
               this.m_ConnectionPoint.Unadvise(aEventSinkHelper.m_dwCookie);
               if (count <= 1)
               {
-                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                  Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
                 break;
@@ -629,7 +659,8 @@ namespace APLog
               this.m_ConnectionPoint.Unadvise(aEventSinkHelper.m_dwCookie);
               if (count <= 1)
               {
-                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                  Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
                 break;
@@ -651,9 +682,24 @@ namespace APLog
       this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In, false);
     }
 
+    private void Cleanup()
+    {
+      lock (this)
+      {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (_ILookHistoryEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose()
     {
-      this.Finalize();
+      this.Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -755,7 +801,8 @@ namespace APLog
               this.m_ConnectionPoint.Unadvise(aEventSinkHelper.m_dwCookie);
               if (count <= 1)
               {
-                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                  Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
                 break;
@@ -777,9 +824,24 @@ namespace APLog
       this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In, false);
     }
 
+    private void Cleanup()
+    {
+      lock (this)
+      {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (_IConfigEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose()
     {
-      this.Finalize();
+      this.Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -847,9 +909,24 @@ namespace APLog
       this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In, false);
     }
 
+    private void Cleanup()
+    {
+      lock (this)
+      {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (_IPcMessageManagerEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose()
     {
-      this.Finalize();
+      this.Cleanup();
       GC.SuppressFinalize(this);
     }
   }

@@ -67,6 +67,9 @@ namespace FXLog
         public virtual extern void ResetFilterSetting();
         [MethodImpl(MethodImplOptions.InternalCall), DispId(2)]
         public virtual extern void Init();
+        public virtual extern event _ILookHistoryEvents_HisLineEventHandler HisLine;
+        public virtual extern event _ILookHistoryEvents_EndOfHisEventHandler EndOfHis;
+        public virtual extern event _ILookHistoryEvents_HisLineNumberEventHandler HisLineNumber;
     }
 
     /// <summary>

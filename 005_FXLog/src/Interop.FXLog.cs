@@ -39,6 +39,11 @@ namespace FXLog
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         [DispId(7)]
         public virtual extern void LockAllEvent([In] short value);
+        public virtual extern event _IErrorHandlerEvents_ErrorFromActiveCncEventHandler ErrorFromActiveCnc;
+        public virtual extern event _IErrorHandlerEvents_ErrorOnCncEventHandler ErrorOnCnc;
+        public virtual extern event _IErrorHandlerEvents_ErrorOnOtherChannelEventHandler ErrorOnOtherChannel;
+        public virtual extern event _IErrorHandlerEvents_ExceptionEventHandler Exception;
+        public virtual extern event _IErrorHandlerEvents_ErrorFromActiveCnc2EventHandler ErrorFromActiveCnc2;
     }
 
     /// <summary>
@@ -198,7 +203,8 @@ namespace FXLog
                                     // Init again.
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -250,7 +256,8 @@ namespace FXLog
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -302,7 +309,8 @@ namespace FXLog
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -354,7 +362,8 @@ namespace FXLog
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -406,7 +415,8 @@ namespace FXLog
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -450,9 +460,24 @@ namespace FXLog
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (_IErrorHandlerEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
@@ -577,7 +602,8 @@ namespace FXLog
                                     // released. A later add will find and advise it again.
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -629,7 +655,8 @@ namespace FXLog
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -681,7 +708,8 @@ namespace FXLog
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -717,9 +745,24 @@ namespace FXLog
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (_ILookHistoryEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
@@ -768,9 +811,24 @@ namespace FXLog
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (_IPcMessageManagerEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
@@ -800,6 +858,7 @@ namespace FXLog
         public virtual extern void IniChange();
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(10)]
         public virtual extern void Init();
+        public virtual extern event _IConfigEvents_ReadCompleteEventHandler ReadComplete;
     }
 
     /// <summary>
@@ -879,7 +938,8 @@ namespace FXLog
                                     // the fields are reset.
                                     if (count <= 1)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -919,9 +979,24 @@ namespace FXLog
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (_IConfigEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
