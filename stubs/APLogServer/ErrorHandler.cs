@@ -65,6 +65,7 @@ namespace APLogServer
             Fire<_IErrorHandlerEvents>(sink => sink.ErrorFromActiveCnc(m_Cnc, count, types, indexes, numbers, lines, messages));
         }
 
+        // The members below are called by no code here.
         public void AcceptBootSysMessage(short cnc)
         {
             throw new NotImplementedException();

@@ -74,6 +74,7 @@ namespace FXLogServer
             Fire<_IErrorHandlerEvents>(sink => sink.ErrorFromActiveCnc2(m_Cnc, count, types, indexes, numbers, lines, messages, times));
         }
 
+        // The members below are called by no code here.
         public void AcceptBootSysMessage(short cnc)
         {
             throw new NotImplementedException();
