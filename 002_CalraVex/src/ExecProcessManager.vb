@@ -449,8 +449,8 @@ Public Class ExecProcessManager
                             ' The engine's answers use a different marker, which
                             ' Thread_OutputDataReceived checks for.
                             Dim sArgs As String = "#8477271#" & myQuestion.sProcessArgs & "#8477271#"
-                            process.StandardInput.WriteLine(sArgs)
                             myThreadData.SetProcessStatus(ThreadData.ProcessStatuses.WAITINGANSWER)
+                            process.StandardInput.WriteLine(sArgs)
                         End If
 
                     Case ThreadData.ProcessStatuses.WAITINGANSWER
