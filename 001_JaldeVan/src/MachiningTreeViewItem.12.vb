@@ -667,7 +667,7 @@ Partial Public Class MachiningTreeViewItem
         OblanorInterface.OblanorGetCurrMachineDir(sPath)
 
         ' If this isn't a TreeView user machining
-        If m_CurrMachTreeViewItemType = TreeViewItemType.Master Then
+        If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
             ' Master items read their notes from the database copy of the machining.
             OblanorInterface.OblanorMdbGetCurrMachiningParam(ParamEC.UserNotes, m_UserNotes) ' Get user notes
         Else ' Else from the temporany params

@@ -27,7 +27,7 @@ Partial Public Class MachiningTreeViewItem
             ' Machining mode compares against the current machining record and refreshes the
             ' buttons itself. Template mode compares against the template parameters and only
             ' raises m_IsModified.
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim nMachType As Integer = 0
                 ' Parameter 8202 holds an id, not a list position. IndFromId turns it into an
                 ' index so it can be compared with value, which is an index into
@@ -72,7 +72,7 @@ Partial Public Class MachiningTreeViewItem
             ' Machining mode checks against the machining record and the selected tool.
             ' Template mode checks against the template parameters and reports through events
             ' instead of the delegates.
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dSpeed As Double = 0
                 Dim dTextSpeed As Double = 0
                 OblanorMdbGetCurrMachiningParam(16384, dSpeed)
@@ -138,7 +138,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_Feed = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dFeed As Double
                 Dim dFeedText As Double
                 dFeed = 0
@@ -192,7 +192,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_StartFeed = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dStartFeed As Double
                 Dim dStartFeedText As Double
                 dStartFeed = 0
@@ -240,7 +240,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_EndFeed = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dEndFeed As Double
                 Dim dEndFeedText As Double
                 dEndFeed = 0
@@ -289,7 +289,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_TipFeed = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dTipFeed As Double
                 Dim dTipFeedText As Double
                 dTipFeed = 0
@@ -337,7 +337,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_BackFeed = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dBackFeed As Double
                 Dim dBackFeedText As Double
                 dBackFeed = 0
@@ -385,7 +385,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_SideAngFeed = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dSideAngFeed As Double
                 Dim dSideAngFeedText As Double
                 dSideAngFeed = 0
@@ -433,7 +433,7 @@ Partial Public Class MachiningTreeViewItem
 
             m_ThicknessFeed = value
 
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dThicknessFeed As Double
                 Dim dThicknessFeedText As Double
                 dThicknessFeed = 0
@@ -473,7 +473,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_OffSr = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dOffSr As Double
                 Dim dOffSrText As Double
                 dOffSr = 0
@@ -523,7 +523,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_OffSl = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dOffSl As Double
                 Dim dOffSlText As Double
                 dOffSl = 0
@@ -571,7 +571,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_EpicyclesRad = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dEpicycles As Double
                 Dim dEpicyclesText As Double
                 dEpicycles = 0
@@ -613,7 +613,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_EpicyclesDist = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dEpicycles As Double
                 Dim dEpicyclesText As Double
                 dEpicycles = 0
@@ -666,7 +666,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_SideAngle = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dSideAngle As Double
                 Dim dSideAngleText As Double
                 dSideAngle = 0
@@ -708,7 +708,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_Approx = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dApprox As Double
                 Dim dApproxText As Double
                 dApprox = 0
@@ -752,7 +752,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_StartPos = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dStartPos As Double
                 Dim dStartPosText As Double
                 dStartPos = 0
@@ -795,7 +795,7 @@ Partial Public Class MachiningTreeViewItem
             End If
 
             m_StartSlowLen = value
-            If m_CurrMachTreeViewItemType = MachTvItemType.MACHINING Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dStartSlowLen As Double
                 Dim dStartSlowLenText As Double
                 dStartSlowLen = 0

@@ -31,7 +31,7 @@ Partial Public Class MachiningTreeViewItem
 				' and the error and button delegates are called directly. Otherwise it comes from
 				' OblanorGetMachiningParam and only m_IsModified is raised. In that branch no
 				' PropertyChanged is sent for this property.
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevEndSlowLen = 0.0
 					dCurrEndSlowLen = 0.0
 					OblanorMdbGetCurrMachiningParam(16396, dPrevEndSlowLen)
@@ -76,7 +76,7 @@ Partial Public Class MachiningTreeViewItem
 				m_ThrouAddLen = value
 				Dim dPrevThrouAddLen As Double
 				Dim dCurrThrouAddLen As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevThrouAddLen = 0.0
 					dCurrThrouAddLen = 0.0
 					' This follows the same pattern as EndSlowLen, with this field's own parameter
@@ -113,7 +113,7 @@ Partial Public Class MachiningTreeViewItem
 				m_StepPar = value
 				Dim dPrevStepPar As Double
 				Dim dCurrStepPar As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevStepPar = 0.0
 					dCurrStepPar = 0.0
 					OblanorMdbGetCurrMachiningParam(16398, dPrevStepPar)
@@ -148,7 +148,7 @@ Partial Public Class MachiningTreeViewItem
 				m_StepBack = value
 				Dim dPrevStepBack As Double
 				Dim dCurrStepBack As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevStepBack = 0.0
 					dCurrStepBack = 0.0
 					OblanorMdbGetCurrMachiningParam(16422, dPrevStepBack)
@@ -183,7 +183,7 @@ Partial Public Class MachiningTreeViewItem
 				m_StepLast = value
 				Dim dPrevStepLast As Double
 				Dim dCurrStepLast As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevStepLast = 0.0
 					dCurrStepLast = 0.0
 					OblanorMdbGetCurrMachiningParam(16435, dPrevStepLast)
@@ -218,7 +218,7 @@ Partial Public Class MachiningTreeViewItem
 				m_ReturnPos = value
 				Dim dPrevReturnPos As Double
 				Dim dCurrReturnPos As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevReturnPos = 0.0
 					dCurrReturnPos = 0.0
 					OblanorMdbGetCurrMachiningParam(16399, dPrevReturnPos)
@@ -256,7 +256,7 @@ Partial Public Class MachiningTreeViewItem
 				m_OverLap = value
 				Dim dPrevOverLap As Double
 				Dim dCurrOverLap As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevOverLap = 0.0
 					dCurrOverLap = 0.0
 					OblanorMdbGetCurrMachiningParam(16421, dPrevOverLap)
@@ -299,7 +299,7 @@ Partial Public Class MachiningTreeViewItem
 				m_TabLen = value
 				Dim dPrevTabLen As Double
 				Dim dCurrTabLen As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabLen = 0.0
 					dCurrTabLen = 0.0
 					OblanorMdbGetCurrMachiningParam(16401, dPrevTabLen)
@@ -346,7 +346,7 @@ Partial Public Class MachiningTreeViewItem
 				m_TabDist = value
 				Dim dPrevTabDist As Double
 				Dim dCurrTabDist As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabDist = 0.0
 					dCurrTabDist = 0.0
 					OblanorMdbGetCurrMachiningParam(16402, dPrevTabDist)
@@ -391,7 +391,7 @@ Partial Public Class MachiningTreeViewItem
 				m_TabHeight = value
 				Dim dPrevTabHeight As Double
 				Dim dCurrTabHeight As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabHeight = 0.0
 					dCurrTabHeight = 0.0
 					OblanorMdbGetCurrMachiningParam(16403, dPrevTabHeight)
@@ -431,7 +431,7 @@ Partial Public Class MachiningTreeViewItem
 				m_TabAngle = value
 				Dim dPrevTabAngle As Double
 				Dim dCurrTabAngle As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabAngle = 0.0
 					dCurrTabAngle = 0.0
 					OblanorMdbGetCurrMachiningParam(16404, dPrevTabAngle)
@@ -475,7 +475,7 @@ Partial Public Class MachiningTreeViewItem
 		Set(ByVal value As String)
 			If value <> m_TabMax Then
 				m_TabMax = value
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim nPrevTabMax As Integer = 0
 					Dim nCurrTabMax As Integer = 0
 					OblanorMdbGetCurrMachiningParam(8210, nPrevTabMax)
@@ -525,7 +525,7 @@ Partial Public Class MachiningTreeViewItem
 		Set(ByVal value As String)
 			If value <> m_TabMin Then
 				m_TabMin = value
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim nPrevTabMin As Integer = 0
 					' On a failed parse this stays 0, as in TabMax. A blank minimum is then
 					' compared with the stored count as 0.
@@ -579,7 +579,7 @@ Partial Public Class MachiningTreeViewItem
 				m_LiTang = value
 				Dim dPrevLiTang As Double
 				Dim dCurrLiTang As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiTang = 0.0
 					dCurrLiTang = 0.0
 					OblanorMdbGetCurrMachiningParam(16405, dPrevLiTang)
@@ -614,7 +614,7 @@ Partial Public Class MachiningTreeViewItem
 				m_LiPerp = value
 				Dim dPrevLiPerp As Double
 				Dim dCurrLiPerp As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiPerp = 0.0
 					dCurrLiPerp = 0.0
 					OblanorMdbGetCurrMachiningParam(16406, dPrevLiPerp)
@@ -649,7 +649,7 @@ Partial Public Class MachiningTreeViewItem
 				m_LiElev = value
 				Dim dPrevLiElev As Double
 				Dim dCurrLiElev As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiElev = 0.0
 					dCurrLiElev = 0.0
 					OblanorMdbGetCurrMachiningParam(16407, dPrevLiElev)
@@ -684,7 +684,7 @@ Partial Public Class MachiningTreeViewItem
 				m_LiCompLen = value
 				Dim dPrevLiCompLen As Double
 				Dim dCurrLiCompLen As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiCompLen = 0.0
 					dCurrLiCompLen = 0.0
 					OblanorMdbGetCurrMachiningParam(16408, dPrevLiCompLen)
@@ -720,7 +720,7 @@ Partial Public Class MachiningTreeViewItem
 				m_LoTang = value
 				Dim dPrevLoTang As Double
 				Dim dCurrLoTang As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLoTang = 0.0
 					dCurrLoTang = 0.0
 					OblanorMdbGetCurrMachiningParam(16409, dPrevLoTang)
@@ -755,7 +755,7 @@ Partial Public Class MachiningTreeViewItem
 				m_LoPerp = value
 				Dim dPrevLoPerp As Double
 				Dim dCurrLoPerp As Double
-				If m_CurrMachTreeViewItemType = SELECTED_MACH_TYPE.EDIT_LEAD_OUT Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLoPerp = 0.0
 					dCurrLoPerp = 0.0
 					OblanorMdbGetCurrMachiningParam(16410, dPrevLoPerp)

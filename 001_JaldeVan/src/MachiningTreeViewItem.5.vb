@@ -29,7 +29,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_LoElev = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16411, StartElevDB)
@@ -72,7 +72,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_LoCompLen = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16412, StartElevDB)
@@ -107,7 +107,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_StartAddLen = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16413, StartElevDB)
@@ -142,7 +142,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_EndAddLen = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16414, StartElevDB)
@@ -177,7 +177,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_StepExtArc = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16416, StartElevDB)
@@ -212,7 +212,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_StepIntArc = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16417, StartElevDB)
@@ -247,7 +247,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_SideStep = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16418, StartElevDB)
@@ -282,7 +282,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_SubStep = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16438, StartElevDB)
@@ -317,7 +317,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_StepSideAng = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16420, StartElevDB)
@@ -352,7 +352,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_StepSideAngBack = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16423, StartElevDB)
@@ -387,7 +387,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_VertFeed = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16419, StartElevDB)
@@ -445,7 +445,7 @@ Partial Public Class MachiningTreeViewItem
                     End If
                     m_OscEnable = value
                 End If
-                If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim StartElevDB As Boolean = False
                     OblanorMdbGetCurrMachiningParam(4101, StartElevDB)
                     ' A Boolean, so any difference counts as a change, with no tolerance.
@@ -472,7 +472,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_OscHeight = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim oscHeightdb As Double = 0.0
                 Dim oscHeight As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16431, oscHeightdb)
@@ -506,7 +506,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_OscRampLen = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim osCRampLendb As Double = 0.0
                 Dim osCRampLen As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16432, osCRampLendb)
@@ -540,7 +540,7 @@ Partial Public Class MachiningTreeViewItem
                 Exit Property
             End If
             m_OscFlatLen = value
-            If m_CurrMachTreeViewItemType = MachTreeViewItemType.FromDB Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim OscFlatlendb As Double = 0.0
                 Dim OscFlatlen As Double = 0.0
                 OblanorMdbGetCurrMachiningParam(16433, OscFlatlendb)

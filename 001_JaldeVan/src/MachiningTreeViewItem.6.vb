@@ -102,7 +102,7 @@ Partial Public Class MachiningTreeViewItem
                 ' Templates compare with the machining database's current machining, then refresh
                 ' the buttons and raise PropertyChanged. Other items compare with the machining
                 ' being edited and only raise m_IsModified, with no PropertyChanged.
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32770, str)
                     m_IsModifiedDepthStr = (value <> str)
@@ -134,7 +134,7 @@ Partial Public Class MachiningTreeViewItem
             If value = String.Empty Or value <> m_UserNotes Then
                 m_UserNotes = value
                 Dim str As String
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32774, str)
                     m_IsModifiedUserNotes = (value <> str)
@@ -160,7 +160,7 @@ Partial Public Class MachiningTreeViewItem
             If value = String.Empty Or value <> m_InitAngs Then
                 m_InitAngs = value
                 Dim str As String
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32777, str)
                     m_IsModifiedInitAngs = (value <> str)
@@ -186,7 +186,7 @@ Partial Public Class MachiningTreeViewItem
             If value = String.Empty Or value <> m_BlockedAxis Then
                 m_BlockedAxis = value
                 Dim str As String
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32778, str)
                     m_IsModifiedBlockedAxis = (value <> str)
@@ -234,7 +234,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_ForwardAngle Then
                 m_ForwardAngle = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
                     OblanorInterface.OblanorMdbGetCurrMachiningParam(16426, OldVal)
@@ -278,7 +278,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As Boolean)
             If value <> m_Probing Then
                 m_Probing = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Boolean = False
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(4099, OldVal)
                     ' Booleans are compared directly, with no threshold. Non-template items raise
@@ -303,7 +303,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_ProbingMinDist Then
                 m_ProbingMinDist = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16427, OldVal)
@@ -339,7 +339,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_ProbingMaxDist Then
                 m_ProbingMaxDist = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16428, OldVal)
@@ -386,7 +386,7 @@ Partial Public Class MachiningTreeViewItem
         Set(value As Integer)
             If value <> m_SelectedExtCornType AndAlso Not IsNothing(ExtCornTypeList) Then
                 m_SelectedExtCornType = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8204, OldVal)
                     ' The database stores an id; IndFromId turns it into a position in
@@ -423,7 +423,7 @@ Partial Public Class MachiningTreeViewItem
         Set(value As Integer)
             If value <> m_SelectedIntCornType AndAlso Not IsNothing(IntCornTypeList) Then
                 m_SelectedIntCornType = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8205, OldVal)
                     ' The stored id is mapped to a position in IntCornTypeList before it is
@@ -452,7 +452,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_CornSlowLen Then
                 m_CornSlowLen = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16429, OldVal)
@@ -486,7 +486,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_CornSlowPerc Then
                 m_CornSlowPerc = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8206, OldVal)
@@ -524,7 +524,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As Boolean)
             If value <> m_LiHole Then
                 m_LiHole = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Boolean = False
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(4100, OldVal)
                     m_IsModifiedLiHole = (value <> OldVal)
@@ -547,7 +547,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_LiHoleRad Then
                 m_LiHoleRad = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16425, OldVal)
@@ -581,7 +581,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_LpTurns Then
                 m_LpTurns = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8207, OldVal)
@@ -616,7 +616,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             If value <> m_HpTurns Then
                 m_HpTurns = value
-                If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
                     OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8208, OldVal)
@@ -669,7 +669,7 @@ Partial Public Class MachiningTreeViewItem
         Set(ByVal value As String)
             ' The value is always stored, but PropertyChanged is raised only for templates.
             m_SystemNotes = value
-            If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 NotifyPropertyChanged("SystemNotes")
             End If
         End Set
@@ -707,7 +707,7 @@ Partial Public Class MachiningTreeViewItem
             ' Templates follow the window-wide m_bVisibleSysNotes flag; other items use their own
             ' m_MPE_SysNotes_Visibility. No change notification is raised for this property here,
             ' so the view sees a new flag only when the binding is re-read.
-            If m_CurrMachTreeViewItemType = TREEVIEW_ITEM_TYPE.MACHINING_TEMPLATE Then
+            If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 If MachiningDbWindowVM.m_bVisibleSysNotes Then
                     Return System.Windows.Visibility.Visible
                 Else

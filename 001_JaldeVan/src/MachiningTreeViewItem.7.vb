@@ -37,7 +37,7 @@ Partial Public Class MachiningTreeViewItem
 				OblanorTdbGetCurrToolParam(TDB_TOOL_PAR.TPAR_SAFEED, dTmp)
 				' Assigning through the property rather than the field raises SideAngFeed's
 				' own change notification.
-				SideAngFeed = LenToString(dTmp)
+				SideAngFeed = LenToString(dTmp, 4)
 			End If
 
 			NotifyPropertyChanged("SideAngFeedChecked")
@@ -60,7 +60,7 @@ Partial Public Class MachiningTreeViewItem
 				Dim dTmp As Double = 0
 
 				OblanorTdbGetCurrToolParam(TDB_TOOL_PAR.TPAR_VEFEED, dTmp)
-				VertFeed = LenToString(dTmp)
+				VertFeed = LenToString(dTmp, 4)
 			End If
 
 			NotifyPropertyChanged("VertFeedChecked")
@@ -83,7 +83,7 @@ Partial Public Class MachiningTreeViewItem
 				Dim dTmp As Double = 0
 
 				OblanorTdbGetCurrToolParam(TDB_TOOL_PAR.TPAR_ROFF, dTmp)
-				OffSr = LenToString(dTmp)
+				OffSr = LenToString(dTmp, 4)
 			End If
 
 			NotifyPropertyChanged("OffSrChecked")
@@ -106,7 +106,7 @@ Partial Public Class MachiningTreeViewItem
 				Dim dTmp As Double = 0
 
 				OblanorTdbGetCurrToolParam(TDB_TOOL_PAR.TPAR_LOFF, dTmp)
-				OffSl = LenToString(dTmp)
+				OffSl = LenToString(dTmp, 4)
 			End If
 
 			NotifyPropertyChanged("OffSlChecked")
@@ -336,7 +336,7 @@ Partial Public Class MachiningTreeViewItem
 			NotifyPropertyChanged("SelNoteItemCombo")
 
 			' Reported as a modification on every assignment, including Nothing.
-			RaiseEvent IsModified(True)
+			RaiseEvent m_IsModified(True)
 		End Set
 	End Property
 

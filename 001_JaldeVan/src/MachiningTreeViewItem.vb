@@ -311,7 +311,7 @@ Partial Public Class MachiningTreeViewItem
 				' For a machining item, the value is compared with the current database machining
 				' and the buttons are updated through the delegate. Otherwise it is compared with
 				' the working parameter and the m_IsModified event is raised.
-				If m_CurrMachTreeViewItemType = MachTreeViewItemType.Machining Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim retVal As Boolean = False
                     OblanorMdbGetCurrMachiningParam(4096, retVal)
                     ' The flag is set by comparing with the stored value, so switching back to the
@@ -345,7 +345,7 @@ Partial Public Class MachiningTreeViewItem
 					OscEnable = Not OscEnable
 				End If
 				m_LeaveTab = value
-				If m_CurrMachTreeViewItemType = MachTreeViewItemType.Machining Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim retVal As Boolean = False
                     OblanorMdbGetCurrMachiningParam(4097, retVal)
                     m_IsModifiedLeaveTab = (Not (value = retVal))
@@ -394,7 +394,7 @@ Partial Public Class MachiningTreeViewItem
 		Set(ByVal value As Boolean)
 			If value <> m_ToolInvert Then 'Change treeItem State
 				m_ToolInvert = value
-				If m_CurrMachTreeViewItemType = MachTreeViewItemType.Machining Then
+				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim retVal As Boolean = False
                     OblanorMdbGetCurrMachiningParam(4098, retVal)
                     m_IsModifiedToolInvert = (Not (value = retVal))
@@ -443,7 +443,7 @@ Partial Public Class MachiningTreeViewItem
 		Set(ByVal value As Integer)
 			If value <> m_SelectedWorkSide AndAlso Not IsNothing(WorkSideList) Then
 				m_SelectedWorkSide = value
-                If m_CurrMachTreeViewItemType = MachTreeViewItemType.Machining Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim retVal As Integer = 0
                     OblanorMdbGetCurrMachiningParam(8193, retVal)
                     ' The stored value is an id. IndFromId maps it against the current list so it
@@ -485,7 +485,7 @@ Partial Public Class MachiningTreeViewItem
 		Set(ByVal value As Integer)
 			If value <> m_SelectedHeadSide AndAlso Not IsNothing(HeadSideList) Then
 				m_SelectedHeadSide = value
-                If m_CurrMachTreeViewItemType = MachTreeViewItemType.Machining Then
+                If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim retVal As Integer = 0
                     OblanorMdbGetCurrMachiningParam(8194, retVal)
                     ' As with the work side, the stored id is mapped through the list before it is

@@ -207,7 +207,7 @@ Public Class NoteListBoxItem
             refTool.RemoveNote(Me)
         ElseIf Not IsNothing(refMachTree) AndAlso refMachTree.m_CurrMachTreeViewItemType = MachiningTreeViewItem.MachTreeViewItemType.OPERATION Then
             refMachTree.RemoveNote(Me)
-        ElseIf Not IsNothing(refMachTree) AndAlso refMachTree.m_CurrMachTreeViewItemType = MachiningTreeViewItem.MachTreeViewItemType.MACHINING Then
+        ElseIf Not IsNothing(refMachTree) AndAlso refMachTree.m_CurrMachTreeViewItemType = MachiningTreeViewItem.MachTreeViewItemType.MACH_DB Then
             refMachTree.RemoveNote(Me)
         End If
     End Sub

@@ -767,7 +767,7 @@ Public Class SetUpWindowVM
     Public ReadOnly Property ApplyCommand() As System.Windows.Input.ICommand
         Get
             If m_cmdApply Is Nothing Then
-                m_cmdApply = New Command(AddressOf Apply)
+                m_cmdApply = New Command(Sub(param) Apply())
             End If
             Return m_cmdApply
         End Get
@@ -1036,7 +1036,7 @@ Public Class SetUpWindowVM
     Public ReadOnly Property CloseSetUpCommand() As System.Windows.Input.ICommand
         Get
             If m_cmdCloseSetUp Is Nothing Then
-                m_cmdCloseSetUp = New Command(AddressOf CloseSetUp)
+                m_cmdCloseSetUp = New Command(Sub(param) CloseSetUp())
             End If
             Return m_cmdCloseSetUp
         End Get

@@ -15,7 +15,7 @@ Public Class VMBase
     Public Sub New()
     End Sub
 
-    Public Sub NotifyPropertyChanged(ByVal propName As String)
+    Public Sub NotifyPropertyChanged(<System.Runtime.CompilerServices.CallerMemberName> Optional ByVal propName As String = Nothing)
         ' The name must match the property exactly for bindings to refresh.
         RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(propName))
     End Sub
