@@ -116,7 +116,7 @@ Friend Class Document
         Dim recs As List(Of FileRecord) = RecordFile.Read(sPath)
         If recs Is Nothing OrElse recs.Count = 0 OrElse recs(0).Kind <> "Project" Then Return False
         If bReplace Then Clear()
-        Dim nShift As Integer = NextId
+        Dim nShift As Integer = If(bReplace, 0, NextId)
         Dim Id = Function(sValue As String) ParamValue.ToInteger(sValue) + nShift
         For Each rec As FileRecord In recs
             Dim v As Dictionary(Of String, String) = rec.Values

@@ -154,8 +154,9 @@ Partial Public Module OblanorInterface
 
     Private Function GetOperationParam(ByVal nId As Integer, ByRef sValue As String) As Boolean
         Dim op As OperationRecord = CurrOperation()
-        sValue = String.Empty
-        Return op IsNot Nothing AndAlso op.Params.TryGetValue(nId, sValue)
+        Dim bFound As Boolean = op IsNot Nothing AndAlso op.Params.TryGetValue(nId, sValue)
+        If Not bFound Then sValue = String.Empty
+        Return bFound
     End Function
 
     ''' <summary>
@@ -231,8 +232,9 @@ Partial Public Module OblanorInterface
     End Function
 
     Private Function GetInfoText(ByVal nOwner As Integer, ByVal sKey As String, ByRef sValue As String) As Boolean
-        sValue = String.Empty
-        Return IsInfoOwner(nOwner) AndAlso CurrDocument.Info(nOwner).TryGetValue(sKey, sValue)
+        Dim bFound As Boolean = IsInfoOwner(nOwner) AndAlso CurrDocument.Info(nOwner).TryGetValue(sKey, sValue)
+        If Not bFound Then sValue = String.Empty
+        Return bFound
     End Function
 
     Public Function OblanorGetInfo(ByVal nOwner As Integer, ByVal sKey As String, ByRef sValue As String) As Boolean

@@ -143,8 +143,9 @@ Friend Class RecordDb
     ''' lacks the parameter (sValue is then empty).
     ''' </summary>
     Public Function GetCurrParam(ByVal nId As Integer, ByRef sValue As String) As Boolean
-        sValue = String.Empty
-        Return m_Curr IsNot Nothing AndAlso m_Curr.TryGetValue(nId, sValue)
+        Dim bFound As Boolean = m_Curr IsNot Nothing AndAlso m_Curr.TryGetValue(nId, sValue)
+        If Not bFound Then sValue = String.Empty
+        Return bFound
     End Function
 
     Public Function SetCurrParam(ByVal nId As Integer, ByVal sValue As String) As Boolean
