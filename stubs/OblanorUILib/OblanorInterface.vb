@@ -367,13 +367,10 @@ Public Module OblanorInterface
     End Function
 
     ''' <summary>
-    ''' Writes a line to the host's log: standard error, and the file named by OBLANOR_LOG when set.
+    ''' Writes a line to the host's log, which is standard error here.
     ''' </summary>
     Public Sub OblanorOutLog(ByVal sText As String)
-        Dim sLine As String = DateTime.Now.ToString("s", CultureInfo.InvariantCulture) & " " & sText
-        Console.Error.WriteLine(sLine)
-        Dim sLog As String = Environment.GetEnvironmentVariable("OBLANOR_LOG")
-        If Not String.IsNullOrEmpty(sLog) Then File.AppendAllText(HostPath(sLog), sLine & Environment.NewLine)
+        Console.Error.WriteLine(DateTime.Now.ToString("s", CultureInfo.InvariantCulture) & " " & sText)
     End Sub
 
     ''' <summary>
