@@ -31,23 +31,17 @@ Partial Public Module OblanorInterface
 
     Public Function OblanorTdbGetCurrToolParam(ByVal nId As Integer, ByRef dValue As Double) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = ToolDb.GetCurrParam(nId, sValue)
-        dValue = ParamValue.ToDouble(sValue)
-        Return bRes
+        Return ParamValue.Read(ToolDb.GetCurrParam(nId, sValue), sValue, dValue)
     End Function
 
     Public Function OblanorTdbGetCurrToolParam(ByVal nId As Integer, ByRef nValue As Integer) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = ToolDb.GetCurrParam(nId, sValue)
-        nValue = ParamValue.ToInteger(sValue)
-        Return bRes
+        Return ParamValue.Read(ToolDb.GetCurrParam(nId, sValue), sValue, nValue)
     End Function
 
     Public Function OblanorTdbGetCurrToolParam(ByVal nId As Integer, ByRef bValue As Boolean) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = ToolDb.GetCurrParam(nId, sValue)
-        bValue = ParamValue.ToBoolean(sValue)
-        Return bRes
+        Return ParamValue.Read(ToolDb.GetCurrParam(nId, sValue), sValue, bValue)
     End Function
 
     Public Function OblanorTdbSetCurrToolParam(ByVal nId As Integer, ByVal sValue As String) As Boolean
@@ -163,23 +157,17 @@ Partial Public Module OblanorInterface
 
     Public Function OblanorMdbGetCurrMachiningParam(ByVal nId As Integer, ByRef dValue As Double) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = MachiningDb.GetCurrParam(nId, sValue)
-        dValue = ParamValue.ToDouble(sValue)
-        Return bRes
+        Return ParamValue.Read(MachiningDb.GetCurrParam(nId, sValue), sValue, dValue)
     End Function
 
     Public Function OblanorMdbGetCurrMachiningParam(ByVal nId As Integer, ByRef nValue As Integer) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = MachiningDb.GetCurrParam(nId, sValue)
-        nValue = ParamValue.ToInteger(sValue)
-        Return bRes
+        Return ParamValue.Read(MachiningDb.GetCurrParam(nId, sValue), sValue, nValue)
     End Function
 
     Public Function OblanorMdbGetCurrMachiningParam(ByVal nId As Integer, ByRef bValue As Boolean) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = MachiningDb.GetCurrParam(nId, sValue)
-        bValue = ParamValue.ToBoolean(sValue)
-        Return bRes
+        Return ParamValue.Read(MachiningDb.GetCurrParam(nId, sValue), sValue, bValue)
     End Function
 
     ''' <summary>

@@ -176,23 +176,17 @@ Partial Public Module OblanorInterface
 
     Public Function OblanorGetMachiningParam(ByVal nId As Integer, ByRef dValue As Double) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = GetOperationParam(nId, sValue)
-        dValue = ParamValue.ToDouble(sValue)
-        Return bRes
+        Return ParamValue.Read(GetOperationParam(nId, sValue), sValue, dValue)
     End Function
 
     Public Function OblanorGetMachiningParam(ByVal nId As Integer, ByRef nValue As Integer) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = GetOperationParam(nId, sValue)
-        nValue = ParamValue.ToInteger(sValue)
-        Return bRes
+        Return ParamValue.Read(GetOperationParam(nId, sValue), sValue, nValue)
     End Function
 
     Public Function OblanorGetMachiningParam(ByVal nId As Integer, ByRef bValue As Boolean) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = GetOperationParam(nId, sValue)
-        bValue = ParamValue.ToBoolean(sValue)
-        Return bRes
+        Return ParamValue.Read(GetOperationParam(nId, sValue), sValue, bValue)
     End Function
 
     Public Function OblanorSetMachiningParam(ByVal nId As Integer, ByVal sValue As String) As Boolean
@@ -243,16 +237,12 @@ Partial Public Module OblanorInterface
 
     Public Function OblanorGetInfo(ByVal nOwner As Integer, ByVal sKey As String, ByRef dValue As Double) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = GetInfoText(nOwner, sKey, sValue)
-        dValue = ParamValue.ToDouble(sValue)
-        Return bRes
+        Return ParamValue.Read(GetInfoText(nOwner, sKey, sValue), sValue, dValue)
     End Function
 
     Public Function OblanorGetInfo(ByVal nOwner As Integer, ByVal sKey As String, ByRef nValue As Integer) As Boolean
         Dim sValue As String = Nothing
-        Dim bRes As Boolean = GetInfoText(nOwner, sKey, sValue)
-        nValue = ParamValue.ToInteger(sValue)
-        Return bRes
+        Return ParamValue.Read(GetInfoText(nOwner, sKey, sValue), sValue, nValue)
     End Function
 
     ''' <summary>

@@ -328,4 +328,20 @@ Friend Module ParamValue
         Return String.Compare(sValue, "True", True) = 0 OrElse ToDouble(sValue) <> 0
     End Function
 
+    ' The typed reads: each passes on bFound, the result of reading sValue, and converts sValue.
+    Public Function Read(ByVal bFound As Boolean, ByVal sValue As String, ByRef dValue As Double) As Boolean
+        dValue = ToDouble(sValue)
+        Return bFound
+    End Function
+
+    Public Function Read(ByVal bFound As Boolean, ByVal sValue As String, ByRef nValue As Integer) As Boolean
+        nValue = ToInteger(sValue)
+        Return bFound
+    End Function
+
+    Public Function Read(ByVal bFound As Boolean, ByVal sValue As String, ByRef bValue As Boolean) As Boolean
+        bValue = ToBoolean(sValue)
+        Return bFound
+    End Function
+
 End Module
