@@ -143,8 +143,9 @@ Friend Class RecordDb
     ''' lacks the parameter (sValue is then empty).
     ''' </summary>
     Public Function GetCurrParam(ByVal nId As Integer, ByRef sValue As String) As Boolean
-        sValue = String.Empty
-        Return m_Curr IsNot Nothing AndAlso m_Curr.TryGetValue(nId, sValue)
+        Dim bFound As Boolean = m_Curr IsNot Nothing AndAlso m_Curr.TryGetValue(nId, sValue)
+        If Not bFound Then sValue = String.Empty
+        Return bFound
     End Function
 
     Public Function SetCurrParam(ByVal nId As Integer, ByVal sValue As String) As Boolean
@@ -325,6 +326,22 @@ Friend Module ParamValue
 
     Public Function ToBoolean(ByVal sValue As String) As Boolean
         Return String.Compare(sValue, "True", True) = 0 OrElse ToDouble(sValue) <> 0
+    End Function
+
+    ' The typed reads: each passes on bFound, the result of reading sValue, and converts sValue.
+    Public Function Read(ByVal bFound As Boolean, ByVal sValue As String, ByRef dValue As Double) As Boolean
+        dValue = ToDouble(sValue)
+        Return bFound
+    End Function
+
+    Public Function Read(ByVal bFound As Boolean, ByVal sValue As String, ByRef nValue As Integer) As Boolean
+        nValue = ToInteger(sValue)
+        Return bFound
+    End Function
+
+    Public Function Read(ByVal bFound As Boolean, ByVal sValue As String, ByRef bValue As Boolean) As Boolean
+        bValue = ToBoolean(sValue)
+        Return bFound
     End Function
 
 End Module
