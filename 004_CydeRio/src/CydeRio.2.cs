@@ -89,7 +89,8 @@ namespace CydeRio {
                                 // list is now empty; the connection point is then released and
                                 // both fields are nulled so the next add runs Init again.
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -139,7 +140,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -186,7 +188,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -213,12 +216,41 @@ namespace CydeRio {
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
             this.m_wkConnectionPointContainer = new System.WeakReference(tmpContainer, false);
         }
+
+        event IDDripfeedTransferEvents_ActivateStatusEventHandler IDDripfeedTransferEvents_Event.ActivateStatus {
+            add { this.add_ActivateStatus(value); }
+            remove { this.remove_ActivateStatus(value); }
+        }
+
+        event IDDripfeedTransferEvents_TransferStatusEventHandler IDDripfeedTransferEvents_Event.TransferStatus {
+            add { this.add_TransferStatus(value); }
+            remove { this.remove_TransferStatus(value); }
+        }
+
+        event IDDripfeedTransferEvents_TransferFinishedEventHandler IDDripfeedTransferEvents_Event.TransferFinished {
+            add { this.add_TransferFinished(value); }
+            remove { this.remove_TransferFinished(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDripfeedTransferEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Cleanup is delegated to Finalize and the finalizer is then suppressed so it does not run
-        /// a second time.
+        /// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+        /// finalization is then suppressed.
         /// </summary>
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
         #endregion
@@ -290,7 +322,8 @@ namespace CydeRio {
                                 // list is now empty and the provider returns to its uninitialized
                                 // state.
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -337,7 +370,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -384,7 +418,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -431,7 +466,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -478,7 +514,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -501,8 +538,47 @@ namespace CydeRio {
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
             this.m_wkConnectionPointContainer = new System.WeakReference(tmpContainer, false);
         }
+
+        event IDDriveParameterEvents_ValueChangedEventHandler IDDriveParameterEvents_Event.ValueChanged {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDDriveParameterEvents_ParameterWrittenEventHandler IDDriveParameterEvents_Event.ParameterWritten {
+            add { this.add_ParameterWritten(value); }
+            remove { this.remove_ParameterWritten(value); }
+        }
+
+        event IDDriveParameterEvents_ParameterToMemWrittenEventHandler IDDriveParameterEvents_Event.ParameterToMemWritten {
+            add { this.add_ParameterToMemWritten(value); }
+            remove { this.remove_ParameterToMemWritten(value); }
+        }
+
+        event IDDriveParameterEvents_ChangeStateWrittenEventHandler IDDriveParameterEvents_Event.ChangeStateWritten {
+            add { this.add_ChangeStateWritten(value); }
+            remove { this.remove_ChangeStateWritten(value); }
+        }
+
+        event IDDriveParameterEvents_IsDriveDefinitionFileAvailableEventHandler IDDriveParameterEvents_Event.IsDriveDefinitionFileAvailable {
+            add { this.add_IsDriveDefinitionFileAvailable(value); }
+            remove { this.remove_IsDriveDefinitionFileAvailable(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDriveParameterEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
         #endregion
@@ -686,7 +762,8 @@ namespace CydeRio {
                                 // tmpCount is the count before removal, so 1 means no helpers
                                 // remain.
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -733,7 +810,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -780,7 +858,8 @@ namespace CydeRio {
                                 this.m_aEventSinkHelpers.RemoveAt(i);
                                 this.m_ConnectionPoint.Unadvise(tmpHelper.m_dwCookie);
                                 if ((tmpCount == 1)) {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -806,11 +885,41 @@ namespace CydeRio {
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
             this.m_wkConnectionPointContainer = new System.WeakReference(tmpContainer, false);
         }
+
+        event IDUniteTestEvents_lineEventHandler IDUniteTestEvents_Event.line {
+            add { this.add_line(value); }
+            remove { this.remove_line(value); }
+        }
+
+        event IDUniteTestEvents_FileTransferStatusEventHandler IDUniteTestEvents_Event.FileTransferStatus {
+            add { this.add_FileTransferStatus(value); }
+            remove { this.remove_FileTransferStatus(value); }
+        }
+
+        event IDUniteTestEvents_BufferResponseEventHandler IDUniteTestEvents_Event.BufferResponse {
+            add { this.add_BufferResponse(value); }
+            remove { this.remove_BufferResponse(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDUniteTestEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Finalize does the release work here; it is suppressed afterward so it cannot run twice.
+        /// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+        /// finalization is then suppressed.
         /// </summary>
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
         #endregion

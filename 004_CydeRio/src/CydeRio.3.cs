@@ -96,7 +96,8 @@ namespace CydeRio {
                             if (eventSinkCount <= 1) {
                                 // Releasing and nulling the connection point makes the next add
                                 // call Init again and fetch a new one.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -113,8 +114,27 @@ namespace CydeRio {
         public IDCatalogEvents_EventProvider(object connectionPointContainer) {
             this.m_wkConnectionPointContainer = new System.WeakReference(((IConnectionPointContainer)(connectionPointContainer)), false);
         }
+
+        event IDCatalogEvents_DirectoryItemEventHandler IDCatalogEvents_Event.DirectoryItem {
+            add { this.add_DirectoryItem(value); }
+            remove { this.remove_DirectoryItem(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDCatalogEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }
@@ -222,7 +242,8 @@ namespace CydeRio {
                             // The count is taken before RemoveAt, so a value of 1 means the list
                             // is now empty.
                             if (eventSinkCount <= 1) {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -237,8 +258,27 @@ namespace CydeRio {
         public IDReadOffsetOnBlockEvents_EventProvider(object connectionPointContainer) {
             this.m_wkConnectionPointContainer = new System.WeakReference(((IConnectionPointContainer)(connectionPointContainer)), false);
         }
+
+        event IDReadOffsetOnBlockEvents_ValueChangedEventHandler IDReadOffsetOnBlockEvents_Event.ValueChanged {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadOffsetOnBlockEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }
@@ -347,7 +387,8 @@ namespace CydeRio {
                             // LineRead sink and one LineWritten sink gives a count of 2, so
                             // removing the LineRead sink keeps the point open.
                             if (eventSinkCount <= 1) {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -395,7 +436,8 @@ namespace CydeRio {
                             this.m_aEventSinkHelpers.RemoveAt(eventSinkCounter);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (eventSinkCount <= 1) {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -410,8 +452,32 @@ namespace CydeRio {
         public IDFileAccessDirectEvents_EventProvider(object connectionPointContainer) {
             this.m_wkConnectionPointContainer = new System.WeakReference(((IConnectionPointContainer)(connectionPointContainer)), false);
         }
+
+        event IDFileAccessDirectEvents_LineReadEventHandler IDFileAccessDirectEvents_Event.LineRead {
+            add { this.add_LineRead(value); }
+            remove { this.remove_LineRead(value); }
+        }
+
+        event IDFileAccessDirectEvents_LineWrittenEventHandler IDFileAccessDirectEvents_Event.LineWritten {
+            add { this.add_LineWritten(value); }
+            remove { this.remove_LineWritten(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDFileAccessDirectEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }
@@ -502,7 +568,8 @@ namespace CydeRio {
                             // The count is read before RemoveAt, so a value of 1 marks the last
                             // sink and releases the point.
                             if (eventSinkCount <= 1) {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -517,8 +584,27 @@ namespace CydeRio {
         public IDDriveMemoryEvents_EventProvider(object connectionPointContainer) {
             this.m_wkConnectionPointContainer = new System.WeakReference(((IConnectionPointContainer)(connectionPointContainer)), false);
         }
+
+        event IDDriveMemoryEvents_MemoryReadEventHandler IDDriveMemoryEvents_Event.MemoryRead {
+            add { this.add_MemoryRead(value); }
+            remove { this.remove_MemoryRead(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDriveMemoryEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }
@@ -546,6 +632,9 @@ namespace CydeRio {
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         [DispId(5)]
         public virtual extern short SetBatteryTime(short nDay, short nMonth, short nYear);
+
+        public virtual extern event IDBatteryTimeEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDBatteryTimeEvents_TimeWrittenEventHandler TimeWritten;
     }
 
     [TypeLibType(TypeLibTypeFlags.FHidden)]
@@ -643,7 +732,8 @@ namespace CydeRio {
                             this.m_aEventSinkHelpers.RemoveAt(eventSinkCounter);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (eventSinkCount <= 1) {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -687,7 +777,8 @@ namespace CydeRio {
                             this.m_aEventSinkHelpers.RemoveAt(eventSinkCounter);
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (eventSinkCount <= 1) {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -702,8 +793,32 @@ namespace CydeRio {
         public IDCncModeEvents_EventProvider(object connectionPointContainer) {
             this.m_wkConnectionPointContainer = new System.WeakReference(((IConnectionPointContainer)(connectionPointContainer)), false);
         }
+
+        event IDCncModeEvents_ValueChangedEventHandler IDCncModeEvents_Event.ValueChanged {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDCncModeEvents_CncModeWrittenEventHandler IDCncModeEvents_Event.CncModeWritten {
+            add { this.add_CncModeWritten(value); }
+            remove { this.remove_CncModeWritten(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDCncModeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }
@@ -790,7 +905,8 @@ namespace CydeRio {
                             // The count is taken before RemoveAt, so a value of 1 means the last
                             // sink just left and the point is released.
                             if (eventSinkCount <= 1) {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -805,8 +921,27 @@ namespace CydeRio {
         public IDDriveStatusEvents_EventProvider(object connectionPointContainer) {
             this.m_wkConnectionPointContainer = new System.WeakReference(((IConnectionPointContainer)(connectionPointContainer)), false);
         }
+
+        event IDDriveStatusEvents_ValueChangedEventHandler IDDriveStatusEvents_Event.ValueChanged {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup() {
+            lock (this) {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDriveStatusEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }

@@ -78,7 +78,8 @@ namespace CydeRio {
             // The last sink is gone, so the connection point is released and both fields are
             // cleared. The next add then runs Init again.
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -98,12 +99,30 @@ namespace CydeRio {
       (IConnectionPointContainer)container);
     }
 
+    event IDProgStatusEvents_ValuesChangedEventHandler IDProgStatusEvents_Event.ValuesChanged {
+      add { this.add_ValuesChanged(value); }
+      remove { this.remove_ValuesChanged(value); }
+    }
+
+    private void Cleanup() {
+      lock (this) {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (IDProgStatusEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     /// <summary>
-    /// Runs the finalizer logic once, then suppresses the finalizer so that logic does not run a
-    /// second time.
+    /// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+    /// finalization is then suppressed.
     /// </summary>
     public void Dispose() {
-      Finalize();
+      Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -186,7 +205,8 @@ namespace CydeRio {
             // Count was taken before RemoveAt, so 1 means the last sink is gone and the connection
             // point is released.
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -201,8 +221,26 @@ namespace CydeRio {
       (IConnectionPointContainer)container);
     }
 
+    event IDInterpoEvents_ValuesChangedEventHandler IDInterpoEvents_Event.ValuesChanged {
+      add { this.add_ValuesChanged(value); }
+      remove { this.remove_ValuesChanged(value); }
+    }
+
+    private void Cleanup() {
+      lock (this) {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (IDInterpoEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose() {
-      Finalize();
+      Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -289,7 +327,8 @@ namespace CydeRio {
             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
             // 1 means no helpers of any tool event remain after this removal.
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -327,7 +366,8 @@ namespace CydeRio {
             m_aEventSinkHelpers.RemoveAt(index);
             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -367,7 +407,8 @@ namespace CydeRio {
             m_aEventSinkHelpers.RemoveAt(index);
             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -382,8 +423,36 @@ namespace CydeRio {
       (IConnectionPointContainer)container);
     }
 
+    event IDToolEvents_ToolDataChangedEventHandler IDToolEvents_Event.ToolDataChanged {
+      add { this.add_ToolDataChanged(value); }
+      remove { this.remove_ToolDataChanged(value); }
+    }
+
+    event IDToolEvents_ToolDataWrittenEventHandler IDToolEvents_Event.ToolDataWritten {
+      add { this.add_ToolDataWritten(value); }
+      remove { this.remove_ToolDataWritten(value); }
+    }
+
+    event IDToolEvents_DynamicToolDataWrittenEventHandler IDToolEvents_Event.DynamicToolDataWritten {
+      add { this.add_DynamicToolDataWritten(value); }
+      remove { this.remove_DynamicToolDataWritten(value); }
+    }
+
+    private void Cleanup() {
+      lock (this) {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (IDToolEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose() {
-      Finalize();
+      Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -451,7 +520,8 @@ namespace CydeRio {
             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
             // 1 means the list is empty after this removal, so the connection point is released.
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -466,8 +536,26 @@ namespace CydeRio {
       (IConnectionPointContainer)container);
     }
 
+    event IDFunctionsGEvents_GFunctionsChangedEventHandler IDFunctionsGEvents_Event.GFunctionsChanged {
+      add { this.add_GFunctionsChanged(value); }
+      remove { this.remove_GFunctionsChanged(value); }
+    }
+
+    private void Cleanup() {
+      lock (this) {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (IDFunctionsGEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose() {
-      Finalize();
+      Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -538,7 +626,8 @@ namespace CydeRio {
             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
             // 1 means the list is empty after this removal, so the connection point is released.
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -553,8 +642,26 @@ namespace CydeRio {
       (IConnectionPointContainer)container);
     }
 
+    event IDFunctionsMEvents_MFunctionsChangedEventHandler IDFunctionsMEvents_Event.MFunctionsChanged {
+      add { this.add_MFunctionsChanged(value); }
+      remove { this.remove_MFunctionsChanged(value); }
+    }
+
+    private void Cleanup() {
+      lock (this) {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (IDFunctionsMEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose() {
-      Finalize();
+      Cleanup();
       GC.SuppressFinalize(this);
     }
   }
@@ -623,7 +730,8 @@ namespace CydeRio {
             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
             // 1 means the list is empty after this removal, so the connection point is released.
             if (count == 1) {
-              Marshal.ReleaseComObject(m_ConnectionPoint);
+              if (Marshal.IsComObject(m_ConnectionPoint))
+                Marshal.ReleaseComObject(m_ConnectionPoint);
               m_ConnectionPoint = null;
               m_aEventSinkHelpers = null;
             }
@@ -638,8 +746,26 @@ namespace CydeRio {
       (IConnectionPointContainer)container);
     }
 
+    event IDSpindleEvents_ValuesChangedEventHandler IDSpindleEvents_Event.ValuesChanged {
+      add { this.add_ValuesChanged(value); }
+      remove { this.remove_ValuesChanged(value); }
+    }
+
+    private void Cleanup() {
+      lock (this) {
+        if (this.m_ConnectionPoint == null)
+          return;
+        foreach (IDSpindleEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+          this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+        if (Marshal.IsComObject(this.m_ConnectionPoint))
+          Marshal.ReleaseComObject(this.m_ConnectionPoint);
+        this.m_ConnectionPoint = null;
+        this.m_aEventSinkHelpers = null;
+      }
+    }
+
     public void Dispose() {
-      Finalize();
+      Cleanup();
       GC.SuppressFinalize(this);
     }
   }

@@ -25,5 +25,8 @@ namespace CydeRio
     [DispId(7)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern void Close();
+
+    public virtual extern event IDBlockAHeadEvents_LineChangedEventHandler LineChanged;
+    public virtual extern event IDBlockAHeadEvents_StatusChangedEventHandler StatusChanged;
   }
 }

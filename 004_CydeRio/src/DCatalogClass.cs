@@ -25,5 +25,7 @@ namespace CydeRio
     [DispId(5)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern short ReadDirectory([MarshalAs(UnmanagedType.BStr)] string type);
+
+    public virtual extern event IDCatalogEvents_DirectoryItemEventHandler DirectoryItem;
   }
 }

@@ -30,5 +30,8 @@ namespace CydeRio
     [DispId(7)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern void WriteCncMode(int groupManagerHandle, short mode, short bIndependentGroup);
+
+    public virtual extern event IDCncModeEvents_ValueChangedEventHandler ValueChanged;
+    public virtual extern event IDCncModeEvents_CncModeWrittenEventHandler CncModeWritten;
   }
 }

@@ -20,5 +20,7 @@ namespace CydeRio
     [DispId(4)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern void Close();
+
+    public virtual extern event IDCurrentBlockEvents_ValuesChangedEventHandler ValuesChanged;
   }
 }

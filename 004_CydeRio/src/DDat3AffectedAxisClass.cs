@@ -30,5 +30,8 @@ namespace CydeRio
     [DispId(6)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern void FireAll();
+
+    public virtual extern event IDDat3AffectedAxisEvents_ValueChangedEventHandler ValueChanged;
+    public virtual extern event IDDat3AffectedAxisEvents_WrittenEventHandler Written;
   }
 }

@@ -61,5 +61,9 @@ namespace CydeRio
     [DispId(12)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern void PushStringBuffer([MarshalAs(UnmanagedType.BStr)] string lines);
+
+    public virtual extern event IDDripfeedTransferEvents_ActivateStatusEventHandler ActivateStatus;
+    public virtual extern event IDDripfeedTransferEvents_TransferStatusEventHandler TransferStatus;
+    public virtual extern event IDDripfeedTransferEvents_TransferFinishedEventHandler TransferFinished;
   }
 }

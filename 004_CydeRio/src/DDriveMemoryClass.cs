@@ -20,5 +20,7 @@ namespace CydeRio
     [DispId(3)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern short ReadOnce(short id, short driveAddress, short memoryAddress, short Numbers);
+
+    public virtual extern event IDDriveMemoryEvents_MemoryReadEventHandler MemoryRead;
   }
 }

@@ -44,5 +44,11 @@ namespace CydeRio
     [DispId(8)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern short DriveDefinitionFileAvailable(int groupManagerHandle);
+
+    public virtual extern event IDDriveParameterEvents_ValueChangedEventHandler ValueChanged;
+    public virtual extern event IDDriveParameterEvents_ParameterWrittenEventHandler ParameterWritten;
+    public virtual extern event IDDriveParameterEvents_ParameterToMemWrittenEventHandler ParameterToMemWritten;
+    public virtual extern event IDDriveParameterEvents_ChangeStateWrittenEventHandler ChangeStateWritten;
+    public virtual extern event IDDriveParameterEvents_IsDriveDefinitionFileAvailableEventHandler IsDriveDefinitionFileAvailable;
   }
 }

@@ -30,5 +30,8 @@ namespace CydeRio
     [DispId(6)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern short WriteSettings(int groupManagerHandle, [MarshalAs(UnmanagedType.Struct)] object values);
+
+    public virtual extern event IDDriveTestpointSettingsEvents_ValueChangedEventHandler ValueChanged;
+    public virtual extern event IDDriveTestpointSettingsEvents_SettingsWrittenEventHandler SettingsWritten;
   }
 }

@@ -25,5 +25,7 @@ namespace CydeRio
     [DispId(5)]
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern short Init(int groupManagerHandle);
+
+    public virtual extern event IDFeedOverrideEvents_ValueChangedEventHandler ValueChanged;
   }
 }

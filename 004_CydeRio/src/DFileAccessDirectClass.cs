@@ -26,5 +26,8 @@ namespace CydeRio
     [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
     public virtual extern short WriteLine(short id, double program, short Address, short offset, short mode, 
                                           [MarshalAs(UnmanagedType.BStr)] string line);
+
+    public virtual extern event IDFileAccessDirectEvents_LineReadEventHandler LineRead;
+    public virtual extern event IDFileAccessDirectEvents_LineWrittenEventHandler LineWritten;
   }
 }

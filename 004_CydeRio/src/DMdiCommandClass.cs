@@ -24,5 +24,7 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(2)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern short ExecuteCommand([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string command);
+
+        public virtual extern event IDMdiCommandEvents_CommandWrittenEventHandler CommandWritten;
     }
 }

@@ -36,5 +36,12 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(6)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern short Init(int groupManagerHandle);
+
+        public virtual extern event IDNumDirectoryEvents_CompletedEventHandler Completed;
+        public virtual extern event IDNumDirectoryEvents_FailedEventHandler Failed;
+        public virtual extern event IDNumDirectoryEvents_ReadedFileEventHandler ReadedFile;
+        public virtual extern event IDNumDirectoryEvents_DeletedPrgEventHandler DeletedPrg;
+        public virtual extern event IDNumDirectoryEvents_DeleteFailedEventHandler DeleteFailed;
+        public virtual extern event IDNumDirectoryEvents_MemorySizeEventHandler MemorySize;
     }
 }

@@ -39,5 +39,12 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(9)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern void Close();
+
+        public virtual extern event IDPositionEvents_ValidAxisChangedEventHandler ValidAxisChanged;
+        public virtual extern event IDPositionEvents_PositionChangedEventHandler PositionChanged;
+        public virtual extern event IDPositionEvents_DeltaChangedEventHandler DeltaChanged;
+        public virtual extern event IDPositionEvents_OffsetChangedEventHandler OffsetChanged;
+        public virtual extern event IDPositionEvents_EndposChangedEventHandler EndposChanged;
+        public virtual extern event IDPositionEvents_ValuesChangedEventHandler ValuesChanged;
     }
 }

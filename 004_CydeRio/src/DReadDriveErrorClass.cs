@@ -21,5 +21,7 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(4)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadDriveErrorEvents_ValueChangedEventHandler ValueChanged;
     }
 }

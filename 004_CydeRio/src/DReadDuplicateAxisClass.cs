@@ -28,5 +28,10 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(7)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern void FireAll();
+
+        public virtual extern event IDReadDuplicateAxisEvents_ValidChangedEventHandler ValidChanged;
+        public virtual extern event IDReadDuplicateAxisEvents_PositionChangedEventHandler PositionChanged;
+        public virtual extern event IDReadDuplicateAxisEvents_DeltaChangedEventHandler DeltaChanged;
+        public virtual extern event IDReadDuplicateAxisEvents_OffsetChangedEventHandler OffsetChanged;
     }
 }

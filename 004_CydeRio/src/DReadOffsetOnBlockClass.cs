@@ -28,5 +28,7 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(7)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern short Init(int groupManagerHandle);
+
+        public virtual extern event IDReadOffsetOnBlockEvents_ValueChangedEventHandler ValueChanged;
     }
 }

@@ -22,5 +22,7 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(4)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadPhysicalAxesEvents_ValueChangedEventHandler ValueChanged;
     }
 }

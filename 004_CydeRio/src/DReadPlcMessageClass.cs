@@ -28,5 +28,7 @@ namespace CydeRio {
         [System.Runtime.InteropServices.DispId(5)]
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadPlcMessageEvents_ValueChangedEventHandler ValueChanged;
     }
 }

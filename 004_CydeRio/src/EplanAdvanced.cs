@@ -161,7 +161,8 @@ namespace CydeRio
                             // reconnects.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -219,7 +220,8 @@ namespace CydeRio
                             this.m_ConnectionPoint.Unadvise(groupManagerEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -241,13 +243,40 @@ namespace CydeRio
 			this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)objIn, false);
 		}
 
+		event IDGroupManagerEvents_ErrorHandlerEventHandler IDGroupManagerEvents_Event.ErrorHandler
+		{
+			add { this.add_ErrorHandler(value); }
+			remove { this.remove_ErrorHandler(value); }
+		}
+
+		event IDGroupManagerEvents_AssignmentChangedEventHandler IDGroupManagerEvents_Event.AssignmentChanged
+		{
+			add { this.add_AssignmentChanged(value); }
+			remove { this.remove_AssignmentChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDGroupManagerEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Dispose runs finalization directly and then suppresses it, so the cleanup is not
-		/// repeated by the collector.
+		/// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+		/// finalization is then suppressed.
 		/// </summary>
 		public void Dispose()
 		{
-			this.Finalize();
+			this.Cleanup();
 			GC.SuppressFinalize(this);
 		}
 	}

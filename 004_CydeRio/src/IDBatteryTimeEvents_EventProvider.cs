@@ -87,7 +87,8 @@ namespace CydeRio
                                 // and both fields are reset for a later Init.
                                 if (num1 <= 1)
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -147,7 +148,8 @@ namespace CydeRio
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
                                 if (num1 <= 1)
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -164,11 +166,39 @@ namespace CydeRio
         {
             m_wkConnectionPointContainer = new WeakReference(((IConnectionPointContainer) container), false);
         }
+
+        event IDBatteryTimeEvents_ValueChangedEventHandler IDBatteryTimeEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDBatteryTimeEvents_TimeWrittenEventHandler IDBatteryTimeEvents_Event.TimeWritten
+        {
+            add { this.add_TimeWritten(value); }
+            remove { this.remove_TimeWritten(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDBatteryTimeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Calls Finalize virtually through reflection, so any override on this type runs now.
-            // SuppressFinalize then keeps the collector from running it a second time.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            // Dispose runs the clean-up: every sink is unadvised and the connection point released;
+            // finalization is then suppressed.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

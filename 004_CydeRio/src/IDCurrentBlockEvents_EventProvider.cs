@@ -103,7 +103,8 @@ namespace CydeRio
                             // Init runs again on the next add.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -125,12 +126,34 @@ namespace CydeRio
 			this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)objIn, false);
 		}
 
+		event IDCurrentBlockEvents_ValuesChangedEventHandler IDCurrentBlockEvents_Event.ValuesChanged
+		{
+			add { this.add_ValuesChanged(value); }
+			remove { this.remove_ValuesChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDCurrentBlockEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Finalization is forced here and then suppressed, so the cleanup runs only once.
+		/// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+		/// finalization is then suppressed.
 		/// </summary>
 		public void Dispose()
 		{
-			this.Finalize();
+			this.Cleanup();
 			GC.SuppressFinalize(this);
 		}
 	}

@@ -76,7 +76,8 @@ namespace CydeRio
                             if (nCount == 1)
                             {
                                 // clean up the connection point
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 // The next add of either event runs Init again.
                                 this.m_aEventSinkHelpers = null;
@@ -135,7 +136,8 @@ namespace CydeRio
                             if (nCount == 1)
                             {
                                 // clean up the connection point
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 // Resetting both fields lets a later add of either event start
                                 // over.
@@ -155,9 +157,37 @@ namespace CydeRio
         }
         #region "IDisposable "
 
+        event IDDat3AffectedAxisEvents_ValueChangedEventHandler IDDat3AffectedAxisEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDDat3AffectedAxisEvents_WrittenEventHandler IDDat3AffectedAxisEvents_Event.Written
+        {
+            add { this.add_Written(value); }
+            remove { this.remove_Written(value); }
+        }
+
+        private void CleanUp()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDat3AffectedAxisEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // CleanUp is in another part of this partial class.
+            // Dispose runs the clean-up: every sink is unadvised and the connection point released;
+            // finalization is then suppressed.
             this.CleanUp();
 
             System.GC.SuppressFinalize(this);

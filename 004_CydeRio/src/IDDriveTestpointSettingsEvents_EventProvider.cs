@@ -7,11 +7,38 @@ namespace CydeRio
 {
 	sealed internal partial class IDDriveTestpointSettingsEvents_EventProvider : IDDriveTestpointSettingsEvents_Event, IDisposable
 	{
+		event IDDriveTestpointSettingsEvents_ValueChangedEventHandler IDDriveTestpointSettingsEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		event IDDriveTestpointSettingsEvents_SettingsWrittenEventHandler IDDriveTestpointSettingsEvents_Event.SettingsWritten
+		{
+			add { this.add_SettingsWritten(value); }
+			remove { this.remove_SettingsWritten(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDDriveTestpointSettingsEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Dispose relies on the Finalize declared in the other part of this partial class, then
-		/// suppresses finalization.
+		/// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+		/// finalization is then suppressed.
 		/// </summary>
-		public void Dispose() { Finalize(); GC.SuppressFinalize(this); }
+		public void Dispose() { Cleanup(); GC.SuppressFinalize(this); }
 		readonly private System.WeakReference m_wkConnectionPointContainer;
 		/// <summary>
 		/// One helper per subscription across both events; this is null when there are no
@@ -88,7 +115,8 @@ namespace CydeRio
 						// connection point is released for both events.
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint); 
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
@@ -148,7 +176,8 @@ namespace CydeRio
 						// because the list is empty when the count was 1.
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint); 
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}

@@ -7,11 +7,32 @@ namespace CydeRio
 {
 	sealed internal partial class IDDriveTestpointValueEvents_EventProvider : IDDriveTestpointValueEvents_Event, IDisposable
 	{
+		event IDDriveTestpointValueEvents_ValueChangedEventHandler IDDriveTestpointValueEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDDriveTestpointValueEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Dispose relies on the Finalize declared in the other part of this partial class, then
-		/// suppresses finalization.
+		/// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+		/// finalization is then suppressed.
 		/// </summary>
-		public void Dispose() { Finalize(); GC.SuppressFinalize(this); }
+		public void Dispose() { Cleanup(); GC.SuppressFinalize(this); }
 		readonly private System.WeakReference m_wkConnectionPointContainer;
 		/// <summary>
 		/// This is null before the first add and after the last remove.
@@ -86,7 +107,8 @@ namespace CydeRio
 						// remain and the connection point is released.
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint); 
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}

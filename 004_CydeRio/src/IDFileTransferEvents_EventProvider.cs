@@ -125,7 +125,8 @@ namespace CydeRio
                             }
                             // This was the last sink. The connection point is released and both
                             // fields are reset, so a later add starts again through Init.
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -180,7 +181,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -234,7 +236,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -288,7 +291,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -341,7 +345,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -394,7 +399,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -447,7 +453,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -500,7 +507,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -553,7 +561,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -606,7 +615,8 @@ namespace CydeRio
                             {
                                 break;
                             }
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                             break;
@@ -625,12 +635,88 @@ namespace CydeRio
             m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)), false);
         }
 
+        event IDFileTransferEvents_BytesTransferedEventHandler IDFileTransferEvents_Event.BytesTransfered
+        {
+            add { this.add_BytesTransfered(value); }
+            remove { this.remove_BytesTransfered(value); }
+        }
+
+        event IDFileTransferEvents_CompletedEventHandler IDFileTransferEvents_Event.Completed
+        {
+            add { this.add_Completed(value); }
+            remove { this.remove_Completed(value); }
+        }
+
+        event IDFileTransferEvents_FailedEventHandler IDFileTransferEvents_Event.Failed
+        {
+            add { this.add_Failed(value); }
+            remove { this.remove_Failed(value); }
+        }
+
+        event IDFileTransferEvents_AllCompletedEventHandler IDFileTransferEvents_Event.AllCompleted
+        {
+            add { this.add_AllCompleted(value); }
+            remove { this.remove_AllCompleted(value); }
+        }
+
+        event IDFileTransferEvents_TransferStartedEventHandler IDFileTransferEvents_Event.TransferStarted
+        {
+            add { this.add_TransferStarted(value); }
+            remove { this.remove_TransferStarted(value); }
+        }
+
+        event IDFileTransferEvents_ProgDeletedEventHandler IDFileTransferEvents_Event.ProgDeleted
+        {
+            add { this.add_ProgDeleted(value); }
+            remove { this.remove_ProgDeleted(value); }
+        }
+
+        event IDFileTransferEvents_DownloadChannelClearedEventHandler IDFileTransferEvents_Event.DownloadChannelCleared
+        {
+            add { this.add_DownloadChannelCleared(value); }
+            remove { this.remove_DownloadChannelCleared(value); }
+        }
+
+        event IDFileTransferEvents_UploadChannelClearedEventHandler IDFileTransferEvents_Event.UploadChannelCleared
+        {
+            add { this.add_UploadChannelCleared(value); }
+            remove { this.remove_UploadChannelCleared(value); }
+        }
+
+        event IDFileTransferEvents_GenericIsoBlockErrorEventHandler IDFileTransferEvents_Event.GenericIsoBlockError
+        {
+            add { this.add_GenericIsoBlockError(value); }
+            remove { this.remove_GenericIsoBlockError(value); }
+        }
+
+        event IDFileTransferEvents_FileRenamedEventHandler IDFileTransferEvents_Event.FileRenamed
+        {
+            add { this.add_FileRenamed(value); }
+            remove { this.remove_FileRenamed(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDFileTransferEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Suppression follows Finalize, so finalization does not run again for this instance.
+        /// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+        /// finalization is then suppressed.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }

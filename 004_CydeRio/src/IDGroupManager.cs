@@ -15,6 +15,11 @@ namespace CydeRio
 	public interface IDGroupManager
 	{
 	  /// <summary>
+	  /// The group manager's handle (the default member) that every component's Init takes.
+	  /// </summary>
+	  [DispId(0)]
+	  int _Handle { [DispId(0)] get; }
+	  /// <summary>
 	  /// The flag is an int rather than a bool, so callers pass a number, not a managed boolean.
 	  /// </summary>
 	  [DispId(5)]

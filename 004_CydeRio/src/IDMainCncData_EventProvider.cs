@@ -109,7 +109,8 @@ namespace CydeRio
                                 // runs Init again.
                                 if (num1 <= 1)
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -126,11 +127,33 @@ namespace CydeRio
         {
             m_wkConnectionPointContainer = new WeakReference(((IConnectionPointContainer) container), false);
         }
+
+        event IDMainCncDataEvents_UpdatedEventHandler IDMainCncDataEvents_Event.Updated
+        {
+            add { this.add_Updated(value); }
+            remove { this.remove_Updated(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDMainCncDataEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs the finalizer once now through reflection. SuppressFinalize stops it from
-            // running again.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            // Dispose runs the clean-up: every sink is unadvised and the connection point released;
+            // finalization is then suppressed.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

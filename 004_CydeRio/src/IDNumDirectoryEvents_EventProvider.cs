@@ -169,7 +169,8 @@ namespace CydeRio
                         // and both fields reset; the next add_ call runs Init again.
                         if (count <= 1)
                         {
-                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                         }
@@ -201,7 +202,8 @@ namespace CydeRio
                         this.m_ConnectionPoint.Unadvise(helper1.m_dwCookie);
                         if (count <= 1)
                         {
-                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                         }
@@ -231,7 +233,8 @@ namespace CydeRio
                         this.m_ConnectionPoint.Unadvise(helper1.m_dwCookie);
                         if (count <= 1)
                         {
-                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                         }
@@ -260,7 +263,8 @@ namespace CydeRio
                         this.m_ConnectionPoint.Unadvise(helper1.m_dwCookie);
                         if (count <= 1)
                         {
-                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                         }
@@ -290,7 +294,8 @@ namespace CydeRio
                         this.m_ConnectionPoint.Unadvise(helper1.m_dwCookie);
                         if (count <= 1)
                         {
-                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                         }
@@ -320,7 +325,8 @@ namespace CydeRio
                         this.m_ConnectionPoint.Unadvise(helper1.m_dwCookie);
                         if (count <= 1)
                         {
-                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                         }
@@ -330,9 +336,60 @@ namespace CydeRio
             }
         }
 
+        event IDNumDirectoryEvents_CompletedEventHandler IDNumDirectoryEvents_Event.Completed
+        {
+            add { this.add_Completed(value); }
+            remove { this.remove_Completed(value); }
+        }
+
+        event IDNumDirectoryEvents_FailedEventHandler IDNumDirectoryEvents_Event.Failed
+        {
+            add { this.add_Failed(value); }
+            remove { this.remove_Failed(value); }
+        }
+
+        event IDNumDirectoryEvents_ReadedFileEventHandler IDNumDirectoryEvents_Event.ReadedFile
+        {
+            add { this.add_ReadedFile(value); }
+            remove { this.remove_ReadedFile(value); }
+        }
+
+        event IDNumDirectoryEvents_DeletedPrgEventHandler IDNumDirectoryEvents_Event.DeletedPrg
+        {
+            add { this.add_DeletedPrg(value); }
+            remove { this.remove_DeletedPrg(value); }
+        }
+
+        event IDNumDirectoryEvents_DeleteFailedEventHandler IDNumDirectoryEvents_Event.DeleteFailed
+        {
+            add { this.add_DeleteFailed(value); }
+            remove { this.remove_DeleteFailed(value); }
+        }
+
+        event IDNumDirectoryEvents_MemorySizeEventHandler IDNumDirectoryEvents_Event.MemorySize
+        {
+            add { this.add_MemorySize(value); }
+            remove { this.remove_MemorySize(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDNumDirectoryEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             // Once cleanup has run, the finalizer is suppressed so it does not run a second time.
             GC.SuppressFinalize(this);
         }

@@ -111,7 +111,8 @@ namespace CydeRio
                             // all of them.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -175,7 +176,8 @@ namespace CydeRio
                             this.m_ConnectionPoint.Unadvise(positionEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -238,7 +240,8 @@ namespace CydeRio
                             this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -301,7 +304,8 @@ namespace CydeRio
                             this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -364,7 +368,8 @@ namespace CydeRio
                             this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -428,7 +433,8 @@ namespace CydeRio
                             this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -452,12 +458,64 @@ namespace CydeRio
 			this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)objIn, false);
 		}
 
+		event IDPositionEvents_ValidAxisChangedEventHandler IDPositionEvents_Event.ValidAxisChanged
+		{
+			add { this.add_ValidAxisChanged(value); }
+			remove { this.remove_ValidAxisChanged(value); }
+		}
+
+		event IDPositionEvents_PositionChangedEventHandler IDPositionEvents_Event.PositionChanged
+		{
+			add { this.add_PositionChanged(value); }
+			remove { this.remove_PositionChanged(value); }
+		}
+
+		event IDPositionEvents_DeltaChangedEventHandler IDPositionEvents_Event.DeltaChanged
+		{
+			add { this.add_DeltaChanged(value); }
+			remove { this.remove_DeltaChanged(value); }
+		}
+
+		event IDPositionEvents_OffsetChangedEventHandler IDPositionEvents_Event.OffsetChanged
+		{
+			add { this.add_OffsetChanged(value); }
+			remove { this.remove_OffsetChanged(value); }
+		}
+
+		event IDPositionEvents_EndposChangedEventHandler IDPositionEvents_Event.EndposChanged
+		{
+			add { this.add_EndposChanged(value); }
+			remove { this.remove_EndposChanged(value); }
+		}
+
+		event IDPositionEvents_ValuesChangedEventHandler IDPositionEvents_Event.ValuesChanged
+		{
+			add { this.add_ValuesChanged(value); }
+			remove { this.remove_ValuesChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDPositionEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Finalization is forced here and then suppressed, so the cleanup runs only once.
+		/// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+		/// finalization is then suppressed.
 		/// </summary>
 		public void Dispose()
 		{
-			this.Finalize();
+			this.Cleanup();
 			GC.SuppressFinalize(this);
 		}
 	}

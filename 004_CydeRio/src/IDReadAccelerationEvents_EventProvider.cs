@@ -73,7 +73,8 @@ namespace CydeRio
                             if (nCount == 1)
                             {
                                 // clean up the connection point
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 // Resetting both fields lets the next add call Init again.
                                 this.m_aEventSinkHelpers = null;
@@ -92,9 +93,31 @@ namespace CydeRio
         }
         #region "IDisposable "
 
+        event IDReadAccelerationEvents_ValueChangedEventHandler IDReadAccelerationEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void CleanUp()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadAccelerationEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // CleanUp belongs to another part of this partial class.
+            // Dispose runs the clean-up: every sink is unadvised and the connection point released;
+            // finalization is then suppressed.
             this.CleanUp();
 
             System.GC.SuppressFinalize(this);

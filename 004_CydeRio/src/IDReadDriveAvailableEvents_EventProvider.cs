@@ -94,7 +94,8 @@ namespace CydeRio
 								// fields reset, so the next add calls Init again.
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -118,9 +119,31 @@ namespace CydeRio
 			// alive.
 			this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container, false);
 		}
+
+		event IDReadDriveAvailableEvents_ValueChangedEventHandler IDReadDriveAvailableEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadDriveAvailableEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			this.Finalize();
+			this.Cleanup();
 			System.GC.SuppressFinalize(this);
 		}
 	}

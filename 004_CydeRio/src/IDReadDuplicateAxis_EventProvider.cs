@@ -149,7 +149,8 @@ namespace CydeRio
                                 // released only when this was the last sink of any event.
                                 if (num1 <= 1)
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -212,7 +213,8 @@ namespace CydeRio
                                 // before this removal.
                                 if (num1 <= 1)
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -274,7 +276,8 @@ namespace CydeRio
                                 // dropped and state is reset.
                                 if (num1 <= 1)
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -337,7 +340,8 @@ namespace CydeRio
                                 // shared.
                                 if (num1 <= 1)
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -354,11 +358,51 @@ namespace CydeRio
         {
             m_wkConnectionPointContainer = new WeakReference(((IConnectionPointContainer) container), false);
         }
+
+        event IDReadDuplicateAxisEvents_ValidChangedEventHandler IDReadDuplicateAxisEvents_Event.ValidChanged
+        {
+            add { this.add_ValidChanged(value); }
+            remove { this.remove_ValidChanged(value); }
+        }
+
+        event IDReadDuplicateAxisEvents_PositionChangedEventHandler IDReadDuplicateAxisEvents_Event.PositionChanged
+        {
+            add { this.add_PositionChanged(value); }
+            remove { this.remove_PositionChanged(value); }
+        }
+
+        event IDReadDuplicateAxisEvents_DeltaChangedEventHandler IDReadDuplicateAxisEvents_Event.DeltaChanged
+        {
+            add { this.add_DeltaChanged(value); }
+            remove { this.remove_DeltaChanged(value); }
+        }
+
+        event IDReadDuplicateAxisEvents_OffsetChangedEventHandler IDReadDuplicateAxisEvents_Event.OffsetChanged
+        {
+            add { this.add_OffsetChanged(value); }
+            remove { this.remove_OffsetChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadDuplicateAxisEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Invokes the finalizer immediately through reflection. SuppressFinalize then prevents
-            // a second run.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            // Dispose runs the clean-up: every sink is unadvised and the connection point released;
+            // finalization is then suppressed.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

@@ -93,7 +93,8 @@ namespace CydeRio
 								{
 									// Reached only when the removed sink was the last one;
 									// releasing here lets a later add start over through Init.
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -117,9 +118,31 @@ namespace CydeRio
 			// object.
 			this.m_wkConnectionPointContainer = new WeakReference((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container, false);
 		}
+
+		event IDReadPhysicalAxesEvents_ValueChangedEventHandler IDReadPhysicalAxesEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadPhysicalAxesEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			this.Finalize();
+			this.Cleanup();
 			System.GC.SuppressFinalize(this);
 		}
 	}

@@ -7,11 +7,38 @@ namespace CydeRio
 {
 	sealed internal partial class IDVariablesEvents_EventProvider : IDVariablesEvents_Event, IDisposable
 	{
+		event IDVariablesEvents_ValueChangedEventHandler IDVariablesEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		event IDVariablesEvents_VariableWrittenEventHandler IDVariablesEvents_Event.VariableWritten
+		{
+			add { this.add_VariableWritten(value); }
+			remove { this.remove_VariableWritten(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDVariablesEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Dispose relies on the Finalize declared in the other part of this partial class, then
-		/// suppresses finalization so that cleanup does not run a second time.
+		/// Dispose runs the clean-up: every sink is unadvised and the connection point released;
+		/// finalization is then suppressed.
 		/// </summary>
-		public void Dispose() { Finalize(); GC.SuppressFinalize(this); }
+		public void Dispose() { Cleanup(); GC.SuppressFinalize(this); }
 		/// <summary>
 		/// This holds the COM object only weakly, so this provider alone does not keep the server
 		/// object alive.
@@ -105,7 +132,8 @@ namespace CydeRio
 						// reconnects.
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint); 
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
@@ -167,7 +195,8 @@ namespace CydeRio
 						m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 						if (count == 1)
 						{
-							Marshal.ReleaseComObject(m_ConnectionPoint); 
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject(m_ConnectionPoint);
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}

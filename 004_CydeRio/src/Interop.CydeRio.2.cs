@@ -25,6 +25,8 @@ namespace CydeRio
         public virtual extern void FireAll();
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(5)]
         public virtual extern void Close();
+
+        public virtual extern event IDFunctionsMEvents_MFunctionsChangedEventHandler MFunctionsChanged;
     }
 
     /// <summary>
@@ -40,6 +42,8 @@ namespace CydeRio
         public virtual extern void FireAll();
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(5)]
         public virtual extern void Close();
+
+        public virtual extern event IDFunctionsGEvents_GFunctionsChangedEventHandler GFunctionsChanged;
     }
 
     /// <summary>
@@ -73,6 +77,17 @@ namespace CydeRio
         public virtual extern short ReadGenericIsoBlockError();
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(13)]
         public virtual extern short FileRename(int nHandle, [MarshalAs(UnmanagedType.BStr)] string filetypeSource, [MarshalAs(UnmanagedType.BStr)] string filetypeDestination, [MarshalAs(UnmanagedType.BStr)] string additional);
+
+        public virtual extern event IDFileTransferEvents_BytesTransferedEventHandler BytesTransfered;
+        public virtual extern event IDFileTransferEvents_CompletedEventHandler Completed;
+        public virtual extern event IDFileTransferEvents_FailedEventHandler Failed;
+        public virtual extern event IDFileTransferEvents_AllCompletedEventHandler AllCompleted;
+        public virtual extern event IDFileTransferEvents_TransferStartedEventHandler TransferStarted;
+        public virtual extern event IDFileTransferEvents_ProgDeletedEventHandler ProgDeleted;
+        public virtual extern event IDFileTransferEvents_DownloadChannelClearedEventHandler DownloadChannelCleared;
+        public virtual extern event IDFileTransferEvents_UploadChannelClearedEventHandler UploadChannelCleared;
+        public virtual extern event IDFileTransferEvents_GenericIsoBlockErrorEventHandler GenericIsoBlockError;
+        public virtual extern event IDFileTransferEvents_FileRenamedEventHandler FileRenamed;
     }
 
     /// <summary>
@@ -83,12 +98,17 @@ namespace CydeRio
     [ComImport, ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("CydeRio.IDGroupManagerEvents\x0\x0"), Guid("6DB827A1-B881-48BC-BF4F-DE23991906DE"), TypeLibType(TypeLibTypeFlags.FCanCreate), DefaultMember("_Handle")]
     public class DGroupManagerClass : IDGroupManager, DGroupManager, IDGroupManagerEvents_Event
     {
+        [DispId(0)]
+        public virtual extern int _Handle { [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(0)] get; }
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(5)]
         public virtual extern void LockAllEvents(int bLock);
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(6)]
         public virtual extern short FriendlyAttach(int groupManagerHandle);
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(7)]
         public virtual extern double GetTaskTimeSlowFactor();
+
+        public virtual extern event IDGroupManagerEvents_ErrorHandlerEventHandler ErrorHandler;
+        public virtual extern event IDGroupManagerEvents_AssignmentChangedEventHandler AssignmentChanged;
     }
 
     [ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("CydeRio.IDMainCncDataEvents\x0\x0"), Guid("EDB9371A-F5AE-4DAD-BA23-891FB6E933AE")]
@@ -190,6 +210,8 @@ namespace CydeRio
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(40)]
         [return: MarshalAs(UnmanagedType.Struct)]
         public virtual extern object GetDriveComplete();
+
+        public virtual extern event IDMainCncDataEvents_UpdatedEventHandler Updated;
     }
 
     /// <summary>
@@ -235,6 +257,21 @@ namespace CydeRio
         /// </summary>
         [DispId(20), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         public virtual extern short CncReboot();
+
+        public virtual extern event IDGeneralFunctionsEvents_AdoptMachinparameterWrittenEventHandler AdoptMachinparameterWritten;
+        public virtual extern event IDGeneralFunctionsEvents_JogIncrementWrittenEventHandler JogIncrementWritten;
+        public virtual extern event IDGeneralFunctionsEvents_CncModeWrittenEventHandler CncModeWritten;
+        public virtual extern event IDGeneralFunctionsEvents_VariableWrittenEventHandler VariableWritten;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStartEventHandler OnCncStart;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStopEventHandler OnCncStop;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncResetEventHandler OnCncReset;
+        public virtual extern event IDGeneralFunctionsEvents_OnPlcRunEventHandler OnPlcRun;
+        public virtual extern event IDGeneralFunctionsEvents_OnPlcStopEventHandler OnPlcStop;
+        public virtual extern event IDGeneralFunctionsEvents_OnPlcInitEventHandler OnPlcInit;
+        public virtual extern event IDGeneralFunctionsEvents_ProgramActivatedEventHandler ProgramActivated;
+        public virtual extern event IDGeneralFunctionsEvents_GlobalErrorHandlerEventHandler GlobalErrorHandler;
+        public virtual extern event IDGeneralFunctionsEvents_OnClearCncMemoryEventHandler OnClearCncMemory;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncRebootEventHandler OnCncReboot;
     }
 
     /// <summary>
@@ -260,5 +297,7 @@ namespace CydeRio
         /// </summary>
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(6)]
         public virtual extern void Close();
+
+        public virtual extern event IDInterpoEvents_ValuesChangedEventHandler ValuesChanged;
     }
 }

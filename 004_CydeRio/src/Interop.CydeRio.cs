@@ -37,12 +37,110 @@ namespace CydeRio
             m_wkConnectionPointContainer = new WeakReference(connectionPointContainer, false/*weak reference*/);
         }
 
+        event IDGeneralFunctionsEvents_AdoptMachinparameterWrittenEventHandler IDGeneralFunctionsEvents_Event.AdoptMachinparameterWritten
+        {
+            add { this.add_AdoptMachinparameterWritten(value); }
+            remove { this.remove_AdoptMachinparameterWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_JogIncrementWrittenEventHandler IDGeneralFunctionsEvents_Event.JogIncrementWritten
+        {
+            add { this.add_JogIncrementWritten(value); }
+            remove { this.remove_JogIncrementWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_CncModeWrittenEventHandler IDGeneralFunctionsEvents_Event.CncModeWritten
+        {
+            add { this.add_CncModeWritten(value); }
+            remove { this.remove_CncModeWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_VariableWrittenEventHandler IDGeneralFunctionsEvents_Event.VariableWritten
+        {
+            add { this.add_VariableWritten(value); }
+            remove { this.remove_VariableWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStartEventHandler IDGeneralFunctionsEvents_Event.OnCncStart
+        {
+            add { this.add_OnCncStart(value); }
+            remove { this.remove_OnCncStart(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStopEventHandler IDGeneralFunctionsEvents_Event.OnCncStop
+        {
+            add { this.add_OnCncStop(value); }
+            remove { this.remove_OnCncStop(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncResetEventHandler IDGeneralFunctionsEvents_Event.OnCncReset
+        {
+            add { this.add_OnCncReset(value); }
+            remove { this.remove_OnCncReset(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnPlcRunEventHandler IDGeneralFunctionsEvents_Event.OnPlcRun
+        {
+            add { this.add_OnPlcRun(value); }
+            remove { this.remove_OnPlcRun(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnPlcStopEventHandler IDGeneralFunctionsEvents_Event.OnPlcStop
+        {
+            add { this.add_OnPlcStop(value); }
+            remove { this.remove_OnPlcStop(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnPlcInitEventHandler IDGeneralFunctionsEvents_Event.OnPlcInit
+        {
+            add { this.add_OnPlcInit(value); }
+            remove { this.remove_OnPlcInit(value); }
+        }
+
+        event IDGeneralFunctionsEvents_ProgramActivatedEventHandler IDGeneralFunctionsEvents_Event.ProgramActivated
+        {
+            add { this.add_ProgramActivated(value); }
+            remove { this.remove_ProgramActivated(value); }
+        }
+
+        event IDGeneralFunctionsEvents_GlobalErrorHandlerEventHandler IDGeneralFunctionsEvents_Event.GlobalErrorHandler
+        {
+            add { this.add_GlobalErrorHandler(value); }
+            remove { this.remove_GlobalErrorHandler(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnClearCncMemoryEventHandler IDGeneralFunctionsEvents_Event.OnClearCncMemory
+        {
+            add { this.add_OnClearCncMemory(value); }
+            remove { this.remove_OnClearCncMemory(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncRebootEventHandler IDGeneralFunctionsEvents_Event.OnCncReboot
+        {
+            add { this.add_OnCncReboot(value); }
+            remove { this.remove_OnCncReboot(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDGeneralFunctionsEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Invokes the object's Finalize method through reflection so its cleanup runs now,
-            // then suppresses finalization so the garbage collector does not run that cleanup a
-            // second time.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            // Dispose runs the clean-up: every sink is unadvised and the connection point released;
+            // finalization is then suppressed.
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
 
@@ -137,7 +235,8 @@ namespace CydeRio
                             // runs Init again.
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -198,7 +297,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -254,7 +354,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -310,7 +411,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -366,7 +468,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -422,7 +525,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -478,7 +582,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -534,7 +639,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -590,7 +696,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -646,7 +753,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -702,7 +810,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -758,7 +867,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -814,7 +924,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
@@ -870,7 +981,8 @@ namespace CydeRio
 
                             if (nCount == 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;

@@ -101,7 +101,8 @@ namespace CydeRio
                                 {
                                     // The wrapper is freed right away; a later add looks the
                                     // connection point up again.
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -120,13 +121,28 @@ namespace CydeRio
             }
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadEquivalentAddressEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
         /// Must be called while the owning server object is still reachable, the same as any other
         /// Init or Unadvise path.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
@@ -213,7 +229,8 @@ namespace CydeRio
                                 // next add runs Init again.
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -232,13 +249,28 @@ namespace CydeRio
             }
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadPlcVarListEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
         /// Must be called while the owning server object is still reachable, the same as any other
         /// Init or Unadvise path.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
@@ -322,7 +354,8 @@ namespace CydeRio
                                 // connection point is released and Init runs on the next add.
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -341,13 +374,28 @@ namespace CydeRio
             }
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadProgramTreeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
         /// Must be called while the owning server object is still reachable, the same as any other
         /// Init or Unadvise path.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
@@ -424,7 +472,8 @@ namespace CydeRio
                                 // Tears down the connection point once no sinks remain.
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -443,13 +492,28 @@ namespace CydeRio
             }
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadSingleMachineparamEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
         /// Must be called while the owning server object is still reachable, the same as any other
         /// Init or Unadvise path.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }
@@ -527,7 +591,8 @@ namespace CydeRio
                                 // A pre-removal count of 1 releases the shared connection point.
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -546,13 +611,28 @@ namespace CydeRio
             }
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadSolicitedInputEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
         /// Must be called while the owning server object is still reachable, the same as any other
         /// Init or Unadvise path.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

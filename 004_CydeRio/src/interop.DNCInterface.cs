@@ -43,6 +43,8 @@ namespace CydeRio
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig), DispId(7)]
         public virtual extern void FireAll();
+
+        public virtual extern event IDReadPlcVarListEvents_ValueChangedEventHandler ValueChanged;
     }
 
     /// <summary>
@@ -63,6 +65,8 @@ namespace CydeRio
 
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig), DispId(5)]
         public virtual extern void FireAll();
+
+        public virtual extern event IDReadProgramTreeEvents_ValueChangedEventHandler ValueChanged;
     }
 
     [Guid("FA2E788F-2C2D-4906-9EDC-71536C5B0FD2"), ClassInterface(ClassInterfaceType.None), ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), ComSourceInterfaces("CydeRio.IDReadSingleMachineparamEvents\0\0")]
@@ -76,6 +80,8 @@ namespace CydeRio
 
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig), DispId(6)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadSingleMachineparamEvents_ValueChangedEventHandler ValueChanged;
     }
 
     [Guid("8A92DA5E-5376-4D12-BA02-4DCD43D1F06C"), ComImport, ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate), ComSourceInterfaces("CydeRio.IDReadSolicitedInputEvents\0\0")]
@@ -89,6 +95,8 @@ namespace CydeRio
 
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig), DispId(5)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadSolicitedInputEvents_ValueChangedEventHandler ValueChanged;
     }
 
     [TypeLibType(TypeLibTypeFlags.FCanCreate), ComImport, Guid("949FBA68-7898-48CA-A8F4-8B9D0C812CEC"), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("CydeRio.IDReadSpindleCompleteEvents\0\0")]
@@ -99,6 +107,8 @@ namespace CydeRio
 
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig), DispId(4)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadSpindleCompleteEvents_ValueChangedEventHandler ValueChanged;
     }
 
     [ComSourceInterfaces("CydeRio.IDReadSystemBootMessageEvents\0\0"), ComImport, Guid("7F751C14-CBE1-4C46-92BC-1DF1C8B9AF4E"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
@@ -109,6 +119,8 @@ namespace CydeRio
 
         [DispId(4), MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadSystemBootMessageEvents_ValueChangedEventHandler ValueChanged;
     }
 
     [ComImport, ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("34CBAF2E-45DA-4F0A-943B-300553AE0221"), ComSourceInterfaces("CydeRio.IDReadSystemMessageEvents\0\0")]
@@ -119,6 +131,8 @@ namespace CydeRio
 
         [DispId(6), MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadSystemMessageEvents_ValueChangedEventHandler ValueChanged;
     }
 
     [Guid("E5CE1E7C-FCF6-490F-898D-1685CC753C12"), ComSourceInterfaces("CydeRio.IDReadTestExectimeEvents\0\0"), TypeLibType(TypeLibTypeFlags.FCanCreate), ComImport, ClassInterface(ClassInterfaceType.None)]
@@ -129,6 +143,8 @@ namespace CydeRio
 
         [DispId(6), MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         public virtual extern void Close();
+
+        public virtual extern event IDReadTestExectimeEvents_ValueChangedEventHandler ValueChanged;
     }
 
     /// <summary>
@@ -156,6 +172,8 @@ namespace CydeRio
 
         [DispId(6), MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         public virtual extern void Close();
+
+        public virtual extern event IDSpindleEvents_ValuesChangedEventHandler ValuesChanged;
     }
 
     [Guid("CA5AED21-027C-4F9D-98A1-C46DAB545AB6"), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("CydeRio.IDSystemTimeEvents\0\0"), ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate)]
@@ -173,6 +191,9 @@ namespace CydeRio
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig), DispId(5)]
         public virtual extern short SetTime(short Day, short Month, short Year, short Hour, short Minute, short Second);
+
+        public virtual extern event IDSystemTimeEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDSystemTimeEvents_TimeWrittenEventHandler TimeWritten;
     }
 
     [ComImport, Guid("C071BE37-9603-4FDA-81BF-5D1AC96A4A8A"), ComSourceInterfaces("CydeRio.IDToolEvents\0\0"), TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None)]
@@ -204,6 +225,10 @@ namespace CydeRio
         /// </summary>
         [DispId(8), MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         public virtual extern short WriteDynToolCorr(short DNumber, short value, short Typ, short nFlag, int nHandle);
+
+        public virtual extern event IDToolEvents_ToolDataChangedEventHandler ToolDataChanged;
+        public virtual extern event IDToolEvents_ToolDataWrittenEventHandler ToolDataWritten;
+        public virtual extern event IDToolEvents_DynamicToolDataWrittenEventHandler DynamicToolDataWritten;
     }
 
     [ComImport, ComSourceInterfaces("CydeRio.IDUniteTestEvents\0\0"), Guid("88F74CB7-CDDA-4DB9-AEE9-7C956829E932"), ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate)]
@@ -227,6 +252,10 @@ namespace CydeRio
         /// </summary>
         [DispId(6), MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         public virtual extern short SendBuffer([MarshalAs(UnmanagedType.Struct)] object buffer);
+
+        public virtual extern event IDUniteTestEvents_lineEventHandler line;
+        public virtual extern event IDUniteTestEvents_FileTransferStatusEventHandler FileTransferStatus;
+        public virtual extern event IDUniteTestEvents_BufferResponseEventHandler BufferResponse;
     }
 
     [TypeLibType(TypeLibTypeFlags.FCanCreate), ComSourceInterfaces("CydeRio.IDVariablesEvents\0\0"), ClassInterface(ClassInterfaceType.None), ComImport, Guid("05003792-46E4-47FA-98C5-C332259894EB")]
@@ -251,5 +280,8 @@ namespace CydeRio
 
         [MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig), DispId(7)]
         public virtual extern void FireAll();
+
+        public virtual extern event IDVariablesEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDVariablesEvents_VariableWrittenEventHandler VariableWritten;
     }
 }
