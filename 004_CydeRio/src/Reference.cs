@@ -173,7 +173,6 @@ namespace CydeRio {
             this.m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)));
         }
         
-
         event IDBlockAHeadEvents_LineChangedEventHandler IDBlockAHeadEvents_Event.LineChanged {
             add { this.add_LineChanged(value); }
             remove { this.remove_LineChanged(value); }
@@ -323,7 +322,6 @@ namespace CydeRio {
             this.m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)));
         }
         
-
         event IDReadOperatorMessageEvents_ValueChangedEventHandler IDReadOperatorMessageEvents_Event.ValueChanged {
             add { this.add_ValueChanged(value); }
             remove { this.remove_ValueChanged(value); }
@@ -442,7 +440,6 @@ namespace CydeRio {
             this.m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)));
         }
         
-
         event IDReadCncErrorEvents_ValueChangedEventHandler IDReadCncErrorEvents_Event.ValueChanged {
             add { this.add_ValueChanged(value); }
             remove { this.remove_ValueChanged(value); }
@@ -557,7 +554,6 @@ namespace CydeRio {
             this.m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)));
         }
         
-
         event IDReadPlcMessageEvents_ValueChangedEventHandler IDReadPlcMessageEvents_Event.ValueChanged {
             add { this.add_ValueChanged(value); }
             remove { this.remove_ValueChanged(value); }
@@ -671,7 +667,6 @@ namespace CydeRio {
             this.m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)));
         }
         
-
         event IDReadSystemMessageEvents_ValueChangedEventHandler IDReadSystemMessageEvents_Event.ValueChanged {
             add { this.add_ValueChanged(value); }
             remove { this.remove_ValueChanged(value); }
@@ -786,7 +781,6 @@ namespace CydeRio {
             this.m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)));
         }
         
-
         event IDReadELSEvents_ValueChangedEventHandler IDReadELSEvents_Event.ValueChanged {
             add { this.add_ValueChanged(value); }
             remove { this.remove_ValueChanged(value); }
@@ -910,7 +904,6 @@ namespace CydeRio {
             this.m_wkConnectionPointContainer = new System.WeakReference(((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container)));
         }
         
-
         event IDReadDriveErrorEvents_ValueChangedEventHandler IDReadDriveErrorEvents_Event.ValueChanged {
             add { this.add_ValueChanged(value); }
             remove { this.remove_ValueChanged(value); }
