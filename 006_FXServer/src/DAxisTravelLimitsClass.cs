@@ -58,5 +58,9 @@ namespace FXServer
         public virtual extern short ReadOnceDynTravelLimits([In()] int lHandle, [In()] short type);
 
         #endregion
+        public virtual extern event IDAxisTravelLimitsEvents_DynValueChangedEventHandler DynValueChanged;
+        public virtual extern event IDAxisTravelLimitsEvents_StaticValueChangedEventHandler StaticValueChanged;
+        public virtual extern event IDAxisTravelLimitsEvents_StaticValueChanged2EventHandler StaticValueChanged2;
+        public virtual extern event IDAxisTravelLimitsEvents_ReadOnceDynValueEventHandler ReadOnceDynValue;
     }
 }

@@ -35,5 +35,8 @@ namespace FXServer
         public virtual extern void Close();
 
         #endregion
+        public virtual extern event IDBlockAHeadEvents_LineChangedEventHandler LineChanged;
+        public virtual extern event IDBlockAHeadEvents_StatusChangedEventHandler StatusChanged;
+        public virtual extern event IDBlockAHeadEvents_LineChanged2EventHandler LineChanged2;
     }
 }

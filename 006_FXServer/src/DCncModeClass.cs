@@ -50,5 +50,9 @@ namespace FXServer
         public virtual extern short ReadOnce([In()] int lHandle, [In()] int groupManagerHandle);
 
         #endregion
+        public virtual extern event IDCncModeEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDCncModeEvents_CncModeWrittenEventHandler CncModeWritten;
+        public virtual extern event IDCncModeEvents_ReadOnceValueEventHandler ReadOnceValue;
+        public virtual extern event IDCncModeEvents_CncModeWritten2EventHandler CncModeWritten2;
     }
 }

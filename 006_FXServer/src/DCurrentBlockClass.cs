@@ -39,5 +39,8 @@ namespace FXServer
         public virtual extern short ReadOnceInterruptedBlock([In()] int lHandle, [In()] int groupManagerHandle);
 
         #endregion
+        public virtual extern event IDCurrentBlockEvents_ValuesChangedEventHandler ValuesChanged;
+        public virtual extern event IDCurrentBlockEvents_ValuesChanged2EventHandler ValuesChanged2;
+        public virtual extern event IDCurrentBlockEvents_InterruptedBlockEventHandler InterruptedBlock;
     }
 }

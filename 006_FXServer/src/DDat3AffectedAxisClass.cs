@@ -38,5 +38,7 @@ namespace FXServer
         public virtual extern void FireAll();
 
         #endregion
+        public virtual extern event IDDat3AffectedAxisEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDDat3AffectedAxisEvents_WrittenEventHandler Written;
     }
 }

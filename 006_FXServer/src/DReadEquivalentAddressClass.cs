@@ -42,5 +42,6 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadEquivalentAddressEvents_ValueChangedEventHandler ValueChanged;
     }
 }

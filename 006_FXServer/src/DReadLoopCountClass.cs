@@ -39,5 +39,7 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadLoopCountEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDReadLoopCountEvents_ValueChanged2EventHandler ValueChanged2;
     }
 }

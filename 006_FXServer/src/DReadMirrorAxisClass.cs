@@ -39,5 +39,6 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadMirrorAxisEvents_ValueChangedEventHandler ValueChanged;
     }
 }

@@ -45,5 +45,6 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern short Init([In] int groupManagerHandle, [In] [MarshalAs(UnmanagedType.Struct)] object Variables);
+        public virtual extern event IDReadNCKSymbolicVariablesEvents_ValueChangedEventHandler ValueChanged;
     }
 }

@@ -40,5 +40,6 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(7)]
         public virtual extern short Init([In] int groupManagerHandle);
+        public virtual extern event IDReadOffsetOnBlockEvents_ValueChangedEventHandler ValueChanged;
     }
 }

@@ -39,5 +39,7 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadProgramTreeEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDReadProgramTreeEvents_MainProgramChangedEventHandler MainProgramChanged;
     }
 }

@@ -40,5 +40,6 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void Close();
+        public virtual extern event IDReadSolicitedInputEvents_ValueChangedEventHandler ValueChanged;
     }
 }

@@ -40,5 +40,7 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadSpindleCompleteEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDReadSpindleCompleteEvents_ValueChanged2EventHandler ValueChanged2;
     }
 }

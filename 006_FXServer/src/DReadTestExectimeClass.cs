@@ -39,5 +39,6 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(7)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadTestExectimeEvents_ValueChangedEventHandler ValueChanged;
     }
 }

@@ -196,5 +196,18 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(52)]
         public virtual extern void SetConnectionType([In] [MarshalAs(UnmanagedType.BStr)] string val);
+        public virtual extern event IDRunTimeSystemEvents_CncApplikationLoadedEventHandler CncApplikationLoaded;
+        public virtual extern event IDRunTimeSystemEvents_CncApplikationStateEventHandler CncApplikationState;
+        public virtual extern event IDRunTimeSystemEvents_PlcStateEventHandler PlcState;
+        public virtual extern event IDRunTimeSystemEvents_CncConfigurationEventHandler CncConfiguration;
+        public virtual extern event IDRunTimeSystemEvents_FBPlcNameEventHandler FBPlcName;
+        public virtual extern event IDRunTimeSystemEvents_RTSWaitForInteractionEventHandler RTSWaitForInteraction;
+        public virtual extern event IDRunTimeSystemEvents_ServerInitializationFinishedEventHandler ServerInitializationFinished;
+        public virtual extern event IDRunTimeSystemEvents_ServerReinitializationStartedEventHandler ServerReinitializationStarted;
+        public virtual extern event IDRunTimeSystemEvents_ScanNetworkChangedEventHandler ScanNetworkChanged;
+        public virtual extern event IDRunTimeSystemEvents_ScanNetworkCompletedEventHandler ScanNetworkCompleted;
+        public virtual extern event IDRunTimeSystemEvents_UploadSupportFileStartedEventHandler UploadSupportFileStarted;
+        public virtual extern event IDRunTimeSystemEvents_UploadSupportFileFinishedEventHandler UploadSupportFileFinished;
+        public virtual extern event IDRunTimeSystemEvents_RTSWaitForInteraction2EventHandler RTSWaitForInteraction2;
     }
 }

@@ -39,5 +39,6 @@ namespace FXServer {
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(3)]
         public virtual extern void Close();
+        public virtual extern event IDRunTimeSystemErrorsEvents_ValueChangedEventHandler ValueChanged;
     }
 }

@@ -134,7 +134,8 @@ namespace FXServer {
 									// Last sink for this event is gone, so the connection point is
 									// released and both fields go back to null; the next add then
 									// runs Init again and looks the point up afresh.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									// Setting the list to null makes a later remove with no sinks
 									// left a no-op, because the null check at the top of the loop
@@ -165,13 +166,34 @@ namespace FXServer {
 			this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
 		}
 
+        event IDFunctionsGEvents_GFunctionsChangedEventHandler IDFunctionsGEvents_Event.GFunctionsChanged
+        {
+            add { this.add_GFunctionsChanged(value); }
+            remove { this.remove_GFunctionsChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDFunctionsGEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Calls Finalize and then suppresses it, so the cleanup runs once now and the garbage
+        /// Calls Cleanup and then suppresses finalization, so the cleanup runs once now and the garbage
         /// collector does not run it a second time.
         /// </summary>
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
 	}
@@ -272,7 +294,8 @@ namespace FXServer {
 								else {
 									// The last sink has been removed, so the point is released and
 									// the next add reconnects.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -293,9 +316,30 @@ namespace FXServer {
 			this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
 		}
 
+        event IDReadGroupSynchronisationEvents_ValueChangedEventHandler IDReadGroupSynchronisationEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadGroupSynchronisationEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
 	}
@@ -395,7 +439,8 @@ namespace FXServer {
 								else {
 									// Releases the point once no handler is left; Init runs again
 									// on the next add.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -416,9 +461,30 @@ namespace FXServer {
 			this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
 		}
 
+        event IDDriveStatusEvents_ValueChangedEventHandler IDDriveStatusEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDriveStatusEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
 	}
@@ -518,7 +584,8 @@ namespace FXServer {
 								else {
 									// The last subscriber has gone, so the point is released and
 									// both fields are reset.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -539,9 +606,30 @@ namespace FXServer {
 			this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
 		}
 
+        event IDReadPhysicalAxesEvents_ValueChangedEventHandler IDReadPhysicalAxesEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadPhysicalAxesEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
 	}
@@ -641,7 +729,8 @@ namespace FXServer {
 								else {
 									// The last removal releases the connection point, and the next
 									// add calls Init again.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -662,9 +751,30 @@ namespace FXServer {
 			this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
 		}
 
+        event IDReadActiveLineNumberEvents_ValueChangedEventHandler IDReadActiveLineNumberEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadActiveLineNumberEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
 	}
@@ -763,7 +873,8 @@ namespace FXServer {
 								}
 								else {
 									// No history subscribers remain, so the point is released.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -784,9 +895,30 @@ namespace FXServer {
 			this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
 		}
 
+        event IDDriveHistoryEvents_HistoryReadEventHandler IDDriveHistoryEvents_Event.HistoryRead
+        {
+            add { this.add_HistoryRead(value); }
+            remove { this.remove_HistoryRead(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDriveHistoryEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
 	}
@@ -884,7 +1016,8 @@ namespace FXServer {
 								}
 								else {
 									// Released on the last removal and reacquired by the next add.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -905,9 +1038,30 @@ namespace FXServer {
 			this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
 		}
 
+        event IDEndPositionEvents_ValueChangedEventHandler IDEndPositionEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDEndPositionEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
 	}

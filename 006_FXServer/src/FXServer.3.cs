@@ -110,7 +110,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                     // The returned reference count is stored but not otherwise used; the
 	                     // field is cleared right after, so this provider never calls the released
 	                     // object again.
-	                     int  _i3 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i3 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -165,7 +165,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i5 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i5 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -220,7 +220,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i7 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i7 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -275,7 +275,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i9 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i9 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -330,7 +330,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i11 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i11 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -385,7 +385,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i13 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i13 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -440,7 +440,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i15 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i15 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -495,7 +495,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i17 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i17 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -550,7 +550,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i19 = Marshal.ReleaseComObject(m_ConnectionPoint);
+	                     int  _i19 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -575,12 +575,81 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
       m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) container;
    }
  
+   event IDNumDirectoryEvents_CompletedEventHandler IDNumDirectoryEvents_Event.Completed
+   {
+      add { this.add_Completed(value); }
+      remove { this.remove_Completed(value); }
+   }
+
+   event IDNumDirectoryEvents_FailedEventHandler IDNumDirectoryEvents_Event.Failed
+   {
+      add { this.add_Failed(value); }
+      remove { this.remove_Failed(value); }
+   }
+
+   event IDNumDirectoryEvents_ReadedFileEventHandler IDNumDirectoryEvents_Event.ReadedFile
+   {
+      add { this.add_ReadedFile(value); }
+      remove { this.remove_ReadedFile(value); }
+   }
+
+   event IDNumDirectoryEvents_DeletedPrgEventHandler IDNumDirectoryEvents_Event.DeletedPrg
+   {
+      add { this.add_DeletedPrg(value); }
+      remove { this.remove_DeletedPrg(value); }
+   }
+
+   event IDNumDirectoryEvents_DeleteFailedEventHandler IDNumDirectoryEvents_Event.DeleteFailed
+   {
+      add { this.add_DeleteFailed(value); }
+      remove { this.remove_DeleteFailed(value); }
+   }
+
+   event IDNumDirectoryEvents_MemorySizeEventHandler IDNumDirectoryEvents_Event.MemorySize
+   {
+      add { this.add_MemorySize(value); }
+      remove { this.remove_MemorySize(value); }
+   }
+
+   event IDNumDirectoryEvents_DirectoryChangedEventHandler IDNumDirectoryEvents_Event.DirectoryChanged
+   {
+      add { this.add_DirectoryChanged(value); }
+      remove { this.remove_DirectoryChanged(value); }
+   }
+
+   event IDNumDirectoryEvents_FileExistReadEventHandler IDNumDirectoryEvents_Event.FileExistRead
+   {
+      add { this.add_FileExistRead(value); }
+      remove { this.remove_FileExistRead(value); }
+   }
+
+   event IDNumDirectoryEvents_ReadedFile2EventHandler IDNumDirectoryEvents_Event.ReadedFile2
+   {
+      add { this.add_ReadedFile2(value); }
+      remove { this.remove_ReadedFile2(value); }
+   }
+
+   private void Cleanup()
+   {
+      lock (this)
+      {
+         if (this.m_ConnectionPoint == null)
+            return;
+         foreach (IDNumDirectoryEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+            this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+         if (Marshal.IsComObject(this.m_ConnectionPoint))
+            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+         this.m_ConnectionPoint = null;
+         this.m_aEventSinkHelpers = null;
+      }
+   }
+
    public void Dispose()
    {
-      // Dispose runs the same cleanup path as finalization by invoking Finalize through
-      // reflection, then suppresses the finalizer so the GC does not run that cleanup a second
+      // Dispose runs the cleanup (every sink unadvised, the connection point released),
+      // then suppresses the finalizer so the GC does not run that cleanup a second
       // time.
-      typeof(Object).GetMethod("Finalize", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(this, null);
+      this.Cleanup();
       System.GC.SuppressFinalize(this);
    }
 }

@@ -155,7 +155,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -228,7 +229,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -298,7 +300,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -367,7 +370,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -437,7 +441,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -466,9 +471,24 @@ namespace FXServer
 			this.m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)inputObject;
 		}
 
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDMonitorEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			this.Finalize();
+			this.Cleanup();
 			System.GC.SuppressFinalize(this);
 		}
 	}
@@ -696,7 +716,8 @@ namespace FXServer
 								// Releasing here means the next add must call Init again.
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -766,7 +787,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -836,7 +858,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -906,7 +929,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -976,7 +1000,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -1046,7 +1071,8 @@ namespace FXServer
 								this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 								if (count <= 1)
 								{
-									Marshal.ReleaseComObject(this.m_ConnectionPoint);
+									if (Marshal.IsComObject(this.m_ConnectionPoint))
+										Marshal.ReleaseComObject(this.m_ConnectionPoint);
 									this.m_ConnectionPoint = null;
 									this.m_aEventSinkHelpers = null;
 								}
@@ -1075,9 +1101,24 @@ namespace FXServer
 			this.m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)inputObject;
 		}
 
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDAxisCalibrationsEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			this.Finalize();
+			this.Cleanup();
 			System.GC.SuppressFinalize(this);
 		}
 	}

@@ -110,6 +110,18 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(15)]
         public virtual extern short ClearNCKNVRAM([MarshalAs(UnmanagedType.I4), In()] int lHandle, [MarshalAs(UnmanagedType.I2), In()] short nckAdr);
+        public virtual extern event IDPlcApplicationEvents_ApplicationInfoReadEventHandler ApplicationInfoRead;
+        public virtual extern event IDPlcApplicationEvents_ApplicationListReadEventHandler ApplicationListRead;
+        public virtual extern event IDPlcApplicationEvents_ApplicationStatusReadEventHandler ApplicationStatusRead;
+        public virtual extern event IDPlcApplicationEvents_ApplicationStatusWrittenEventHandler ApplicationStatusWritten;
+        public virtual extern event IDPlcApplicationEvents_NCKNVRAMClearedEventHandler NCKNVRAMCleared;
+        public virtual extern event IDPlcApplicationEvents_RegisterBootApplicationWrittenEventHandler RegisterBootApplicationWritten;
+        public virtual extern event IDPlcApplicationEvents_ReloadBootApplicationWrittenEventHandler ReloadBootApplicationWritten;
+        public virtual extern event IDPlcApplicationEvents_ResetApplicationAndRunWrittenEventHandler ResetApplicationAndRunWritten;
+        public virtual extern event IDPlcApplicationEvents_ResetApplicationWrittenEventHandler ResetApplicationWritten;
+        public virtual extern event IDPlcApplicationEvents_ResetOriginDeviceWrittenEventHandler ResetOriginDeviceWritten;
+        public virtual extern event IDPlcApplicationEvents_RestoreRetainsCompletedEventHandler RestoreRetainsCompleted;
+        public virtual extern event IDPlcApplicationEvents_SaveRetainsCompletedEventHandler SaveRetainsCompleted;
     }
     
     /// <summary>
@@ -188,6 +200,14 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(12)]
         public virtual extern short ContainsVariableInPlcSymbols([MarshalAs(UnmanagedType.BStr), In()] string Variable);
+        public virtual extern event IDPlcVariablesEvents_AbortReadVariablesEventHandler AbortReadVariables;
+        public virtual extern event IDPlcVariablesEvents_InvalidReadListEventHandler InvalidReadList;
+        public virtual extern event IDPlcVariablesEvents_ReadOnceInvalidReadListEventHandler ReadOnceInvalidReadList;
+        public virtual extern event IDPlcVariablesEvents_ReadOnceVariablesChangedEventHandler ReadOnceVariablesChanged;
+        public virtual extern event IDPlcVariablesEvents_ReadVariablesChangedEventHandler ReadVariablesChanged;
+        public virtual extern event IDPlcVariablesEvents_SymbolsEventHandler Symbols;
+        public virtual extern event IDPlcVariablesEvents_VariablesWrittenEventHandler VariablesWritten;
+        public virtual extern event IDPlcVariablesEvents_VariablesWritten2EventHandler VariablesWritten2;
     }
     
     /// <summary>
@@ -233,6 +253,18 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(11)]
         public virtual extern short ReadOnce([MarshalAs(UnmanagedType.I4), In()] int lHandle, [MarshalAs(UnmanagedType.I4), In()] int groupManagerHandle, [MarshalAs(UnmanagedType.I2), In()] short ModeOP);
+        public virtual extern event IDPositionEvents_ValidAxisChangedEventHandler ValidAxisChanged;
+        public virtual extern event IDPositionEvents_PositionChangedEventHandler PositionChanged;
+        public virtual extern event IDPositionEvents_DeltaChangedEventHandler DeltaChanged;
+        public virtual extern event IDPositionEvents_OffsetChangedEventHandler OffsetChanged;
+        public virtual extern event IDPositionEvents_EndposChangedEventHandler EndposChanged;
+        public virtual extern event IDPositionEvents_ValuesChangedEventHandler ValuesChanged;
+        public virtual extern event IDPositionEvents_ReadOnceValidAxisChangedEventHandler ReadOnceValidAxisChanged;
+        public virtual extern event IDPositionEvents_ReadOncePositionChangedEventHandler ReadOncePositionChanged;
+        public virtual extern event IDPositionEvents_ReadOnceDeltaChangedEventHandler ReadOnceDeltaChanged;
+        public virtual extern event IDPositionEvents_ReadOnceOffsetChangedEventHandler ReadOnceOffsetChanged;
+        public virtual extern event IDPositionEvents_ReadOnceEndposChangedEventHandler ReadOnceEndposChanged;
+        public virtual extern event IDPositionEvents_ReadOnceValuesChangedEventHandler ReadOnceValuesChanged;
     }
     
     /// <summary>
@@ -264,6 +296,8 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(6)]
         public virtual extern short ReadOnce([MarshalAs(UnmanagedType.I4), In()] int lHandle, [MarshalAs(UnmanagedType.I4), In()] int groupManagerHandle);
+        public virtual extern event IDProgStatusEvents_ValuesChangedEventHandler ValuesChanged;
+        public virtual extern event IDProgStatusEvents_ReadOnceValuesChangedEventHandler ReadOnceValuesChanged;
     }
     
     /// <summary>
@@ -287,6 +321,8 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadAccelerationEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDReadAccelerationEvents_ValueChanged2EventHandler ValueChanged2;
     }
     
     /// <summary>
@@ -310,6 +346,7 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern short Init([MarshalAs(UnmanagedType.I4), In()] int groupManagerHandle);
+        public virtual extern event IDReadActiveLineNumberEvents_ValueChangedEventHandler ValueChanged;
     }
     
     /// <summary>
@@ -333,6 +370,8 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadAngularOffsetEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDReadAngularOffsetEvents_ValueChanged2EventHandler ValueChanged2;
     }
     
     /// <summary>
@@ -356,6 +395,7 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern short Init([MarshalAs(UnmanagedType.I4), In()] int groupManagerHandle);
+        public virtual extern event IDReadChannelInfosEvents_ValueChangedEventHandler ValueChanged;
     }
     
     /// <summary>
@@ -379,6 +419,10 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadCncErrorEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDReadCncErrorEvents_ValueChanged2EventHandler ValueChanged2;
+        public virtual extern event IDReadCncErrorEvents_ValueChanged3EventHandler ValueChanged3;
+        public virtual extern event IDReadCncErrorEvents_ValueChanged4EventHandler ValueChanged4;
     }
     
     /// <summary>
@@ -402,6 +446,7 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern short Init([MarshalAs(UnmanagedType.I4), In()] int groupManagerHandle);
+        public virtual extern event IDReadDATEvents_ValueChangedEventHandler ValueChanged;
     }
     
     /// <summary>
@@ -425,6 +470,7 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadDriveAvailableEvents_ValueChangedEventHandler ValueChanged;
     }
     
     /// <summary>
@@ -448,6 +494,7 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDReadDriveErrorEvents_ValueChangedEventHandler ValueChanged;
     }
     
     /// <summary>
@@ -482,6 +529,10 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(8)]
         public virtual extern void FireAllValues();
+        public virtual extern event IDReadDuplicateAxisEvents_ValidChangedEventHandler ValidChanged;
+        public virtual extern event IDReadDuplicateAxisEvents_PositionChangedEventHandler PositionChanged;
+        public virtual extern event IDReadDuplicateAxisEvents_DeltaChangedEventHandler DeltaChanged;
+        public virtual extern event IDReadDuplicateAxisEvents_OffsetChangedEventHandler OffsetChanged;
     }
     
     /// <summary>
@@ -504,6 +555,7 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(2)]
         public virtual extern short ReadOnce([MarshalAs(UnmanagedType.I4), In()] int lHandle);
+        public virtual extern event IDReadDynOpCEvents_ReadOnceDynOpCEventHandler ReadOnceDynOpC;
     }
     
     /// <summary>
@@ -580,5 +632,8 @@ namespace FXServer
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(12)]
         public virtual extern short AddParameterReadOnce([MarshalAs(UnmanagedType.BStr), In()] string lpszPara, [MarshalAs(UnmanagedType.I4), In()] int nHandle);
+        public virtual extern event IDReadELSEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDReadELSEvents_ValueChanged2EventHandler ValueChanged2;
+        public virtual extern event IDReadELSEvents_ValueChanged3EventHandler ValueChanged3;
     }
 }

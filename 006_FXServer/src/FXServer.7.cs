@@ -278,6 +278,12 @@ namespace FXServer
         short FriendlyAttach([In] int groupManagerHandle);
         [DispId(7)]
         short GetCncAddress();
+        /// <summary>
+        /// The group manager's handle, the default member: each component's Init takes it as
+        /// groupManagerHandle.
+        /// </summary>
+        [DispId(0)]
+        int _Handle { [DispId(0)] get; }
     }
 
     /// <summary>

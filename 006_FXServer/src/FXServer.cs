@@ -83,7 +83,8 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
       }
       // The last sink is gone: the connection point is released and both fields are nulled, so the
       // next add calls Init again.
-      System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+      if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+          System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
       m_ConnectionPoint=null;
       m_aEventSinkHelpers=null;
       break;
@@ -133,7 +134,8 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
       if(count>1){
        break;
       }
-      System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+      if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+          System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
       m_ConnectionPoint=null;
       m_aEventSinkHelpers=null;
       break;
@@ -153,8 +155,35 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
  public IDReadSpindleCompleteEvents_EventProvider(object connectionPointContainer) : base() {
   m_ConnectionPointContainer=(System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)connectionPointContainer;
  }
+ event IDReadSpindleCompleteEvents_ValueChangedEventHandler IDReadSpindleCompleteEvents_Event.ValueChanged
+ {
+  add { this.add_ValueChanged(value); }
+  remove { this.remove_ValueChanged(value); }
+ }
+
+ event IDReadSpindleCompleteEvents_ValueChanged2EventHandler IDReadSpindleCompleteEvents_Event.ValueChanged2
+ {
+  add { this.add_ValueChanged2(value); }
+  remove { this.remove_ValueChanged2(value); }
+ }
+
+ private void Cleanup()
+ {
+  lock (this)
+  {
+   if (this.m_ConnectionPoint == null)
+    return;
+   foreach (IDReadSpindleCompleteEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+   if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+   this.m_ConnectionPoint = null;
+   this.m_aEventSinkHelpers = null;
+  }
+ }
+
  public void Dispose() {
-  Finalize();
+  Cleanup();
   System.GC.SuppressFinalize((object)this);
  }
 }

@@ -205,7 +205,8 @@ namespace FXServer
                                 // removed. The connection point is released and both fields are
                                 // set to null, so the next add_ call runs Init again and starts
                                 // from a fresh connection point.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -281,7 +282,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -353,7 +355,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -427,7 +430,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -499,7 +503,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -573,7 +578,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -645,7 +651,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -717,7 +724,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -789,7 +797,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -861,7 +870,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -933,7 +943,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -1005,7 +1016,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -1077,7 +1089,8 @@ namespace FXServer
                                 {
                                     return;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 return;
@@ -1105,14 +1118,107 @@ namespace FXServer
             return;
         }
 
+        event IDRunTimeSystemEvents_CncApplikationLoadedEventHandler IDRunTimeSystemEvents_Event.CncApplikationLoaded
+        {
+            add { this.add_CncApplikationLoaded(value); }
+            remove { this.remove_CncApplikationLoaded(value); }
+        }
+
+        event IDRunTimeSystemEvents_CncApplikationStateEventHandler IDRunTimeSystemEvents_Event.CncApplikationState
+        {
+            add { this.add_CncApplikationState(value); }
+            remove { this.remove_CncApplikationState(value); }
+        }
+
+        event IDRunTimeSystemEvents_PlcStateEventHandler IDRunTimeSystemEvents_Event.PlcState
+        {
+            add { this.add_PlcState(value); }
+            remove { this.remove_PlcState(value); }
+        }
+
+        event IDRunTimeSystemEvents_CncConfigurationEventHandler IDRunTimeSystemEvents_Event.CncConfiguration
+        {
+            add { this.add_CncConfiguration(value); }
+            remove { this.remove_CncConfiguration(value); }
+        }
+
+        event IDRunTimeSystemEvents_FBPlcNameEventHandler IDRunTimeSystemEvents_Event.FBPlcName
+        {
+            add { this.add_FBPlcName(value); }
+            remove { this.remove_FBPlcName(value); }
+        }
+
+        event IDRunTimeSystemEvents_RTSWaitForInteractionEventHandler IDRunTimeSystemEvents_Event.RTSWaitForInteraction
+        {
+            add { this.add_RTSWaitForInteraction(value); }
+            remove { this.remove_RTSWaitForInteraction(value); }
+        }
+
+        event IDRunTimeSystemEvents_ServerInitializationFinishedEventHandler IDRunTimeSystemEvents_Event.ServerInitializationFinished
+        {
+            add { this.add_ServerInitializationFinished(value); }
+            remove { this.remove_ServerInitializationFinished(value); }
+        }
+
+        event IDRunTimeSystemEvents_ServerReinitializationStartedEventHandler IDRunTimeSystemEvents_Event.ServerReinitializationStarted
+        {
+            add { this.add_ServerReinitializationStarted(value); }
+            remove { this.remove_ServerReinitializationStarted(value); }
+        }
+
+        event IDRunTimeSystemEvents_ScanNetworkChangedEventHandler IDRunTimeSystemEvents_Event.ScanNetworkChanged
+        {
+            add { this.add_ScanNetworkChanged(value); }
+            remove { this.remove_ScanNetworkChanged(value); }
+        }
+
+        event IDRunTimeSystemEvents_ScanNetworkCompletedEventHandler IDRunTimeSystemEvents_Event.ScanNetworkCompleted
+        {
+            add { this.add_ScanNetworkCompleted(value); }
+            remove { this.remove_ScanNetworkCompleted(value); }
+        }
+
+        event IDRunTimeSystemEvents_UploadSupportFileStartedEventHandler IDRunTimeSystemEvents_Event.UploadSupportFileStarted
+        {
+            add { this.add_UploadSupportFileStarted(value); }
+            remove { this.remove_UploadSupportFileStarted(value); }
+        }
+
+        event IDRunTimeSystemEvents_UploadSupportFileFinishedEventHandler IDRunTimeSystemEvents_Event.UploadSupportFileFinished
+        {
+            add { this.add_UploadSupportFileFinished(value); }
+            remove { this.remove_UploadSupportFileFinished(value); }
+        }
+
+        event IDRunTimeSystemEvents_RTSWaitForInteraction2EventHandler IDRunTimeSystemEvents_Event.RTSWaitForInteraction2
+        {
+            add { this.add_RTSWaitForInteraction2(value); }
+            remove { this.remove_RTSWaitForInteraction2(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDRunTimeSystemEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Dispose calls this.Finalize, which is not shown here, and then stops the runtime from
-        /// finalizing the object a second time. Keep the two calls in this order so that cleanup
+        /// Dispose calls this.Cleanup, which unadvises every sink, and then stops the runtime from
+        /// finalizing the object. Keep the two calls in this order so that cleanup
         /// does not run twice.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
             return;
         }

@@ -120,7 +120,8 @@ namespace FXServer
                             if (numHelpers == 1)
                             {
                                 // Release the ConnectionPoint only if we are not publishing events anymore.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 // With the list emptied, both fields go back to null so the
                                 // provider returns to its state before the first add.
                                 m_ConnectionPoint = null;
@@ -201,7 +202,8 @@ namespace FXServer
                             if (numHelpers == 1)
                             {
                                 // Release the ConnectionPoint only if we are not publishing events anymore.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -277,7 +279,8 @@ namespace FXServer
                             if (numHelpers == 1)
                             {
                                 // Release the ConnectionPoint only if we are not publishing events anymore.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -353,7 +356,8 @@ namespace FXServer
                             if (numHelpers == 1)
                             {
                                 // Release the ConnectionPoint only if we are not publishing events anymore.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -377,13 +381,52 @@ namespace FXServer
         {
             m_ConnectionPointContainer = (IConnectionPointContainer)objWhereFrom;
         }
+        event IDAxisTravelLimitsEvents_DynValueChangedEventHandler IDAxisTravelLimitsEvents_Event.DynValueChanged
+        {
+            add { this.add_DynValueChanged(value); }
+            remove { this.remove_DynValueChanged(value); }
+        }
+
+        event IDAxisTravelLimitsEvents_StaticValueChangedEventHandler IDAxisTravelLimitsEvents_Event.StaticValueChanged
+        {
+            add { this.add_StaticValueChanged(value); }
+            remove { this.remove_StaticValueChanged(value); }
+        }
+
+        event IDAxisTravelLimitsEvents_StaticValueChanged2EventHandler IDAxisTravelLimitsEvents_Event.StaticValueChanged2
+        {
+            add { this.add_StaticValueChanged2(value); }
+            remove { this.remove_StaticValueChanged2(value); }
+        }
+
+        event IDAxisTravelLimitsEvents_ReadOnceDynValueEventHandler IDAxisTravelLimitsEvents_Event.ReadOnceDynValue
+        {
+            add { this.add_ReadOnceDynValue(value); }
+            remove { this.remove_ReadOnceDynValue(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDAxisTravelLimitsEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Runs the finalizer's cleanup now, then suppresses finalization so it doesn't run a
+        /// Runs the cleanup now, then suppresses finalization so it doesn't run a
         /// second time.
         /// </summary>
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             GC.SuppressFinalize(this);
         }
     }

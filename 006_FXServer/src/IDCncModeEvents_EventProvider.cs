@@ -113,7 +113,8 @@ namespace FXServer
                                 }
                                 // That was the last sink, so the connection point is released. The
                                 // next add_ will call Init again.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -189,7 +190,8 @@ namespace FXServer
                                 }
                                 // The connection is released only when the list held a single
                                 // sink, whatever event that sink served.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -260,7 +262,8 @@ namespace FXServer
                                 {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -330,7 +333,8 @@ namespace FXServer
                                 {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -360,11 +364,50 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer)container;
         }
 
+        event IDCncModeEvents_ValueChangedEventHandler IDCncModeEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDCncModeEvents_CncModeWrittenEventHandler IDCncModeEvents_Event.CncModeWritten
+        {
+            add { this.add_CncModeWritten(value); }
+            remove { this.remove_CncModeWritten(value); }
+        }
+
+        event IDCncModeEvents_ReadOnceValueEventHandler IDCncModeEvents_Event.ReadOnceValue
+        {
+            add { this.add_ReadOnceValue(value); }
+            remove { this.remove_ReadOnceValue(value); }
+        }
+
+        event IDCncModeEvents_CncModeWritten2EventHandler IDCncModeEvents_Event.CncModeWritten2
+        {
+            add { this.add_CncModeWritten2(value); }
+            remove { this.remove_CncModeWritten2(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDCncModeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Calls Finalize directly, then SuppressFinalize so the runtime does not run it a
-            // second time.
-            Finalize();
+            // Calls Cleanup directly, then SuppressFinalize so the runtime does not finalize the
+            // object later.
+            Cleanup();
             GC.SuppressFinalize(this);
         }
 

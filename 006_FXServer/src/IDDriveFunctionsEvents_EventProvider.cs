@@ -111,7 +111,8 @@ namespace FXServer
                             {
                                 // Dropping the runtime callable wrapper releases the server's
                                 // connection point right away rather than at garbage collection.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 // With both fields null, the next add runs Init again and the next
                                 // remove is a no-op.
@@ -167,7 +168,8 @@ namespace FXServer
                             // The count is from before RemoveAt, so 1 means the list is now empty.
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -218,7 +220,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -268,7 +271,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -319,7 +323,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -370,7 +375,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -420,7 +426,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -470,7 +477,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -520,7 +528,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -571,7 +580,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -590,11 +600,86 @@ namespace FXServer
         {
             m_ConnectionPointContainer = ((IConnectionPointContainer)(container));
         }
+        event IDDriveFunctionsEvents_AbsolutePositionWrittenEventHandler IDDriveFunctionsEvents_Event.AbsolutePositionWritten
+        {
+            add { this.add_AbsolutePositionWritten(value); }
+            remove { this.remove_AbsolutePositionWritten(value); }
+        }
+
+        event IDDriveFunctionsEvents_TorqueDisabledEventHandler IDDriveFunctionsEvents_Event.TorqueDisabled
+        {
+            add { this.add_TorqueDisabled(value); }
+            remove { this.remove_TorqueDisabled(value); }
+        }
+
+        event IDDriveFunctionsEvents_ReferenceDisabledEventHandler IDDriveFunctionsEvents_Event.ReferenceDisabled
+        {
+            add { this.add_ReferenceDisabled(value); }
+            remove { this.remove_ReferenceDisabled(value); }
+        }
+
+        event IDDriveFunctionsEvents_HaltRunChangedEventHandler IDDriveFunctionsEvents_Event.HaltRunChanged
+        {
+            add { this.add_HaltRunChanged(value); }
+            remove { this.remove_HaltRunChanged(value); }
+        }
+
+        event IDDriveFunctionsEvents_ServoControlledAxisDisabledEventHandler IDDriveFunctionsEvents_Event.ServoControlledAxisDisabled
+        {
+            add { this.add_ServoControlledAxisDisabled(value); }
+            remove { this.remove_ServoControlledAxisDisabled(value); }
+        }
+
+        event IDDriveFunctionsEvents_ChangeStatusAllAssignedDriveCompletedEventHandler IDDriveFunctionsEvents_Event.ChangeStatusAllAssignedDriveCompleted
+        {
+            add { this.add_ChangeStatusAllAssignedDriveCompleted(value); }
+            remove { this.remove_ChangeStatusAllAssignedDriveCompleted(value); }
+        }
+
+        event IDDriveFunctionsEvents_EPSMTypeReadEventHandler IDDriveFunctionsEvents_Event.EPSMTypeRead
+        {
+            add { this.add_EPSMTypeRead(value); }
+            remove { this.remove_EPSMTypeRead(value); }
+        }
+
+        event IDDriveFunctionsEvents_EPSMCommandCompletedEventHandler IDDriveFunctionsEvents_Event.EPSMCommandCompleted
+        {
+            add { this.add_EPSMCommandCompleted(value); }
+            remove { this.remove_EPSMCommandCompleted(value); }
+        }
+
+        event IDDriveFunctionsEvents_WriteAxisHomeStatusCompletedEventHandler IDDriveFunctionsEvents_Event.WriteAxisHomeStatusCompleted
+        {
+            add { this.add_WriteAxisHomeStatusCompleted(value); }
+            remove { this.remove_WriteAxisHomeStatusCompleted(value); }
+        }
+
+        event IDDriveFunctionsEvents_WriteSuspendCncControlCompletedEventHandler IDDriveFunctionsEvents_Event.WriteSuspendCncControlCompleted
+        {
+            add { this.add_WriteSuspendCncControlCompleted(value); }
+            remove { this.remove_WriteSuspendCncControlCompleted(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDriveFunctionsEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs the finalizer found by reflection on this type. SuppressFinalize then stops the
+            // Unadvises every sink and releases the connection point. SuppressFinalize then stops the
             // garbage collector from running it a second time.
-            GetType().GetMethod("Finalize", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(this, null);
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }

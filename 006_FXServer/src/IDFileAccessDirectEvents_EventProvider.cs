@@ -80,7 +80,8 @@ namespace FXServer
                                 // event is removed, because all events share it.
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -142,7 +143,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -200,7 +202,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -259,7 +262,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -318,7 +322,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -377,7 +382,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -435,7 +441,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -494,7 +501,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(eventSinkHelper.m_dwCookie);
                                 if (count == 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -514,11 +522,27 @@ namespace FXServer
 
         #region IDisposable
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDFileAccessDirectEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>IDisposable.Dispose method.</summary>
         public void Dispose()
         {
             // Take this object off the finalisation queue and prevent finalisation
             // to avoid duplicated efforts.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
 

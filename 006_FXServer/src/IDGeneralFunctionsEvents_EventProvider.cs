@@ -117,7 +117,8 @@ namespace FXServer
                             {
                                 // ReleaseComObject drops the wrapper's reference to the connection
                                 // point. Nulling both fields lets the next add call Init again.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -182,7 +183,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -244,7 +246,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -306,7 +309,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -368,7 +372,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -430,7 +435,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -492,7 +498,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -554,7 +561,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -616,7 +624,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -678,7 +687,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -740,7 +750,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -802,7 +813,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -864,7 +876,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -926,7 +939,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -988,7 +1002,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1050,7 +1065,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1112,7 +1128,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1174,7 +1191,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1236,7 +1254,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1297,7 +1316,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1359,7 +1379,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1420,7 +1441,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1482,7 +1504,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1544,7 +1567,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1606,7 +1630,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1668,7 +1693,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1728,7 +1754,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1790,7 +1817,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1851,7 +1879,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1913,7 +1942,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -1973,7 +2003,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2034,7 +2065,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2096,7 +2128,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2158,7 +2191,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2219,7 +2253,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2281,7 +2316,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2342,7 +2378,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2403,7 +2440,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2465,7 +2503,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2527,7 +2566,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2587,7 +2627,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2648,7 +2689,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -2672,13 +2714,280 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer) container;
         }
         
+        event IDGeneralFunctionsEvents_JogIncrementWrittenEventHandler IDGeneralFunctionsEvents_Event.JogIncrementWritten
+        {
+            add { this.add_JogIncrementWritten(value); }
+            remove { this.remove_JogIncrementWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_CncModeWrittenEventHandler IDGeneralFunctionsEvents_Event.CncModeWritten
+        {
+            add { this.add_CncModeWritten(value); }
+            remove { this.remove_CncModeWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_VariableWrittenEventHandler IDGeneralFunctionsEvents_Event.VariableWritten
+        {
+            add { this.add_VariableWritten(value); }
+            remove { this.remove_VariableWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStartEventHandler IDGeneralFunctionsEvents_Event.OnCncStart
+        {
+            add { this.add_OnCncStart(value); }
+            remove { this.remove_OnCncStart(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStopEventHandler IDGeneralFunctionsEvents_Event.OnCncStop
+        {
+            add { this.add_OnCncStop(value); }
+            remove { this.remove_OnCncStop(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncResetEventHandler IDGeneralFunctionsEvents_Event.OnCncReset
+        {
+            add { this.add_OnCncReset(value); }
+            remove { this.remove_OnCncReset(value); }
+        }
+
+        event IDGeneralFunctionsEvents_ProgramActivatedEventHandler IDGeneralFunctionsEvents_Event.ProgramActivated
+        {
+            add { this.add_ProgramActivated(value); }
+            remove { this.remove_ProgramActivated(value); }
+        }
+
+        event IDGeneralFunctionsEvents_GlobalErrorHandlerEventHandler IDGeneralFunctionsEvents_Event.GlobalErrorHandler
+        {
+            add { this.add_GlobalErrorHandler(value); }
+            remove { this.remove_GlobalErrorHandler(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStartIndepChannelEventHandler IDGeneralFunctionsEvents_Event.OnCncStartIndepChannel
+        {
+            add { this.add_OnCncStartIndepChannel(value); }
+            remove { this.remove_OnCncStartIndepChannel(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStopIndepChannelEventHandler IDGeneralFunctionsEvents_Event.OnCncStopIndepChannel
+        {
+            add { this.add_OnCncStopIndepChannel(value); }
+            remove { this.remove_OnCncStopIndepChannel(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncResetIndepChannelEventHandler IDGeneralFunctionsEvents_Event.OnCncResetIndepChannel
+        {
+            add { this.add_OnCncResetIndepChannel(value); }
+            remove { this.remove_OnCncResetIndepChannel(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncEmcyRetractEventHandler IDGeneralFunctionsEvents_Event.OnCncEmcyRetract
+        {
+            add { this.add_OnCncEmcyRetract(value); }
+            remove { this.remove_OnCncEmcyRetract(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncEmcyRetractIndepChannelEventHandler IDGeneralFunctionsEvents_Event.OnCncEmcyRetractIndepChannel
+        {
+            add { this.add_OnCncEmcyRetractIndepChannel(value); }
+            remove { this.remove_OnCncEmcyRetractIndepChannel(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncSkipEventHandler IDGeneralFunctionsEvents_Event.OnCncSkip
+        {
+            add { this.add_OnCncSkip(value); }
+            remove { this.remove_OnCncSkip(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncSkipIndepChannelEventHandler IDGeneralFunctionsEvents_Event.OnCncSkipIndepChannel
+        {
+            add { this.add_OnCncSkipIndepChannel(value); }
+            remove { this.remove_OnCncSkipIndepChannel(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncM01EventHandler IDGeneralFunctionsEvents_Event.OnCncM01
+        {
+            add { this.add_OnCncM01(value); }
+            remove { this.remove_OnCncM01(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncM01IndepChannelEventHandler IDGeneralFunctionsEvents_Event.OnCncM01IndepChannel
+        {
+            add { this.add_OnCncM01IndepChannel(value); }
+            remove { this.remove_OnCncM01IndepChannel(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncAxisRecallEventHandler IDGeneralFunctionsEvents_Event.OnCncAxisRecall
+        {
+            add { this.add_OnCncAxisRecall(value); }
+            remove { this.remove_OnCncAxisRecall(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncAxisRecallIndepChannelEventHandler IDGeneralFunctionsEvents_Event.OnCncAxisRecallIndepChannel
+        {
+            add { this.add_OnCncAxisRecallIndepChannel(value); }
+            remove { this.remove_OnCncAxisRecallIndepChannel(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncCancelLagErrorEventHandler IDGeneralFunctionsEvents_Event.OnCncCancelLagError
+        {
+            add { this.add_OnCncCancelLagError(value); }
+            remove { this.remove_OnCncCancelLagError(value); }
+        }
+
+        event IDGeneralFunctionsEvents_JogIncrementWritten2EventHandler IDGeneralFunctionsEvents_Event.JogIncrementWritten2
+        {
+            add { this.add_JogIncrementWritten2(value); }
+            remove { this.remove_JogIncrementWritten2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_CncModeWritten2EventHandler IDGeneralFunctionsEvents_Event.CncModeWritten2
+        {
+            add { this.add_CncModeWritten2(value); }
+            remove { this.remove_CncModeWritten2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_VariableWritten2EventHandler IDGeneralFunctionsEvents_Event.VariableWritten2
+        {
+            add { this.add_VariableWritten2(value); }
+            remove { this.remove_VariableWritten2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStart2EventHandler IDGeneralFunctionsEvents_Event.OnCncStart2
+        {
+            add { this.add_OnCncStart2(value); }
+            remove { this.remove_OnCncStart2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStop2EventHandler IDGeneralFunctionsEvents_Event.OnCncStop2
+        {
+            add { this.add_OnCncStop2(value); }
+            remove { this.remove_OnCncStop2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncReset2EventHandler IDGeneralFunctionsEvents_Event.OnCncReset2
+        {
+            add { this.add_OnCncReset2(value); }
+            remove { this.remove_OnCncReset2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_ProgramActivated2EventHandler IDGeneralFunctionsEvents_Event.ProgramActivated2
+        {
+            add { this.add_ProgramActivated2(value); }
+            remove { this.remove_ProgramActivated2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStartIndepChannel2EventHandler IDGeneralFunctionsEvents_Event.OnCncStartIndepChannel2
+        {
+            add { this.add_OnCncStartIndepChannel2(value); }
+            remove { this.remove_OnCncStartIndepChannel2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncStopIndepChannel2EventHandler IDGeneralFunctionsEvents_Event.OnCncStopIndepChannel2
+        {
+            add { this.add_OnCncStopIndepChannel2(value); }
+            remove { this.remove_OnCncStopIndepChannel2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncResetIndepChannel2EventHandler IDGeneralFunctionsEvents_Event.OnCncResetIndepChannel2
+        {
+            add { this.add_OnCncResetIndepChannel2(value); }
+            remove { this.remove_OnCncResetIndepChannel2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncEmcyRetract2EventHandler IDGeneralFunctionsEvents_Event.OnCncEmcyRetract2
+        {
+            add { this.add_OnCncEmcyRetract2(value); }
+            remove { this.remove_OnCncEmcyRetract2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncEmcyRetractIndepChannel2EventHandler IDGeneralFunctionsEvents_Event.OnCncEmcyRetractIndepChannel2
+        {
+            add { this.add_OnCncEmcyRetractIndepChannel2(value); }
+            remove { this.remove_OnCncEmcyRetractIndepChannel2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncSkip2EventHandler IDGeneralFunctionsEvents_Event.OnCncSkip2
+        {
+            add { this.add_OnCncSkip2(value); }
+            remove { this.remove_OnCncSkip2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncSkipIndepChannel2EventHandler IDGeneralFunctionsEvents_Event.OnCncSkipIndepChannel2
+        {
+            add { this.add_OnCncSkipIndepChannel2(value); }
+            remove { this.remove_OnCncSkipIndepChannel2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncM012EventHandler IDGeneralFunctionsEvents_Event.OnCncM012
+        {
+            add { this.add_OnCncM012(value); }
+            remove { this.remove_OnCncM012(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncM01IndepChannel2EventHandler IDGeneralFunctionsEvents_Event.OnCncM01IndepChannel2
+        {
+            add { this.add_OnCncM01IndepChannel2(value); }
+            remove { this.remove_OnCncM01IndepChannel2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncAxisRecall2EventHandler IDGeneralFunctionsEvents_Event.OnCncAxisRecall2
+        {
+            add { this.add_OnCncAxisRecall2(value); }
+            remove { this.remove_OnCncAxisRecall2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncAxisRecallIndepChannel2EventHandler IDGeneralFunctionsEvents_Event.OnCncAxisRecallIndepChannel2
+        {
+            add { this.add_OnCncAxisRecallIndepChannel2(value); }
+            remove { this.remove_OnCncAxisRecallIndepChannel2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncCancelLagError2EventHandler IDGeneralFunctionsEvents_Event.OnCncCancelLagError2
+        {
+            add { this.add_OnCncCancelLagError2(value); }
+            remove { this.remove_OnCncCancelLagError2(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnSkipLevelWrittenEventHandler IDGeneralFunctionsEvents_Event.OnSkipLevelWritten
+        {
+            add { this.add_OnSkipLevelWritten(value); }
+            remove { this.remove_OnSkipLevelWritten(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncResetCompletedEventHandler IDGeneralFunctionsEvents_Event.OnCncResetCompleted
+        {
+            add { this.add_OnCncResetCompleted(value); }
+            remove { this.remove_OnCncResetCompleted(value); }
+        }
+
+        event IDGeneralFunctionsEvents_OnCncResetIndepChannelCompletedEventHandler IDGeneralFunctionsEvents_Event.OnCncResetIndepChannelCompleted
+        {
+            add { this.add_OnCncResetIndepChannelCompleted(value); }
+            remove { this.remove_OnCncResetIndepChannelCompleted(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDGeneralFunctionsEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         // IDisposable Interface
         public void Dispose()
         {
-            // Invoking the Object.Finalize MethodInfo through reflection dispatches to this type's
-            // own Finalize, so Dispose runs that cleanup immediately. SuppressFinalize then stops
+            // Cleanup unadvises every sink and releases the connection point, so Dispose runs that
+            // cleanup immediately. SuppressFinalize then stops
             // the garbage collector from running it a second time.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

@@ -82,7 +82,8 @@ namespace FXServer
                                 {
                                     // With no sinks left the connection point is released and both
                                     // fields reset, so the next add starts over through Init.
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -102,11 +103,27 @@ namespace FXServer
 
         #region IDisposable
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDMdiCommandEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>IDisposable.Dispose method.</summary>
         public void Dispose()
         {
             // Take this object off the finalisation queue and prevent finalisation
             // to avoid duplicated efforts.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
 

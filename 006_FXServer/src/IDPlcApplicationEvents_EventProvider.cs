@@ -150,7 +150,8 @@ namespace FXServer
                                 // list, counting all event types. The connection point is released
                                 // and both fields are cleared, so the next add goes through Init
                                 // again.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -238,7 +239,8 @@ namespace FXServer
                             {
                                 // Cleanup is triggered by the total count across all events, not
                                 // by how many ApplicationInfoRead handlers there are.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -319,7 +321,8 @@ namespace FXServer
                             {
                                 // Last sink removed; the next add repeats the connection point
                                 // lookup.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -398,7 +401,8 @@ namespace FXServer
                             {
                                 // Last sink removed; the connection point is released and the list
                                 // is dropped.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -477,7 +481,8 @@ namespace FXServer
                             {
                                 // The connection point is released only when no helper of any
                                 // event type is left.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -556,7 +561,8 @@ namespace FXServer
                             if (aCount == 1)
                             {
                                 // Last sink removed; the next add repeats Init.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -635,7 +641,8 @@ namespace FXServer
                             {
                                 // Release happens once, when the last helper is removed, whatever
                                 // its event type.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -714,7 +721,8 @@ namespace FXServer
                             {
                                 // Last sink removed; both fields are cleared together to keep the
                                 // null invariant.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -792,7 +800,8 @@ namespace FXServer
                             if (aCount == 1)
                             {
                                 // Last sink removed; the connection point is released.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -870,7 +879,8 @@ namespace FXServer
                             if (aCount == 1)
                             {
                                 // Last sink removed; the connection point is released.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -948,7 +958,8 @@ namespace FXServer
                             if (aCount == 1)
                             {
                                 // Last sink removed; the connection point is released.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1026,7 +1037,8 @@ namespace FXServer
                             if (aCount == 1)
                             {
                                 // Last sink removed; the connection point is released.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1059,9 +1071,96 @@ namespace FXServer
 
         #region IDisposable Members
 
+        event IDPlcApplicationEvents_ApplicationInfoReadEventHandler IDPlcApplicationEvents_Event.ApplicationInfoRead
+        {
+            add { this.add_ApplicationInfoRead(value); }
+            remove { this.remove_ApplicationInfoRead(value); }
+        }
+
+        event IDPlcApplicationEvents_ApplicationListReadEventHandler IDPlcApplicationEvents_Event.ApplicationListRead
+        {
+            add { this.add_ApplicationListRead(value); }
+            remove { this.remove_ApplicationListRead(value); }
+        }
+
+        event IDPlcApplicationEvents_ApplicationStatusReadEventHandler IDPlcApplicationEvents_Event.ApplicationStatusRead
+        {
+            add { this.add_ApplicationStatusRead(value); }
+            remove { this.remove_ApplicationStatusRead(value); }
+        }
+
+        event IDPlcApplicationEvents_ApplicationStatusWrittenEventHandler IDPlcApplicationEvents_Event.ApplicationStatusWritten
+        {
+            add { this.add_ApplicationStatusWritten(value); }
+            remove { this.remove_ApplicationStatusWritten(value); }
+        }
+
+        event IDPlcApplicationEvents_NCKNVRAMClearedEventHandler IDPlcApplicationEvents_Event.NCKNVRAMCleared
+        {
+            add { this.add_NCKNVRAMCleared(value); }
+            remove { this.remove_NCKNVRAMCleared(value); }
+        }
+
+        event IDPlcApplicationEvents_RegisterBootApplicationWrittenEventHandler IDPlcApplicationEvents_Event.RegisterBootApplicationWritten
+        {
+            add { this.add_RegisterBootApplicationWritten(value); }
+            remove { this.remove_RegisterBootApplicationWritten(value); }
+        }
+
+        event IDPlcApplicationEvents_ReloadBootApplicationWrittenEventHandler IDPlcApplicationEvents_Event.ReloadBootApplicationWritten
+        {
+            add { this.add_ReloadBootApplicationWritten(value); }
+            remove { this.remove_ReloadBootApplicationWritten(value); }
+        }
+
+        event IDPlcApplicationEvents_ResetApplicationAndRunWrittenEventHandler IDPlcApplicationEvents_Event.ResetApplicationAndRunWritten
+        {
+            add { this.add_ResetApplicationAndRunWritten(value); }
+            remove { this.remove_ResetApplicationAndRunWritten(value); }
+        }
+
+        event IDPlcApplicationEvents_ResetApplicationWrittenEventHandler IDPlcApplicationEvents_Event.ResetApplicationWritten
+        {
+            add { this.add_ResetApplicationWritten(value); }
+            remove { this.remove_ResetApplicationWritten(value); }
+        }
+
+        event IDPlcApplicationEvents_ResetOriginDeviceWrittenEventHandler IDPlcApplicationEvents_Event.ResetOriginDeviceWritten
+        {
+            add { this.add_ResetOriginDeviceWritten(value); }
+            remove { this.remove_ResetOriginDeviceWritten(value); }
+        }
+
+        event IDPlcApplicationEvents_RestoreRetainsCompletedEventHandler IDPlcApplicationEvents_Event.RestoreRetainsCompleted
+        {
+            add { this.add_RestoreRetainsCompleted(value); }
+            remove { this.remove_RestoreRetainsCompleted(value); }
+        }
+
+        event IDPlcApplicationEvents_SaveRetainsCompletedEventHandler IDPlcApplicationEvents_Event.SaveRetainsCompleted
+        {
+            add { this.add_SaveRetainsCompleted(value); }
+            remove { this.remove_SaveRetainsCompleted(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDPlcApplicationEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             GC.SuppressFinalize(this);
         }
         #endregion

@@ -153,7 +153,8 @@ namespace FXServer
                             // are cleared, so the next add runs Init.
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -203,7 +204,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -253,7 +255,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -303,7 +306,8 @@ namespace FXServer
                             m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
                             if ((count <= 1))
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -322,11 +326,50 @@ namespace FXServer
         {
             m_ConnectionPointContainer = ((IConnectionPointContainer)(container));
         }
+        event IDReadCncErrorEvents_ValueChangedEventHandler IDReadCncErrorEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDReadCncErrorEvents_ValueChanged2EventHandler IDReadCncErrorEvents_Event.ValueChanged2
+        {
+            add { this.add_ValueChanged2(value); }
+            remove { this.remove_ValueChanged2(value); }
+        }
+
+        event IDReadCncErrorEvents_ValueChanged3EventHandler IDReadCncErrorEvents_Event.ValueChanged3
+        {
+            add { this.add_ValueChanged3(value); }
+            remove { this.remove_ValueChanged3(value); }
+        }
+
+        event IDReadCncErrorEvents_ValueChanged4EventHandler IDReadCncErrorEvents_Event.ValueChanged4
+        {
+            add { this.add_ValueChanged4(value); }
+            remove { this.remove_ValueChanged4(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadCncErrorEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs the finalizer found by reflection. SuppressFinalize keeps the garbage collector
+            // Runs the cleanup. SuppressFinalize keeps the garbage collector
             // from running it again.
-            GetType().GetMethod("Finalize", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(this, null);
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }

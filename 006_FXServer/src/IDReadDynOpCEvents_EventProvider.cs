@@ -71,7 +71,8 @@ namespace FXServer
 						m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 						if (helperCount == 1)
 						{
-							Marshal.ReleaseComObject( m_ConnectionPoint ) ;
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject( m_ConnectionPoint ) ;
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
@@ -87,9 +88,30 @@ namespace FXServer
 		}
 
         
+		event IDReadDynOpCEvents_ReadOnceDynOpCEventHandler IDReadDynOpCEvents_Event.ReadOnceDynOpC
+		{
+			add { this.add_ReadOnceDynOpC(value); }
+			remove { this.remove_ReadOnceDynOpC(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadDynOpCEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose ()
 		{
-			Finalize ();
+			Cleanup ();
 			GC.SuppressFinalize (this);
 		}
 	}

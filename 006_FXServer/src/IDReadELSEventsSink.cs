@@ -173,7 +173,8 @@ namespace FXServer
                                 // reset so the next add calls Init again.
                                 if ((tmpCount == 1))
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -226,7 +227,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
                                 if ((tmpCount == 1))
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -277,7 +279,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
                                 if ((tmpCount == 1))
                                 {
-                                    Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (Marshal.IsComObject(m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                 }
@@ -298,12 +301,27 @@ namespace FXServer
         {
             m_ConnectionPointContainer = ((IConnectionPointContainer)(connectionPointContainerObject));
         }
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadELSEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Finalize belongs to the rest of this partial class; suppressing finalization afterwards
+        /// Cleanup unadvises every sink and releases the connection point; suppressing finalization afterwards
         /// keeps that cleanup from running a second time.
         /// </summary>
         public void Dispose() {
-            Finalize();
+            Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }

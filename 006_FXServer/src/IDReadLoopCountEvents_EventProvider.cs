@@ -62,7 +62,8 @@ namespace FXServer
                             // connection point is released.
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -112,7 +113,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -128,13 +130,40 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer) RCWofConnectionPointContainter;
         }
         
+        event IDReadLoopCountEvents_ValueChangedEventHandler IDReadLoopCountEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDReadLoopCountEvents_ValueChanged2EventHandler IDReadLoopCountEvents_Event.ValueChanged2
+        {
+            add { this.add_ValueChanged2(value); }
+            remove { this.remove_ValueChanged2(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadLoopCountEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary>
-        /// Finalize lives in another part of this partial class; suppression prevents it running
-        /// twice.
+        /// Cleanup unadvises every sink and releases the connection point; suppression prevents a
+        /// finalizer run.
         /// </summary>
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

@@ -83,7 +83,8 @@ namespace FXServer
                                 }
                                 // The last sink is gone, so the connection point is released and
                                 // the next add_ calls Init again.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -111,10 +112,31 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer)container;
         }
 
+        event IDReadOffsetOnBlockEvents_ValueChangedEventHandler IDReadOffsetOnBlockEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadOffsetOnBlockEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
             // Called directly; SuppressFinalize then prevents a second run by the runtime.
-            Finalize();
+            Cleanup();
             GC.SuppressFinalize(this);
         }
     }

@@ -79,7 +79,8 @@ namespace FXServer
 						// the connection point is released and the next add calls Init again.
 						if (helperCount == 1)
 						{
-							Marshal.ReleaseComObject( m_ConnectionPoint ) ;
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject( m_ConnectionPoint ) ;
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
@@ -130,7 +131,8 @@ namespace FXServer
 						m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 						if (helperCount == 1)
 						{
-							Marshal.ReleaseComObject( m_ConnectionPoint ) ;
+							if (Marshal.IsComObject(m_ConnectionPoint))
+								Marshal.ReleaseComObject( m_ConnectionPoint ) ;
 							m_ConnectionPoint = null;
 							m_aEventSinkHelpers = null;
 						}
@@ -145,13 +147,40 @@ namespace FXServer
 		}
 
 
+		event IDReadProgramTreeEvents_ValueChangedEventHandler IDReadProgramTreeEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		event IDReadProgramTreeEvents_MainProgramChangedEventHandler IDReadProgramTreeEvents_Event.MainProgramChanged
+		{
+			add { this.add_MainProgramChanged(value); }
+			remove { this.remove_MainProgramChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadProgramTreeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Finalize is not shown in this file; SuppressFinalize stops the runtime from running it a
-		/// second time.
+		/// Cleanup unadvises every sink and releases the connection point; SuppressFinalize stops
+		/// the runtime from finalizing the object.
 		/// </summary>
 		public void Dispose ()
 		{
-			Finalize ();
+			Cleanup ();
 			GC.SuppressFinalize (this);
 		}
 	}

@@ -82,7 +82,8 @@ namespace FXServer
                         // it up again.
                         if (count <= 1)
                         {
-                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
                             this.m_ConnectionPoint = null;
                             this.m_aEventSinkHelpers = null;
                         }
@@ -100,9 +101,30 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer)RCWofConnectionPointContainter;
         }
 
+        event IDReadSystemMessageEvents_ValueChangedEventHandler IDReadSystemMessageEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadSystemMessageEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

@@ -88,7 +88,8 @@ namespace FXServer
                             // the connection point is released and the next add runs Init again.
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 // Nulling the list puts the provider back in the never-used state.
                                 this.m_aEventSinkHelpers = null;
@@ -139,7 +140,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -189,7 +191,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -239,7 +242,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -289,7 +293,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -309,11 +314,56 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer) RCWofConnectionPointContainter;
         }
         
+        event IDToolEvents_ToolDataChangedEventHandler IDToolEvents_Event.ToolDataChanged
+        {
+            add { this.add_ToolDataChanged(value); }
+            remove { this.remove_ToolDataChanged(value); }
+        }
+
+        event IDToolEvents_ToolDataWrittenEventHandler IDToolEvents_Event.ToolDataWritten
+        {
+            add { this.add_ToolDataWritten(value); }
+            remove { this.remove_ToolDataWritten(value); }
+        }
+
+        event IDToolEvents_DynamicToolDataWrittenEventHandler IDToolEvents_Event.DynamicToolDataWritten
+        {
+            add { this.add_DynamicToolDataWritten(value); }
+            remove { this.remove_DynamicToolDataWritten(value); }
+        }
+
+        event IDToolEvents_ToolManagerDataChangedEventHandler IDToolEvents_Event.ToolManagerDataChanged
+        {
+            add { this.add_ToolManagerDataChanged(value); }
+            remove { this.remove_ToolManagerDataChanged(value); }
+        }
+
+        event IDToolEvents_ToolManagerToolWrittenEventHandler IDToolEvents_Event.ToolManagerToolWritten
+        {
+            add { this.add_ToolManagerToolWritten(value); }
+            remove { this.remove_ToolManagerToolWritten(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDToolEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Finalize is defined in another part of this partial class; suppressing afterwards
+            // Cleanup unadvises every sink and releases the connection point; suppressing afterwards
             // keeps the GC from running it a second time.
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

@@ -59,7 +59,8 @@ namespace FXServer
                             // so the next add calls Init.
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -109,7 +110,8 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (num2 <= 1)
                             {
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                             }
@@ -125,9 +127,36 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer) RCWofConnectionPointContainter;
         }
         
+        event IDUniteTestEvents_lineEventHandler IDUniteTestEvents_Event.line
+        {
+            add { this.add_line(value); }
+            remove { this.remove_line(value); }
+        }
+
+        event IDUniteTestEvents_FileTransferStatusEventHandler IDUniteTestEvents_Event.FileTransferStatus
+        {
+            add { this.add_FileTransferStatus(value); }
+            remove { this.remove_FileTransferStatus(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDUniteTestEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
     }

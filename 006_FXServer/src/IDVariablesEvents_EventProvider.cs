@@ -101,7 +101,8 @@ namespace FXServer
                                 }
                                 // The last sink is gone, so the connection point is released and
                                 // the next add_ calls Init again.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -172,7 +173,8 @@ namespace FXServer
                                 {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -243,7 +245,8 @@ namespace FXServer
                                 {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -315,7 +318,8 @@ namespace FXServer
                                 {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -386,7 +390,8 @@ namespace FXServer
                                 {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -457,7 +462,8 @@ namespace FXServer
                                 {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -486,11 +492,62 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer)container;
         }
 
+        event IDVariablesEvents_ValueChangedEventHandler IDVariablesEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDVariablesEvents_VariableWrittenEventHandler IDVariablesEvents_Event.VariableWritten
+        {
+            add { this.add_VariableWritten(value); }
+            remove { this.remove_VariableWritten(value); }
+        }
+
+        event IDVariablesEvents_ReadOnceValueChangedEventHandler IDVariablesEvents_Event.ReadOnceValueChanged
+        {
+            add { this.add_ReadOnceValueChanged(value); }
+            remove { this.remove_ReadOnceValueChanged(value); }
+        }
+
+        event IDVariablesEvents_VariableWritten2EventHandler IDVariablesEvents_Event.VariableWritten2
+        {
+            add { this.add_VariableWritten2(value); }
+            remove { this.remove_VariableWritten2(value); }
+        }
+
+        event IDVariablesEvents_ValueChanged2EventHandler IDVariablesEvents_Event.ValueChanged2
+        {
+            add { this.add_ValueChanged2(value); }
+            remove { this.remove_ValueChanged2(value); }
+        }
+
+        event IDVariablesEvents_ReadOnceValueChanged2EventHandler IDVariablesEvents_Event.ReadOnceValueChanged2
+        {
+            add { this.add_ReadOnceValueChanged2(value); }
+            remove { this.remove_ReadOnceValueChanged2(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDVariablesEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Calls Finalize directly; SuppressFinalize then keeps the runtime from running it a
+            // Calls Cleanup directly; SuppressFinalize then keeps the runtime from running it a
             // second time.
-            Finalize();
+            Cleanup();
             GC.SuppressFinalize(this);
         }
 

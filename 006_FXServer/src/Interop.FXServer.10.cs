@@ -181,7 +181,8 @@ namespace FXServer
 					// are nulled. A later add then runs Init and asks the container again.
 					if (count <= 1)
 					{
-						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						if (Marshal.IsComObject(m_ConnectionPoint))
+							Marshal.ReleaseComObject((object)m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -257,7 +258,8 @@ namespace FXServer
 					// point is shared, so it is released only here.
 					if (count <= 1)
 					{
-						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						if (Marshal.IsComObject(m_ConnectionPoint))
+							Marshal.ReleaseComObject((object)m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -277,6 +279,33 @@ namespace FXServer
 		public IDReadOperatorMessageEvents_EventProvider(object a)
 		{
 			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		event IDReadOperatorMessageEvents_ValueChangedEventHandler IDReadOperatorMessageEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		event IDReadOperatorMessageEvents_ValueChanged2EventHandler IDReadOperatorMessageEvents_Event.ValueChanged2
+		{
+			add { this.add_ValueChanged2(value); }
+			remove { this.remove_ValueChanged2(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadOperatorMessageEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
 		}
 
 		/// <summary>
@@ -421,7 +450,8 @@ namespace FXServer
 					// connection point is released and Init will rebuild it on the next add.
 					if (count <= 1)
 					{
-						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						if (Marshal.IsComObject(m_ConnectionPoint))
+							Marshal.ReleaseComObject((object)m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -437,6 +467,27 @@ namespace FXServer
 		public IDReadDriveErrorEvents_EventProvider(object a)
 		{
 			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		event IDReadDriveErrorEvents_ValueChangedEventHandler IDReadDriveErrorEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadDriveErrorEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
 		}
 
 		public void Dispose()
@@ -576,7 +627,8 @@ namespace FXServer
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
 					{
-						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						if (Marshal.IsComObject(m_ConnectionPoint))
+							Marshal.ReleaseComObject((object)m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -594,6 +646,27 @@ namespace FXServer
 			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
 		}
 
+		event IDDriveSafetyEvents_ValueChangedEventHandler IDDriveSafetyEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDDriveSafetyEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
 			Cleanup();
@@ -601,16 +674,6 @@ namespace FXServer
 		}
 	}
 
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
-	[Guid("25BCB1FB-E3F1-4743-8D54-428E7BA3D3B5")]
-	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-	[ComImport]
-	public interface IDMainCncDataEvents
-	{
-		[DispId(1)]
-		void Updated();
-	}
-	public delegate void IDMainCncDataEvents_UpdatedEventHandler();
 
 	[TypeLibType(TypeLibTypeFlags.FHidden)]
 	[ClassInterface(ClassInterfaceType.None)]
@@ -731,7 +794,8 @@ namespace FXServer
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
 					{
-						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						if (Marshal.IsComObject(m_ConnectionPoint))
+							Marshal.ReleaseComObject((object)m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -747,6 +811,27 @@ namespace FXServer
 		public IDMainCncDataEvents_EventProvider(object a)
 		{
 			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+		}
+
+		event IDMainCncDataEvents_UpdatedEventHandler IDMainCncDataEvents_Event.Updated
+		{
+			add { this.add_Updated(value); }
+			remove { this.remove_Updated(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDMainCncDataEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
 		}
 
 		public void Dispose()
@@ -886,7 +971,8 @@ namespace FXServer
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
 					{
-						Marshal.ReleaseComObject((object)m_ConnectionPoint);
+						if (Marshal.IsComObject(m_ConnectionPoint))
+							Marshal.ReleaseComObject((object)m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -904,6 +990,27 @@ namespace FXServer
 			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
 		}
 
+		event IDReadEquivalentAddressEvents_ValueChangedEventHandler IDReadEquivalentAddressEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadEquivalentAddressEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
 			Cleanup();
@@ -911,70 +1018,11 @@ namespace FXServer
 		}
 	}
 
-	[TypeLibType(TypeLibTypeFlags.FHidden)]
-	[Guid("fea6463b-4117-4d6d-8206-547e17674976")]
-	[ComImport]
-	[InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-	public interface IDDriveParameterEvents
-	{
-		/// <summary>
-		/// The DispIds must match the server's dispatch numbers, since IDispatch calls are routed
-		/// by number and not by name.
-		/// </summary>
-		[DispId(1)]
-		void ValueChanged(object a, object b);
-
-		[DispId(2)]
-		void ParameterWritten(short a);
-
-		[DispId(3)]
-		void ParameterToMemWritten(short a);
-
-		[DispId(4)]
-		void ChangeStateWritten(short a);
-
-		[DispId(5)]
-		void DriveParameterTableChanged(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j);
-
-		[DispId(6)]
-		void DriveParameterTableMatch(int a, int b);
-
-		[DispId(7)]
-		void DriveParameterTableCompleted(int a, int b);
-
-		[DispId(8)]
-		void ParameterWritten2(int a, int b);
-
-		[DispId(9)]
-		void ChangedParameterStored(int a, int b);
-
-		[DispId(10)]
-		void ChangedParameterValue(int a, int b, object c, object d, object e);
-
-		[DispId(11)]
-		void ParameterPercentCompleted(int a, int b);
-	}
 	public delegate void IDDriveParameterEvents_ValueChangedEventHandler(object a, object b);
-
-	public delegate void IDDriveParameterEvents_ParameterWrittenEventHandler(short a);
-
-	public delegate void IDDriveParameterEvents_ParameterToMemWrittenEventHandler(short a);
-
-	public delegate void IDDriveParameterEvents_ChangeStateWrittenEventHandler(short a);
 
 	public delegate void IDDriveParameterEvents_DriveParameterTableChangedEventHandler(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j);
 
-	public delegate void IDDriveParameterEvents_DriveParameterTableMatchEventHandler(int a, int b);
-
-	public delegate void IDDriveParameterEvents_DriveParameterTableCompletedEventHandler(int a, int b);
-
-	public delegate void IDDriveParameterEvents_ParameterWritten2EventHandler(int a, int b);
-
-	public delegate void IDDriveParameterEvents_ChangedParameterStoredEventHandler(int a, int b);
-
 	public delegate void IDDriveParameterEvents_ChangedParameterValueEventHandler(int a, int b, object c, object d, object e);
-
-	public delegate void IDDriveParameterEvents_ParameterPercentCompletedEventHandler(int a, int b);
 
 	/// <summary>
 	/// One sink implements all eleven callbacks. Any callback whose delegate was never set is

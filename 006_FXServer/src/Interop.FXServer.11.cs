@@ -100,7 +100,8 @@ namespace FXServer{
                 // cleared. Clearing m_ConnectionPoint makes the next add call Init again, which
                 // looks up a fresh connection point and builds a new list. Clearing the list makes
                 // a later remove return early.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -153,7 +154,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -206,7 +208,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -259,7 +262,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -312,7 +316,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -365,7 +370,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -418,7 +424,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -471,7 +478,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -524,7 +532,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -577,7 +586,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -630,7 +640,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -651,11 +662,92 @@ namespace FXServer{
             this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(pYourObjectWithEvents));
         }
 
+        event IDDriveParameterEvents_ValueChangedEventHandler IDDriveParameterEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDDriveParameterEvents_ParameterWrittenEventHandler IDDriveParameterEvents_Event.ParameterWritten
+        {
+            add { this.add_ParameterWritten(value); }
+            remove { this.remove_ParameterWritten(value); }
+        }
+
+        event IDDriveParameterEvents_ParameterToMemWrittenEventHandler IDDriveParameterEvents_Event.ParameterToMemWritten
+        {
+            add { this.add_ParameterToMemWritten(value); }
+            remove { this.remove_ParameterToMemWritten(value); }
+        }
+
+        event IDDriveParameterEvents_ChangeStateWrittenEventHandler IDDriveParameterEvents_Event.ChangeStateWritten
+        {
+            add { this.add_ChangeStateWritten(value); }
+            remove { this.remove_ChangeStateWritten(value); }
+        }
+
+        event IDDriveParameterEvents_DriveParameterTableChangedEventHandler IDDriveParameterEvents_Event.DriveParameterTableChanged
+        {
+            add { this.add_DriveParameterTableChanged(value); }
+            remove { this.remove_DriveParameterTableChanged(value); }
+        }
+
+        event IDDriveParameterEvents_DriveParameterTableMatchEventHandler IDDriveParameterEvents_Event.DriveParameterTableMatch
+        {
+            add { this.add_DriveParameterTableMatch(value); }
+            remove { this.remove_DriveParameterTableMatch(value); }
+        }
+
+        event IDDriveParameterEvents_DriveParameterTableCompletedEventHandler IDDriveParameterEvents_Event.DriveParameterTableCompleted
+        {
+            add { this.add_DriveParameterTableCompleted(value); }
+            remove { this.remove_DriveParameterTableCompleted(value); }
+        }
+
+        event IDDriveParameterEvents_ParameterWritten2EventHandler IDDriveParameterEvents_Event.ParameterWritten2
+        {
+            add { this.add_ParameterWritten2(value); }
+            remove { this.remove_ParameterWritten2(value); }
+        }
+
+        event IDDriveParameterEvents_ChangedParameterStoredEventHandler IDDriveParameterEvents_Event.ChangedParameterStored
+        {
+            add { this.add_ChangedParameterStored(value); }
+            remove { this.remove_ChangedParameterStored(value); }
+        }
+
+        event IDDriveParameterEvents_ChangedParameterValueEventHandler IDDriveParameterEvents_Event.ChangedParameterValue
+        {
+            add { this.add_ChangedParameterValue(value); }
+            remove { this.remove_ChangedParameterValue(value); }
+        }
+
+        event IDDriveParameterEvents_ParameterPercentCompletedEventHandler IDDriveParameterEvents_Event.ParameterPercentCompleted
+        {
+            add { this.add_ParameterPercentCompleted(value); }
+            remove { this.remove_ParameterPercentCompleted(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDriveParameterEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary><para>Releases the event connections.</para></summary>
         public void Dispose() {
-            // Disposing runs the provider's finalization logic directly and then suppresses the
+            // Disposing runs the provider's clean-up logic directly and then suppresses the
             // runtime finalizer, so that logic runs only once.
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }
@@ -782,7 +874,8 @@ namespace FXServer{
                     break;
                 }
                 // After this release, the next add calls Init and looks up a new connection point.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -837,7 +930,8 @@ namespace FXServer{
                 if ((1 < numEventSinkHelpers)) {
                     break;
                 }
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
                 this.m_ConnectionPoint = null;
                 this.m_aEventSinkHelpers = null;
             }
@@ -857,10 +951,37 @@ namespace FXServer{
             this.m_ConnectionPointContainer = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(pYourObjectWithEvents));
         }
 
+        event IDGroupManagerEvents_ErrorHandlerEventHandler IDGroupManagerEvents_Event.ErrorHandler
+        {
+            add { this.add_ErrorHandler(value); }
+            remove { this.remove_ErrorHandler(value); }
+        }
+
+        event IDGroupManagerEvents_AssignmentChangedEventHandler IDGroupManagerEvents_Event.AssignmentChanged
+        {
+            add { this.add_AssignmentChanged(value); }
+            remove { this.remove_AssignmentChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDGroupManagerEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         /// <summary><para>Releases the event connections.</para></summary>
         public void Dispose() {
-            // The finalization logic runs once here, and the runtime finalizer is then suppressed.
-            this.Finalize();
+            // The clean-up logic runs once here, and the runtime finalizer is then suppressed.
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }

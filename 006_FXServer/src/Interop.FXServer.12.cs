@@ -5,38 +5,6 @@ namespace FXServer
     using System.Runtime.InteropServices.ComTypes;
     using System.Security.Permissions;
     using System.Collections;
-    /// <summary>
-    /// This sink receives server calls for one subscription. The cookie is 0 until Advise returns
-    /// the real one.
-    /// </summary>
-    [ComVisible(false)]
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    [ClassInterface(ClassInterfaceType.None)]
-    public sealed class IDReadSolicitedInputEvents_SinkHelper : FXServer.IDReadSolicitedInputEvents
-    {
-        public FXServer.IDReadSolicitedInputEvents_ValueChangedEventHandler m_ValueChangedDelegate;
-
-        public int m_dwCookie;
-
-        public void ValueChanged(object varX, object varY)
-        {
-            // The field is copied first so that a concurrent change between the null check and the
-            // call cannot invoke null. A helper without this delegate ignores the event.
-            FXServer.IDReadSolicitedInputEvents_ValueChangedEventHandler tempDelegate = m_ValueChangedDelegate;
-            if (tempDelegate != null)
-            {
-                tempDelegate(varX, varY);
-
-            }
-        }
-
-        public IDReadSolicitedInputEvents_SinkHelper()
-        {
-            m_dwCookie = 0;
-            m_ValueChangedDelegate = null;
-        }
-    }
-
     internal sealed partial class IDReadSolicitedInputEvents_EventProvider : FXServer.IDReadSolicitedInputEvents_Event, IDisposable
     {
         private IConnectionPointContainer m_ConnectionPointContainer;
@@ -117,7 +85,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -145,9 +114,30 @@ namespace FXServer
 			m_ConnectionPointContainer = (IConnectionPointContainer) connectionPointContainer;
 		}
 
+		event IDReadSolicitedInputEvents_ValueChangedEventHandler IDReadSolicitedInputEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadSolicitedInputEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			Finalize();
+			Cleanup();
 			
 			// Take this object off the finalization queue to prevent finalization code for this object
 			//  from executing a second time.
@@ -287,7 +277,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -359,7 +350,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -387,9 +379,36 @@ namespace FXServer
 			m_ConnectionPointContainer = (IConnectionPointContainer) connectionPointContainer;
 		}
 
+		event IDDriveMemoryEvents_MemoryReadEventHandler IDDriveMemoryEvents_Event.MemoryRead
+		{
+			add { this.add_MemoryRead(value); }
+			remove { this.remove_MemoryRead(value); }
+		}
+
+		event IDDriveMemoryEvents_MemoryValueChangedEventHandler IDDriveMemoryEvents_Event.MemoryValueChanged
+		{
+			add { this.add_MemoryValueChanged(value); }
+			remove { this.remove_MemoryValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDDriveMemoryEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			Finalize();
+			Cleanup();
 			
 			// Take this object off the finalization queue to prevent finalization code for this object
 			//  from executing a second time.
@@ -551,7 +570,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -622,7 +642,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -693,7 +714,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -758,7 +780,8 @@ namespace FXServer
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -786,9 +809,48 @@ namespace FXServer
 			m_ConnectionPointContainer = (IConnectionPointContainer) connectionPointContainer;
 		}
 
+		event IDReadDuplicateAxisEvents_ValidChangedEventHandler IDReadDuplicateAxisEvents_Event.ValidChanged
+		{
+			add { this.add_ValidChanged(value); }
+			remove { this.remove_ValidChanged(value); }
+		}
+
+		event IDReadDuplicateAxisEvents_PositionChangedEventHandler IDReadDuplicateAxisEvents_Event.PositionChanged
+		{
+			add { this.add_PositionChanged(value); }
+			remove { this.remove_PositionChanged(value); }
+		}
+
+		event IDReadDuplicateAxisEvents_DeltaChangedEventHandler IDReadDuplicateAxisEvents_Event.DeltaChanged
+		{
+			add { this.add_DeltaChanged(value); }
+			remove { this.remove_DeltaChanged(value); }
+		}
+
+		event IDReadDuplicateAxisEvents_OffsetChangedEventHandler IDReadDuplicateAxisEvents_Event.OffsetChanged
+		{
+			add { this.add_OffsetChanged(value); }
+			remove { this.remove_OffsetChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadDuplicateAxisEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			Finalize();
+			Cleanup();
 			
 			// Take this object off the finalization queue to prevent finalization code for this object
 			//  from executing a second time.
@@ -924,7 +986,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -995,7 +1058,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -1023,9 +1087,36 @@ namespace FXServer
 			m_ConnectionPointContainer = (IConnectionPointContainer) connectionPointContainer;
 		}
 
+		event IDProgStatusEvents_ValuesChangedEventHandler IDProgStatusEvents_Event.ValuesChanged
+		{
+			add { this.add_ValuesChanged(value); }
+			remove { this.remove_ValuesChanged(value); }
+		}
+
+		event IDProgStatusEvents_ReadOnceValuesChangedEventHandler IDProgStatusEvents_Event.ReadOnceValuesChanged
+		{
+			add { this.add_ReadOnceValuesChanged(value); }
+			remove { this.remove_ReadOnceValuesChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDProgStatusEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			Finalize();
+			Cleanup();
 			
 			// Take this object off the finalization queue to prevent finalization code for this object
 			//  from executing a second time.
@@ -1148,7 +1239,8 @@ namespace FXServer
                                 // over through Init.
                                 if (tempInt <= 1)
                                 {
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                     m_ConnectionPoint = null;
                                     m_aEventSinkHelpers = null;
                                     break;
@@ -1176,9 +1268,30 @@ namespace FXServer
 			m_ConnectionPointContainer = (IConnectionPointContainer) connectionPointContainer;
 		}
 
+		event IDReadTestExectimeEvents_ValueChangedEventHandler IDReadTestExectimeEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadTestExectimeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			Finalize();
+			Cleanup();
 			
 			// Take this object off the finalization queue to prevent finalization code for this object
 			//  from executing a second time.

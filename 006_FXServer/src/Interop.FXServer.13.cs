@@ -97,7 +97,8 @@ namespace FXServer
                                     // Releases this wrapper's reference to the connection point
                                     // only after the final Unadvise, so no advisement is left on a
                                     // released object.
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -153,7 +154,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -209,7 +211,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -265,7 +268,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -321,7 +325,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -377,7 +382,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -433,7 +439,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -489,7 +496,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -545,7 +553,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -601,7 +610,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -657,7 +667,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -713,7 +724,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -737,13 +749,26 @@ namespace FXServer
             this.m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) container;
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDPositionEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs this object's finalizer through reflection, then suppresses the later GC call
-            // so the finalizer cannot run twice. Dispose itself does not unadvise the live sinks
-            // or release m_ConnectionPoint; it relies only on whatever Finalize does for this
-            // type.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            // Runs the cleanup, then suppresses the later GC call so no finalizer runs. Cleanup
+            // unadvises the live sinks and releases m_ConnectionPoint.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
 
@@ -875,7 +900,8 @@ namespace FXServer
                                 {
                                     // The connection point is released only after the last
                                     // Unadvise. A later add starts over through Init.
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -896,12 +922,26 @@ namespace FXServer
             this.m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) container;
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadChannelInfosEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs this object's finalizer through reflection, then suppresses the later GC call
-            // so the finalizer cannot run twice. Dispose does not walk m_aEventSinkHelpers or call
-            // Unadvise itself.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            // Runs the cleanup, which walks m_aEventSinkHelpers and calls Unadvise for each, then
+            // suppresses the later GC call so no finalizer runs.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
 
@@ -1015,7 +1055,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = null;
                                 }
@@ -1036,12 +1077,26 @@ namespace FXServer
             this.m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) container;
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDInterpoEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs this object's finalizer through reflection, then suppresses the later GC call
-            // so the finalizer cannot run twice. Dispose does not walk m_aEventSinkHelpers or call
-            // Unadvise itself.
-            typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+            // Runs the cleanup, which walks m_aEventSinkHelpers and calls Unadvise for each, then
+            // suppresses the later GC call so no finalizer runs.
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
 

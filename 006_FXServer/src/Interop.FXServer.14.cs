@@ -179,7 +179,8 @@ namespace FXServer
 									// When the list held only this helper, the connection point is
 									// released and both fields are nulled, so the next add calls
 									// Init again and gets a new connection point.
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 								}
@@ -239,7 +240,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if ((cnt == 1))
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 								}
@@ -296,7 +298,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if ((cnt == 1))
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 								}
@@ -322,15 +325,30 @@ namespace FXServer
 
 #region IDisposable Members
 
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDCurrentBlockEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
         /// <summary>
         ///Dispose
         ///</summary>
 		public void Dispose()
 		{
-			// Finalize on this partial class is declared in the other part of the class, not here.
+			// Cleanup unadvises every sink and releases the connection point.
 			// Calling it and then suppressing the finalizer lets Dispose do that cleanup exactly
 			// once.
-			this.Finalize();
+			this.Cleanup();
 			System.GC.SuppressFinalize(this);
 		}
 

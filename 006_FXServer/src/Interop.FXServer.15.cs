@@ -70,6 +70,10 @@ namespace FXServer
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(14)]
         public virtual extern short Activate2([System.Runtime.InteropServices.InAttribute()] double dProgNumber, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string sFilename, [System.Runtime.InteropServices.InAttribute()] System.Int16 iHidden);
+        public virtual extern event IDDripfeedTransferEvents_ActivateStatusEventHandler ActivateStatus;
+        public virtual extern event IDDripfeedTransferEvents_TransferStatusEventHandler TransferStatus;
+        public virtual extern event IDDripfeedTransferEvents_TransferFinishedEventHandler TransferFinished;
+        public virtual extern event IDDripfeedTransferEvents_DeactivateStatusEventHandler DeactivateStatus;
     }
 
 
@@ -122,6 +126,16 @@ namespace FXServer
 
         [System.Runtime.InteropServices.DispIdAttribute(11)]
         public virtual extern short WriteSuspendCncControl([System.Runtime.InteropServices.InAttribute()] System.Int32 lHandle, [System.Runtime.InteropServices.InAttribute()] System.Int16 nDrive, [System.Runtime.InteropServices.InAttribute()] System.Int16 nStatus, [System.Runtime.InteropServices.InAttribute()] System.Int16 nAllAssignedMasterSlave);
+        public virtual extern event IDDriveFunctionsEvents_AbsolutePositionWrittenEventHandler AbsolutePositionWritten;
+        public virtual extern event IDDriveFunctionsEvents_TorqueDisabledEventHandler TorqueDisabled;
+        public virtual extern event IDDriveFunctionsEvents_ReferenceDisabledEventHandler ReferenceDisabled;
+        public virtual extern event IDDriveFunctionsEvents_HaltRunChangedEventHandler HaltRunChanged;
+        public virtual extern event IDDriveFunctionsEvents_ServoControlledAxisDisabledEventHandler ServoControlledAxisDisabled;
+        public virtual extern event IDDriveFunctionsEvents_ChangeStatusAllAssignedDriveCompletedEventHandler ChangeStatusAllAssignedDriveCompleted;
+        public virtual extern event IDDriveFunctionsEvents_EPSMTypeReadEventHandler EPSMTypeRead;
+        public virtual extern event IDDriveFunctionsEvents_EPSMCommandCompletedEventHandler EPSMCommandCompleted;
+        public virtual extern event IDDriveFunctionsEvents_WriteAxisHomeStatusCompletedEventHandler WriteAxisHomeStatusCompleted;
+        public virtual extern event IDDriveFunctionsEvents_WriteSuspendCncControlCompletedEventHandler WriteSuspendCncControlCompleted;
     }
 
 
@@ -142,6 +156,7 @@ namespace FXServer
 
         [System.Runtime.InteropServices.DispIdAttribute(3)]
         public virtual extern short Read([System.Runtime.InteropServices.InAttribute()] System.Int32 lHandle, [System.Runtime.InteropServices.InAttribute()] System.Int16 nDrive);
+        public virtual extern event IDDriveHistoryEvents_HistoryReadEventHandler HistoryRead;
     }
 
 
@@ -177,6 +192,8 @@ namespace FXServer
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(7)]
         public virtual extern void FireAll();
+        public virtual extern event IDDriveMemoryEvents_MemoryReadEventHandler MemoryRead;
+        public virtual extern event IDDriveMemoryEvents_MemoryValueChangedEventHandler MemoryValueChanged;
     }
 
 
@@ -227,6 +244,18 @@ namespace FXServer
 
         [System.Runtime.InteropServices.DispIdAttribute(11)]
         public virtual extern System.Int16 ReadConfigSetup([System.Runtime.InteropServices.InAttribute()] System.Int32 lHandle);
+        public virtual extern event IDDriveOscilloscopeEvents_SamplingStartedEventHandler SamplingStarted;
+        public virtual extern event IDDriveOscilloscopeEvents_SamplingStoppedEventHandler SamplingStopped;
+        public virtual extern event IDDriveOscilloscopeEvents_ConfigSetupFinishedEventHandler ConfigSetupFinished;
+        public virtual extern event IDDriveOscilloscopeEvents_RecordingStartedEventHandler RecordingStarted;
+        public virtual extern event IDDriveOscilloscopeEvents_RecordingStoppedEventHandler RecordingStopped;
+        public virtual extern event IDDriveOscilloscopeEvents_RecordingCompletedEventHandler RecordingCompleted;
+        public virtual extern event IDDriveOscilloscopeEvents_RecordingValueChangedEventHandler RecordingValueChanged;
+        public virtual extern event IDDriveOscilloscopeEvents_MeasurePointListChangedEventHandler MeasurePointListChanged;
+        public virtual extern event IDDriveOscilloscopeEvents_RecordingFailedEventHandler RecordingFailed;
+        public virtual extern event IDDriveOscilloscopeEvents_MeasurePointListFailedEventHandler MeasurePointListFailed;
+        public virtual extern event IDDriveOscilloscopeEvents_ConfigSetupChangedEventHandler ConfigSetupChanged;
+        public virtual extern event IDDriveOscilloscopeEvents_ConfigSetupFailedEventHandler ConfigSetupFailed;
     }
 
 
@@ -285,6 +314,17 @@ namespace FXServer
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(11)]
         public virtual extern System.Int16 StoreChangedParameter([System.Runtime.InteropServices.InAttribute()] System.Int32 lHandle, [System.Runtime.InteropServices.InAttribute()] System.Int32 groupManagerHandle, [System.Runtime.InteropServices.InAttribute()] System.Int16 drive);
+        public virtual extern event IDDriveParameterEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDDriveParameterEvents_ParameterWrittenEventHandler ParameterWritten;
+        public virtual extern event IDDriveParameterEvents_ParameterToMemWrittenEventHandler ParameterToMemWritten;
+        public virtual extern event IDDriveParameterEvents_ChangeStateWrittenEventHandler ChangeStateWritten;
+        public virtual extern event IDDriveParameterEvents_DriveParameterTableChangedEventHandler DriveParameterTableChanged;
+        public virtual extern event IDDriveParameterEvents_DriveParameterTableMatchEventHandler DriveParameterTableMatch;
+        public virtual extern event IDDriveParameterEvents_DriveParameterTableCompletedEventHandler DriveParameterTableCompleted;
+        public virtual extern event IDDriveParameterEvents_ParameterWritten2EventHandler ParameterWritten2;
+        public virtual extern event IDDriveParameterEvents_ChangedParameterStoredEventHandler ChangedParameterStored;
+        public virtual extern event IDDriveParameterEvents_ChangedParameterValueEventHandler ChangedParameterValue;
+        public virtual extern event IDDriveParameterEvents_ParameterPercentCompletedEventHandler ParameterPercentCompleted;
     }
 
 
@@ -308,6 +348,7 @@ namespace FXServer
 
         [System.Runtime.InteropServices.DispIdAttribute(5)]
         public virtual extern void FireAll();
+        public virtual extern event IDDriveSafetyEvents_ValueChangedEventHandler ValueChanged;
     }
 
 
@@ -331,6 +372,7 @@ namespace FXServer
 
         [System.Runtime.InteropServices.DispIdAttribute(6)]
         public virtual extern void FireAll();
+        public virtual extern event IDDriveStatusEvents_ValueChangedEventHandler ValueChanged;
     }
 
 
@@ -364,6 +406,9 @@ namespace FXServer
         /// </summary>
         [System.Runtime.InteropServices.DispIdAttribute(8)]
         public virtual extern short ReadTestpoint([System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object drive, [System.Runtime.InteropServices.InAttribute()] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object Testpoint);
+        public virtual extern event IDDriveTestpointEvents_ReadDriveTPSettingChangedEventHandler ReadDriveTPSettingChanged;
+        public virtual extern event IDDriveTestpointEvents_ReadTestpointValueChangedEventHandler ReadTestpointValueChanged;
+        public virtual extern event IDDriveTestpointEvents_TestpointSettingChangedEventHandler TestpointSettingChanged;
     }
 
 
@@ -387,6 +432,7 @@ namespace FXServer
 
         [System.Runtime.InteropServices.DispIdAttribute(5)]
         public virtual extern short Init([System.Runtime.InteropServices.InAttribute()] System.Int32 groupManagerHandle);
+        public virtual extern event IDEndPositionEvents_ValueChangedEventHandler ValueChanged;
     }
 
 
@@ -410,5 +456,6 @@ namespace FXServer
 
         [System.Runtime.InteropServices.DispIdAttribute(5)]
         public virtual extern short Init([System.Runtime.InteropServices.InAttribute()] System.Int32 groupManagerHandle);
+        public virtual extern event IDFeedOverrideEvents_ValueChangedEventHandler ValueChanged;
     }
 }

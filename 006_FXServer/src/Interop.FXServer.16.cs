@@ -37,6 +37,14 @@ namespace FXServer
         public virtual extern short ReadLines3([In] int id, [In] double program, [In] int Address, [In] int offset, [In] short Numbers);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(11)]
         public virtual extern short WriteLine3([In] int id, [In] double program, [In] int Address, [In] int offset, [In] short mode, [In, MarshalAs(UnmanagedType.BStr)] string line);
+        public virtual extern event IDFileAccessDirectEvents_LineReadEventHandler LineRead;
+        public virtual extern event IDFileAccessDirectEvents_LineWrittenEventHandler LineWritten;
+        public virtual extern event IDFileAccessDirectEvents_PartProgramCommentReadedEventHandler PartProgramCommentReaded;
+        public virtual extern event IDFileAccessDirectEvents_LineRead3EventHandler LineRead3;
+        public virtual extern event IDFileAccessDirectEvents_LineRead2EventHandler LineRead2;
+        public virtual extern event IDFileAccessDirectEvents_LineWritten2EventHandler LineWritten2;
+        public virtual extern event IDFileAccessDirectEvents_PartProgramCommentReaded2EventHandler PartProgramCommentReaded2;
+        public virtual extern event IDFileAccessDirectEvents_PartProgramCommentReaded3EventHandler PartProgramCommentReaded3;
     }
 }
 namespace FXServer
@@ -54,6 +62,7 @@ namespace FXServer
         public virtual extern void FireAll();
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(5)]
         public virtual extern void Close();
+        public virtual extern event IDFunctionsGEvents_GFunctionsChangedEventHandler GFunctionsChanged;
     }
 }
 namespace FXServer
@@ -67,6 +76,7 @@ namespace FXServer
         public virtual extern void FireAll();
         [DispId(5), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern void Close();
+        public virtual extern event IDFunctionsMEvents_MFunctionsChangedEventHandler MFunctionsChanged;
     }
 }
 namespace FXServer
@@ -191,6 +201,48 @@ namespace FXServer
         public virtual extern short CncReset3([In] int lHandle, [In] short bEventCompleted);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x30)]
         public virtual extern short CncResetIndepChannel3([In] int lHandle, [In] short bEventCompleted);
+        public virtual extern event IDGeneralFunctionsEvents_JogIncrementWrittenEventHandler JogIncrementWritten;
+        public virtual extern event IDGeneralFunctionsEvents_CncModeWrittenEventHandler CncModeWritten;
+        public virtual extern event IDGeneralFunctionsEvents_VariableWrittenEventHandler VariableWritten;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStartEventHandler OnCncStart;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStopEventHandler OnCncStop;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncResetEventHandler OnCncReset;
+        public virtual extern event IDGeneralFunctionsEvents_ProgramActivatedEventHandler ProgramActivated;
+        public virtual extern event IDGeneralFunctionsEvents_GlobalErrorHandlerEventHandler GlobalErrorHandler;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStartIndepChannelEventHandler OnCncStartIndepChannel;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStopIndepChannelEventHandler OnCncStopIndepChannel;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncResetIndepChannelEventHandler OnCncResetIndepChannel;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncEmcyRetractEventHandler OnCncEmcyRetract;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncEmcyRetractIndepChannelEventHandler OnCncEmcyRetractIndepChannel;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncSkipEventHandler OnCncSkip;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncSkipIndepChannelEventHandler OnCncSkipIndepChannel;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncM01EventHandler OnCncM01;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncM01IndepChannelEventHandler OnCncM01IndepChannel;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncAxisRecallEventHandler OnCncAxisRecall;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncAxisRecallIndepChannelEventHandler OnCncAxisRecallIndepChannel;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncCancelLagErrorEventHandler OnCncCancelLagError;
+        public virtual extern event IDGeneralFunctionsEvents_JogIncrementWritten2EventHandler JogIncrementWritten2;
+        public virtual extern event IDGeneralFunctionsEvents_CncModeWritten2EventHandler CncModeWritten2;
+        public virtual extern event IDGeneralFunctionsEvents_VariableWritten2EventHandler VariableWritten2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStart2EventHandler OnCncStart2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStop2EventHandler OnCncStop2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncReset2EventHandler OnCncReset2;
+        public virtual extern event IDGeneralFunctionsEvents_ProgramActivated2EventHandler ProgramActivated2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStartIndepChannel2EventHandler OnCncStartIndepChannel2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncStopIndepChannel2EventHandler OnCncStopIndepChannel2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncResetIndepChannel2EventHandler OnCncResetIndepChannel2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncEmcyRetract2EventHandler OnCncEmcyRetract2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncEmcyRetractIndepChannel2EventHandler OnCncEmcyRetractIndepChannel2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncSkip2EventHandler OnCncSkip2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncSkipIndepChannel2EventHandler OnCncSkipIndepChannel2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncM012EventHandler OnCncM012;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncM01IndepChannel2EventHandler OnCncM01IndepChannel2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncAxisRecall2EventHandler OnCncAxisRecall2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncAxisRecallIndepChannel2EventHandler OnCncAxisRecallIndepChannel2;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncCancelLagError2EventHandler OnCncCancelLagError2;
+        public virtual extern event IDGeneralFunctionsEvents_OnSkipLevelWrittenEventHandler OnSkipLevelWritten;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncResetCompletedEventHandler OnCncResetCompleted;
+        public virtual extern event IDGeneralFunctionsEvents_OnCncResetIndepChannelCompletedEventHandler OnCncResetIndepChannelCompleted;
     }
 }
 namespace FXServer
@@ -208,5 +260,9 @@ namespace FXServer
         public virtual extern short FriendlyAttach([In] int groupManagerHandle);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(7)]
         public virtual extern short GetCncAddress();
+        [DispId(0)]
+        public virtual extern int _Handle { [DispId(0), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)] get; }
+        public virtual extern event IDGroupManagerEvents_ErrorHandlerEventHandler ErrorHandler;
+        public virtual extern event IDGroupManagerEvents_AssignmentChangedEventHandler AssignmentChanged;
     }
 }

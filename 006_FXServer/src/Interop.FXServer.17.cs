@@ -26,6 +26,9 @@ namespace FXServer
         public virtual extern short ReadOnce([In] int lHandle, [In] int groupManagerHandle);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(7)]
         public virtual extern short Write([In] int lHandle, [In] int groupManagerHandle, [MarshalAs(UnmanagedType.Struct), In] object values);
+        public virtual extern event IDServoControlledAxisEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDServoControlledAxisEvents_ReadOnceValueEventHandler ReadOnceValue;
+        public virtual extern event IDServoControlledAxisEvents_WrittenEventHandler Written;
     }
 
     [ComImport, Guid("4036436C-12C4-4A2B-BAC8-1788105BB77B"), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("FXServer.IDToolEvents\0\0"), TypeLibType((short) 2)]
@@ -49,6 +52,11 @@ namespace FXServer
         public virtual extern short WriteDynToolCorr2([In] short DNumber, [In] double value, [In] short Typ, [In] short nFlag, [In] int nHandle);
         [DispId(12), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern short WriteToolManagerToolCorr([In] int nHandle, [In] short nFlag, [In] short nNumber, [In] double nLength_X, [In] double nTipRadius_Z, [In] double nRadius, [In] double nDLength_X, [In] double nDTipRadius_Z, [In] short nDirection, [In] short nType, [In] int nH, [In] double LifeWarning, [In] double LifeError, [In] int LifeValue, [In] int MaxSpeedS, [In] int MaxSpeedF, [In] byte LifeType);
+        public virtual extern event IDToolEvents_ToolDataChangedEventHandler ToolDataChanged;
+        public virtual extern event IDToolEvents_ToolDataWrittenEventHandler ToolDataWritten;
+        public virtual extern event IDToolEvents_DynamicToolDataWrittenEventHandler DynamicToolDataWritten;
+        public virtual extern event IDToolEvents_ToolManagerDataChangedEventHandler ToolManagerDataChanged;
+        public virtual extern event IDToolEvents_ToolManagerToolWrittenEventHandler ToolManagerToolWritten;
     }
 
     [ComImport, Guid("71D230CC-14D2-4FDE-9CD0-00E624160E03"), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("FXServer.IDToolManagementEvents\0\0"), TypeLibType((short) 2)]
@@ -76,6 +84,13 @@ namespace FXServer
         public virtual extern short WriteSpindleDynToolCorr([In] int nHandle, [In] short spindleAdr, [In] short DNumber, [In] double value, [In] short Typ);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(14)]
         public virtual extern short ChangeToolStatus([In] int nHandle, [In] ushort PocketDest, [In] ushort PocketPlace, [In] ushort newStatus);
+        public virtual extern event IDToolManagementEvents_ToolLoadedEventHandler ToolLoaded;
+        public virtual extern event IDToolManagementEvents_ToolUnLoadedEventHandler ToolUnLoaded;
+        public virtual extern event IDToolManagementEvents_MagazinDataChangedEventHandler MagazinDataChanged;
+        public virtual extern event IDToolManagementEvents_SpindleCorrectionChangedEventHandler SpindleCorrectionChanged;
+        public virtual extern event IDToolManagementEvents_SpindleCorrectionWrittenEventHandler SpindleCorrectionWritten;
+        public virtual extern event IDToolManagementEvents_SpindleDynToolCorrWrittenEventHandler SpindleDynToolCorrWritten;
+        public virtual extern event IDToolManagementEvents_ToolStatusChangedEventHandler ToolStatusChanged;
     }
 
     [ComImport, ClassInterface(ClassInterfaceType.None), Guid("8BC91B0E-F6EC-4FF3-AF46-1254B9E766FD"), TypeLibType((short) 2), ComSourceInterfaces("FXServer.IDUniteTestEvents\0\0")]
@@ -89,6 +104,8 @@ namespace FXServer
         public virtual extern short SendLine([MarshalAs(UnmanagedType.BStr), In] string line);
         [DispId(5), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         public virtual extern short SendFile([MarshalAs(UnmanagedType.BStr), In] string filename);
+        public virtual extern event IDUniteTestEvents_lineEventHandler line;
+        public virtual extern event IDUniteTestEvents_FileTransferStatusEventHandler FileTransferStatus;
     }
 
     [ComImport, ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("FXServer.IDWriteDATEvents\0\0"), Guid("09038E41-038E-4AB8-A12D-9B056ACED531"), TypeLibType((short) 2)]
@@ -100,5 +117,7 @@ namespace FXServer
         public virtual extern short WriteDAT([In] int lHandle, [In] short datType, [MarshalAs(UnmanagedType.Struct), In] object valueArray);
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(5)]
         public virtual extern short WriteExtendedDAT([In] int lHandle, [In] short datType, [In] short axis, [MarshalAs(UnmanagedType.Struct), In] object valueArray);
+        public virtual extern event IDWriteDATEvents_DATWrittenEventHandler DATWritten;
+        public virtual extern event IDWriteDATEvents_ExtendedDATWrittenEventHandler ExtendedDATWritten;
     }
 }

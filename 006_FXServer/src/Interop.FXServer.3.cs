@@ -217,7 +217,8 @@ namespace FXServer
 									// goes through Init again and gets a fresh connection point.
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -281,7 +282,8 @@ namespace FXServer
 									this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -345,7 +347,8 @@ namespace FXServer
 									this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -409,7 +412,8 @@ namespace FXServer
 									this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -473,7 +477,8 @@ namespace FXServer
 									this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -537,7 +542,8 @@ namespace FXServer
 									this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -601,7 +607,8 @@ namespace FXServer
 									this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -630,11 +637,26 @@ namespace FXServer
 			this.m_ConnectionPointContainer = (IConnectionPointContainer)container;
 		}
 
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDNCKOscilloscopeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			// Finalize is protected on object, so reflection is used to invoke it.
+			// Cleanup unadvises every sink and releases the connection point.
 			// SuppressFinalize then keeps the runtime from running the finalizer again later.
-			typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+			this.Cleanup();
 			GC.SuppressFinalize(this);
 		}
 	}
@@ -764,7 +786,8 @@ namespace FXServer
 									// point.
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -828,7 +851,8 @@ namespace FXServer
 									this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
 									if (count <= 1)
 									{
-										Marshal.ReleaseComObject(this.m_ConnectionPoint);
+										if (Marshal.IsComObject(this.m_ConnectionPoint))
+											Marshal.ReleaseComObject(this.m_ConnectionPoint);
 										this.m_ConnectionPoint = null;
 										this.m_aEventSinkHelpers = null;
 									}
@@ -854,11 +878,26 @@ namespace FXServer
 			this.m_ConnectionPointContainer = (IConnectionPointContainer)container;
 		}
 
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDWriteDATEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (Marshal.IsComObject(this.m_ConnectionPoint))
+					Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			// Invokes the protected Finalize through reflection, then suppresses the runtime
-			// finalizer so it does not run a second time.
-			typeof(object).GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(this, null);
+			// Invokes Cleanup, then suppresses the runtime
+			// finalizer so it does not run later.
+			this.Cleanup();
 			GC.SuppressFinalize(this);
 		}
 	}

@@ -206,7 +206,8 @@ namespace FXServer
                                 // point and runs Init again.
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     // Stops after the first match, so one remove call undoes
@@ -279,7 +280,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -346,7 +348,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -414,7 +417,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -481,7 +485,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -548,7 +553,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -615,7 +621,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -682,7 +689,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -749,7 +757,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -816,7 +825,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -883,7 +893,8 @@ namespace FXServer
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
-                                    Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                    if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = (IConnectionPoint)null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -913,11 +924,92 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer)container;
         }
 
+        event IDRunTimeSystemFileEvents_DownloadFileFinishedEventHandler IDRunTimeSystemFileEvents_Event.DownloadFileFinished
+        {
+            add { this.add_DownloadFileFinished(value); }
+            remove { this.remove_DownloadFileFinished(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_UploadFileFinishedEventHandler IDRunTimeSystemFileEvents_Event.UploadFileFinished
+        {
+            add { this.add_UploadFileFinished(value); }
+            remove { this.remove_UploadFileFinished(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_DirectoryEntryEventHandler IDRunTimeSystemFileEvents_Event.DirectoryEntry
+        {
+            add { this.add_DirectoryEntry(value); }
+            remove { this.remove_DirectoryEntry(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_DirectoryCreatedEventHandler IDRunTimeSystemFileEvents_Event.DirectoryCreated
+        {
+            add { this.add_DirectoryCreated(value); }
+            remove { this.remove_DirectoryCreated(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_DirectoryRenamedEventHandler IDRunTimeSystemFileEvents_Event.DirectoryRenamed
+        {
+            add { this.add_DirectoryRenamed(value); }
+            remove { this.remove_DirectoryRenamed(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_DirectoryDeletedEventHandler IDRunTimeSystemFileEvents_Event.DirectoryDeleted
+        {
+            add { this.add_DirectoryDeleted(value); }
+            remove { this.remove_DirectoryDeleted(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_FileRenamedEventHandler IDRunTimeSystemFileEvents_Event.FileRenamed
+        {
+            add { this.add_FileRenamed(value); }
+            remove { this.remove_FileRenamed(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_FileDeletedEventHandler IDRunTimeSystemFileEvents_Event.FileDeleted
+        {
+            add { this.add_FileDeleted(value); }
+            remove { this.remove_FileDeleted(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_DirectoryReadedEventHandler IDRunTimeSystemFileEvents_Event.DirectoryReaded
+        {
+            add { this.add_DirectoryReaded(value); }
+            remove { this.remove_DirectoryReaded(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_SysFileMapEntryEventHandler IDRunTimeSystemFileEvents_Event.SysFileMapEntry
+        {
+            add { this.add_SysFileMapEntry(value); }
+            remove { this.remove_SysFileMapEntry(value); }
+        }
+
+        event IDRunTimeSystemFileEvents_SysFileMapReadEventHandler IDRunTimeSystemFileEvents_Event.SysFileMapRead
+        {
+            add { this.add_SysFileMapRead(value); }
+            remove { this.remove_SysFileMapRead(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDRunTimeSystemFileEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs this object's Finalize through reflection. The following SuppressFinalize stops
+            // Runs this object's Cleanup. The following SuppressFinalize stops
             // the garbage collector from running it a second time.
-            this.GetType().GetMethod("Finalize", BindingFlags.Instance | BindingFlags.NonPublic).Invoke((object)this, null);
+            this.Cleanup();
             GC.SuppressFinalize((object)this);
         }
     }

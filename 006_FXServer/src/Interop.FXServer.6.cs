@@ -7,7 +7,7 @@ namespace FXServer
     using System.Runtime.InteropServices.ComTypes;
     using System.Threading;
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComVisible(false)]
     public delegate void IDToolEvents_ToolDataChangedEventHandler([In, MarshalAs(UnmanagedType.IDispatch)] object pSender, [In, MarshalAs(UnmanagedType.IDispatch)] object PiNewTool);
     
     /// <summary>
@@ -82,17 +82,9 @@ namespace FXServer
         public int m_dwCookie;
     }
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDToolEvents_DynamicToolDataWrittenEventHandler([In] int cMemType, [In] short hFXPmcHandle);
-
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDToolEvents_ToolDataWrittenEventHandler([In] int lToolNum, [In] short hFXPmcHandle);
-
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
+    [ComVisible(false)]
     public delegate void IDToolEvents_ToolManagerDataChangedEventHandler([In, MarshalAs(UnmanagedType.IDispatch)] object pSender, [In, MarshalAs(UnmanagedType.IDispatch)] object pToolManager);
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDToolEvents_ToolManagerToolWrittenEventHandler([In] int lToolManagerNum, [In] short hFXPmcHandle);
 
 
 
@@ -120,9 +112,24 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer) pointContainer;
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDFunctionsMEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
 
@@ -198,7 +205,8 @@ namespace FXServer
                                     // the fields nulled so the next add starts over with Init.
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -222,8 +230,6 @@ namespace FXServer
     }
     
     
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDFunctionsMEvents_MFunctionsChangedEventHandler(object pSender, object pFunctions);
 
     [TypeLibType(TypeLibTypeFlags.FHidden), ClassInterface(ClassInterfaceType.None)]
     public sealed class IDFunctionsMEvents_SinkHelper : IDFunctionsMEvents
@@ -269,9 +275,24 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer) pointContainer;
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDBlockAHeadEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
 
@@ -358,7 +379,8 @@ namespace FXServer
                                     // and gets a fresh connection point.
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -427,7 +449,8 @@ namespace FXServer
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -494,7 +517,8 @@ namespace FXServer
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -519,70 +543,6 @@ namespace FXServer
     }
     
 
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDBlockAHeadEvents_LineChangedEventHandler([In] int NewLine);
-
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDBlockAHeadEvents_LineChanged2EventHandler([In] int OldLine, [In] int NewLine);
-
-    /// <summary>
-    /// Sink object the server calls; each instance carries one handler in one of its three slots
-    /// and ignores calls for the other two.
-    /// </summary>
-    [ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FHidden)]
-    public sealed class IDBlockAHeadEvents_SinkHelper : IDBlockAHeadEvents
-    {
-        public IDBlockAHeadEvents_LineChangedEventHandler m_LineChangedDelegate;
-        public IDBlockAHeadEvents_StatusChangedEventHandler m_StatusChangedDelegate;
-        public IDBlockAHeadEvents_LineChanged2EventHandler m_LineChanged2Delegate;
-        /// <summary>
-        /// Forwards the new line only when a LineChanged handler was stored here.
-        /// </summary>
-        public void LineChanged(int NewLine)
-        {
-            if (this.m_LineChangedDelegate != null)
-            {
-                this.m_LineChangedDelegate.Invoke(NewLine);
-            }
-        }
-
-        /// <summary>
-        /// Forwards both the previous and the new line when a LineChanged2 handler was stored here.
-        /// </summary>
-        public void LineChanged2(int OldLine, int NewLine)
-        {
-            if (this.m_LineChanged2Delegate != null)
-            {
-                this.m_LineChanged2Delegate.Invoke(OldLine, NewLine);
-            }
-        }
-
-        /// <summary>
-        /// Forwards the new status only when a StatusChanged handler was stored here.
-        /// </summary>
-        public void StatusChanged(int NewStatus)
-        {
-            if (this.m_StatusChangedDelegate != null)
-            {
-                this.m_StatusChangedDelegate.Invoke(NewStatus);
-            }
-        }
-        /// <summary>
-        /// All slots start null; the provider sets the cookie and exactly one delegate after
-        /// Advise.
-        /// </summary>
-        internal IDBlockAHeadEvents_SinkHelper()
-        {
-            this.m_dwCookie = 0;
-            this.m_LineChangedDelegate = null;
-            this.m_StatusChangedDelegate = null;
-            this.m_LineChanged2Delegate = null;
-        }
-
-        public int m_dwCookie { get; set; }
-    }
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDBlockAHeadEvents_StatusChangedEventHandler([In] int NewStatus);
     
 
 
@@ -602,9 +562,24 @@ namespace FXServer
             this.m_ConnectionPointContainer = (IConnectionPointContainer) pointContainer;
         }
 
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDDripfeedTransferEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            this.Finalize();
+            this.Cleanup();
             GC.SuppressFinalize(this);
         }
         /// <summary>
@@ -675,7 +650,8 @@ namespace FXServer
                                     // of the four events calls Init again.
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -742,7 +718,8 @@ namespace FXServer
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -809,7 +786,8 @@ namespace FXServer
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -876,7 +854,8 @@ namespace FXServer
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     if (num2 <= 0)
                                     {
-                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                        if (Marshal.IsComObject(this.m_ConnectionPoint))
+                                            Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                         this.m_ConnectionPoint = null;
                                         this.m_aEventSinkHelpers = null;
                                     }
@@ -960,16 +939,4 @@ namespace FXServer
 
         public int m_dwCookie;
     }
-    
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDDripfeedTransferEvents_ActivateStatusEventHandler([In] short nActive, [In] short nReason);
-
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDDripfeedTransferEvents_DeactivateStatusEventHandler([In] short nActive);
-
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDDripfeedTransferEvents_TransferFinishedEventHandler([In] short nReason);
-
-    [TypeLibType(TypeLibTypeFlags.FHidden)]
-    public delegate void IDDripfeedTransferEvents_TransferStatusEventHandler([In] int lBlkNum, [In] short nLastBlock, [In] short nNxtBlkClient);
 }

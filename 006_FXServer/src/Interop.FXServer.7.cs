@@ -117,7 +117,8 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                             // the container for a fresh connection point.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -190,7 +191,8 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                             // the removed helper was the last one.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -258,7 +260,8 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                             m_ConnectionPoint.Unadvise(iDDriveTestpointEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -283,6 +286,45 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
     public IDDriveTestpointEvents_EventProvider(object container)
     {
         m_ConnectionPointContainer = (IConnectionPointContainer)container;
+    }
+
+    event IDDriveTestpointEvents_ReadDriveTPSettingChangedEventHandler IDDriveTestpointEvents_Event.ReadDriveTPSettingChanged
+    {
+        add { this.add_ReadDriveTPSettingChanged(value); }
+        remove { this.remove_ReadDriveTPSettingChanged(value); }
+    }
+
+    event IDDriveTestpointEvents_ReadTestpointValueChangedEventHandler IDDriveTestpointEvents_Event.ReadTestpointValueChanged
+    {
+        add { this.add_ReadTestpointValueChanged(value); }
+        remove { this.remove_ReadTestpointValueChanged(value); }
+    }
+
+    event IDDriveTestpointEvents_TestpointSettingChangedEventHandler IDDriveTestpointEvents_Event.TestpointSettingChanged
+    {
+        add { this.add_TestpointSettingChanged(value); }
+        remove { this.remove_TestpointSettingChanged(value); }
+    }
+
+    private void Cleanup()
+    {
+        lock (this)
+        {
+            if (this.m_ConnectionPoint == null)
+                return;
+            foreach (IDDriveTestpointEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+            this.m_ConnectionPoint = null;
+            this.m_aEventSinkHelpers = null;
+        }
+    }
+
+    public void Dispose()
+    {
+        this.Cleanup();
+        GC.SuppressFinalize(this);
     }
 }
 /// <summary>
@@ -425,7 +467,8 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
                             // event it belongs to.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -494,7 +537,8 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
                             m_ConnectionPoint.Unadvise(iDReadAccelerationEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -518,6 +562,39 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
     public IDReadAccelerationEvents_EventProvider(object container)
     {
         m_ConnectionPointContainer = (IConnectionPointContainer)container;
+    }
+
+    event IDReadAccelerationEvents_ValueChangedEventHandler IDReadAccelerationEvents_Event.ValueChanged
+    {
+        add { this.add_ValueChanged(value); }
+        remove { this.remove_ValueChanged(value); }
+    }
+
+    event IDReadAccelerationEvents_ValueChanged2EventHandler IDReadAccelerationEvents_Event.ValueChanged2
+    {
+        add { this.add_ValueChanged2(value); }
+        remove { this.remove_ValueChanged2(value); }
+    }
+
+    private void Cleanup()
+    {
+        lock (this)
+        {
+            if (this.m_ConnectionPoint == null)
+                return;
+            foreach (IDReadAccelerationEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+            this.m_ConnectionPoint = null;
+            this.m_aEventSinkHelpers = null;
+        }
+    }
+
+    public void Dispose()
+    {
+        this.Cleanup();
+        GC.SuppressFinalize(this);
     }
 }
 /// <summary>
@@ -712,7 +789,8 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             // subscription of any tool management event remains.
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -779,7 +857,8 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -847,7 +926,8 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -915,7 +995,8 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -982,7 +1063,8 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1049,7 +1131,8 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1117,7 +1200,8 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1142,6 +1226,69 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
     public IDToolManagementEvents_EventProvider(object container)
     {
         m_ConnectionPointContainer = (IConnectionPointContainer)container;
+    }
+
+    event IDToolManagementEvents_ToolLoadedEventHandler IDToolManagementEvents_Event.ToolLoaded
+    {
+        add { this.add_ToolLoaded(value); }
+        remove { this.remove_ToolLoaded(value); }
+    }
+
+    event IDToolManagementEvents_ToolUnLoadedEventHandler IDToolManagementEvents_Event.ToolUnLoaded
+    {
+        add { this.add_ToolUnLoaded(value); }
+        remove { this.remove_ToolUnLoaded(value); }
+    }
+
+    event IDToolManagementEvents_MagazinDataChangedEventHandler IDToolManagementEvents_Event.MagazinDataChanged
+    {
+        add { this.add_MagazinDataChanged(value); }
+        remove { this.remove_MagazinDataChanged(value); }
+    }
+
+    event IDToolManagementEvents_SpindleCorrectionChangedEventHandler IDToolManagementEvents_Event.SpindleCorrectionChanged
+    {
+        add { this.add_SpindleCorrectionChanged(value); }
+        remove { this.remove_SpindleCorrectionChanged(value); }
+    }
+
+    event IDToolManagementEvents_SpindleCorrectionWrittenEventHandler IDToolManagementEvents_Event.SpindleCorrectionWritten
+    {
+        add { this.add_SpindleCorrectionWritten(value); }
+        remove { this.remove_SpindleCorrectionWritten(value); }
+    }
+
+    event IDToolManagementEvents_SpindleDynToolCorrWrittenEventHandler IDToolManagementEvents_Event.SpindleDynToolCorrWritten
+    {
+        add { this.add_SpindleDynToolCorrWritten(value); }
+        remove { this.remove_SpindleDynToolCorrWritten(value); }
+    }
+
+    event IDToolManagementEvents_ToolStatusChangedEventHandler IDToolManagementEvents_Event.ToolStatusChanged
+    {
+        add { this.add_ToolStatusChanged(value); }
+        remove { this.remove_ToolStatusChanged(value); }
+    }
+
+    private void Cleanup()
+    {
+        lock (this)
+        {
+            if (this.m_ConnectionPoint == null)
+                return;
+            foreach (IDToolManagementEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+            if (Marshal.IsComObject(this.m_ConnectionPoint))
+                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+            this.m_ConnectionPoint = null;
+            this.m_aEventSinkHelpers = null;
+        }
+    }
+
+    public void Dispose()
+    {
+        this.Cleanup();
+        GC.SuppressFinalize(this);
     }
 }
 /// <summary>

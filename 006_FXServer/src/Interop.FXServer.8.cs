@@ -141,7 +141,8 @@ namespace FXServer
                                 if (count <= 1)
                                 {
                                     // Release the connection point.
-                                    global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (global::System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                     // Since there are no EventSinkHelpers any longer, reset members.
                                     m_ConnectionPoint = null;
@@ -173,10 +174,31 @@ namespace FXServer
 
         }
 
+        event IDRunTimeSystemErrorsEvents_ValueChangedEventHandler IDRunTimeSystemErrorsEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDRunTimeSystemErrorsEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
 
-            this.Finalize();
+            this.Cleanup();
             global::System.GC.SuppressFinalize(this);
         }
     }
@@ -339,7 +361,8 @@ namespace FXServer
                                 if (count <= 1)
                                 {
                                     // Release the connection point.
-                                    global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (global::System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                     // Since there are no EventSinkHelpers any longer, reset members.
                                     m_ConnectionPoint = null;
@@ -371,10 +394,31 @@ namespace FXServer
 
         }
 
+        event IDReadSystemBootMessageEvents_ValueChangedEventHandler IDReadSystemBootMessageEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDReadSystemBootMessageEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
 
-            this.Finalize();
+            this.Cleanup();
             global::System.GC.SuppressFinalize(this);
         }
     }
@@ -549,7 +593,8 @@ namespace FXServer
                                 if (count <= 1)
                                 {
                                     // Release the connection point.
-                                    global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (global::System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                     // Since there are no EventSinkHelpers any longer, reset members.
                                     m_ConnectionPoint = null;
@@ -660,7 +705,8 @@ namespace FXServer
                                 if (count <= 1)
                                 {
                                     // Release the connection point.
-                                    global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (global::System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                     // Since there are no EventSinkHelpers any longer, reset members.
                                     m_ConnectionPoint = null;
@@ -768,7 +814,8 @@ namespace FXServer
                                 if (count <= 1)
                                 {
                                     // Release the connection point.
-                                    global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                                    if (global::System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                        global::System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 
                                     // Since there are no EventSinkHelpers any longer, reset members.
                                     m_ConnectionPoint = null;
@@ -798,10 +845,43 @@ namespace FXServer
 
         }
 
+        event IDServoControlledAxisEvents_ValueChangedEventHandler IDServoControlledAxisEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDServoControlledAxisEvents_ReadOnceValueEventHandler IDServoControlledAxisEvents_Event.ReadOnceValue
+        {
+            add { this.add_ReadOnceValue(value); }
+            remove { this.remove_ReadOnceValue(value); }
+        }
+
+        event IDServoControlledAxisEvents_WrittenEventHandler IDServoControlledAxisEvents_Event.Written
+        {
+            add { this.add_Written(value); }
+            remove { this.remove_Written(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDServoControlledAxisEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
 
-            this.Finalize();
+            this.Cleanup();
             global::System.GC.SuppressFinalize(this);
         }
     }

@@ -112,7 +112,8 @@ namespace FXServer
                                 // This was the only helper (n == 1), so the list is now empty. The
                                 // point is released and both fields are nulled so that the next
                                 // add runs Init again.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -191,7 +192,8 @@ namespace FXServer
                                 }
                                 // This was the last helper. Releasing here and nulling both fields
                                 // makes the next add start over through Init.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -266,7 +268,8 @@ namespace FXServer
                                 }
                                 // This was the last subscription of any kind, so the connection
                                 // point is released and the state is reset for a later Init.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -338,7 +341,8 @@ namespace FXServer
                                 }
                                 // The list is now empty, so the point is released and both fields
                                 // are reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -409,7 +413,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the next
                                 // add re-runs Init.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -481,7 +486,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and both
                                 // fields are reset together.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -551,7 +557,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -621,7 +628,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -643,9 +651,72 @@ namespace FXServer
         {
             m_ConnectionPointContainer=((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
         }
+        event IDPlcVariablesEvents_AbortReadVariablesEventHandler IDPlcVariablesEvents_Event.AbortReadVariables
+        {
+            add { this.add_AbortReadVariables(value); }
+            remove { this.remove_AbortReadVariables(value); }
+        }
+
+        event IDPlcVariablesEvents_InvalidReadListEventHandler IDPlcVariablesEvents_Event.InvalidReadList
+        {
+            add { this.add_InvalidReadList(value); }
+            remove { this.remove_InvalidReadList(value); }
+        }
+
+        event IDPlcVariablesEvents_ReadOnceInvalidReadListEventHandler IDPlcVariablesEvents_Event.ReadOnceInvalidReadList
+        {
+            add { this.add_ReadOnceInvalidReadList(value); }
+            remove { this.remove_ReadOnceInvalidReadList(value); }
+        }
+
+        event IDPlcVariablesEvents_ReadOnceVariablesChangedEventHandler IDPlcVariablesEvents_Event.ReadOnceVariablesChanged
+        {
+            add { this.add_ReadOnceVariablesChanged(value); }
+            remove { this.remove_ReadOnceVariablesChanged(value); }
+        }
+
+        event IDPlcVariablesEvents_ReadVariablesChangedEventHandler IDPlcVariablesEvents_Event.ReadVariablesChanged
+        {
+            add { this.add_ReadVariablesChanged(value); }
+            remove { this.remove_ReadVariablesChanged(value); }
+        }
+
+        event IDPlcVariablesEvents_SymbolsEventHandler IDPlcVariablesEvents_Event.Symbols
+        {
+            add { this.add_Symbols(value); }
+            remove { this.remove_Symbols(value); }
+        }
+
+        event IDPlcVariablesEvents_VariablesWrittenEventHandler IDPlcVariablesEvents_Event.VariablesWritten
+        {
+            add { this.add_VariablesWritten(value); }
+            remove { this.remove_VariablesWritten(value); }
+        }
+
+        event IDPlcVariablesEvents_VariablesWritten2EventHandler IDPlcVariablesEvents_Event.VariablesWritten2
+        {
+            add { this.add_VariablesWritten2(value); }
+            remove { this.remove_VariablesWritten2(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDPlcVariablesEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             // Stops the runtime from queuing this object for finalization after Dispose has run.
             System.GC.SuppressFinalize(this);
         }
@@ -851,7 +922,8 @@ namespace FXServer
                                 }
                                 // The last helper is gone, so the point is released and both
                                 // fields are reset so the next add calls Init.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -921,7 +993,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -993,7 +1066,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1063,7 +1137,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1133,7 +1208,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1203,7 +1279,8 @@ namespace FXServer
                                 }
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
-                                System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1224,9 +1301,60 @@ namespace FXServer
         {
             m_ConnectionPointContainer=((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(container));
         }
+        event IDNCKParameterEvents_ValueChangedEventHandler IDNCKParameterEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDNCKParameterEvents_ParameterWrittenEventHandler IDNCKParameterEvents_Event.ParameterWritten
+        {
+            add { this.add_ParameterWritten(value); }
+            remove { this.remove_ParameterWritten(value); }
+        }
+
+        event IDNCKParameterEvents_ValueChanged2EventHandler IDNCKParameterEvents_Event.ValueChanged2
+        {
+            add { this.add_ValueChanged2(value); }
+            remove { this.remove_ValueChanged2(value); }
+        }
+
+        event IDNCKParameterEvents_ParameterStaticWrittenEventHandler IDNCKParameterEvents_Event.ParameterStaticWritten
+        {
+            add { this.add_ParameterStaticWritten(value); }
+            remove { this.remove_ParameterStaticWritten(value); }
+        }
+
+        event IDNCKParameterEvents_ParameterTableValueChangedEventHandler IDNCKParameterEvents_Event.ParameterTableValueChanged
+        {
+            add { this.add_ParameterTableValueChanged(value); }
+            remove { this.remove_ParameterTableValueChanged(value); }
+        }
+
+        event IDNCKParameterEvents_ParameterTableCompletedEventHandler IDNCKParameterEvents_Event.ParameterTableCompleted
+        {
+            add { this.add_ParameterTableCompleted(value); }
+            remove { this.remove_ParameterTableCompleted(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDNCKParameterEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             // Stops the runtime from queuing this object for finalization after Dispose has run.
             System.GC.SuppressFinalize(this);
         }

@@ -157,7 +157,8 @@ namespace FXServer
                         // the next add calls Init again to find a fresh connection point.
                         if (count == 1)
                         {
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                         }
@@ -198,7 +199,8 @@ namespace FXServer
                         m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
                         if (count == 1)
                         {
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                         }
@@ -239,7 +241,8 @@ namespace FXServer
                         m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
                         if (count == 1)
                         {
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                         }
@@ -280,7 +283,8 @@ namespace FXServer
                         m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
                         if (count == 1)
                         {
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                         }
@@ -321,7 +325,8 @@ namespace FXServer
                         m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
                         if (count == 1)
                         {
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                         }
@@ -362,7 +367,8 @@ namespace FXServer
                         m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
                         if (count == 1)
                         {
-                            System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
+                            if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+                                System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                             m_ConnectionPoint = null;
                             m_aEventSinkHelpers = null;
                         }
@@ -380,13 +386,62 @@ namespace FXServer
             m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)objectWithConnectionPoint;
         }
 
+        event IDNCKTaskMonitorEvents_ValueChangedEventHandler IDNCKTaskMonitorEvents_Event.ValueChanged
+        {
+            add { this.add_ValueChanged(value); }
+            remove { this.remove_ValueChanged(value); }
+        }
+
+        event IDNCKTaskMonitorEvents_TaskMonitorStartCompletedEventHandler IDNCKTaskMonitorEvents_Event.TaskMonitorStartCompleted
+        {
+            add { this.add_TaskMonitorStartCompleted(value); }
+            remove { this.remove_TaskMonitorStartCompleted(value); }
+        }
+
+        event IDNCKTaskMonitorEvents_TaskMonitorStopCompletedEventHandler IDNCKTaskMonitorEvents_Event.TaskMonitorStopCompleted
+        {
+            add { this.add_TaskMonitorStopCompleted(value); }
+            remove { this.remove_TaskMonitorStopCompleted(value); }
+        }
+
+        event IDNCKTaskMonitorEvents_TaskMonitorResetMaxTimeCompletedEventHandler IDNCKTaskMonitorEvents_Event.TaskMonitorResetMaxTimeCompleted
+        {
+            add { this.add_TaskMonitorResetMaxTimeCompleted(value); }
+            remove { this.remove_TaskMonitorResetMaxTimeCompleted(value); }
+        }
+
+        event IDNCKTaskMonitorEvents_DynOpMonitorStartCompletedEventHandler IDNCKTaskMonitorEvents_Event.DynOpMonitorStartCompleted
+        {
+            add { this.add_DynOpMonitorStartCompleted(value); }
+            remove { this.remove_DynOpMonitorStartCompleted(value); }
+        }
+
+        event IDNCKTaskMonitorEvents_DynOpMonitorStopCompletedEventHandler IDNCKTaskMonitorEvents_Event.DynOpMonitorStopCompleted
+        {
+            add { this.add_DynOpMonitorStopCompleted(value); }
+            remove { this.remove_DynOpMonitorStopCompleted(value); }
+        }
+
+        private void Cleanup()
+        {
+            lock (this)
+            {
+                if (this.m_ConnectionPoint == null)
+                    return;
+                foreach (IDNCKTaskMonitorEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+                    this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+                if (Marshal.IsComObject(this.m_ConnectionPoint))
+                    Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                this.m_ConnectionPoint = null;
+                this.m_aEventSinkHelpers = null;
+            }
+        }
+
         public void Dispose()
         {
-            // Runs this type's Finalize through reflection, because it is declared in another part
-            // of this partial class; if no such part declares one, GetMethod returns null and the
-            // Invoke call throws.
-            GetType().GetMethod("Finalize", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(this, null);
-            // Finalize has already run by hand, so suppressing it here keeps the GC from running
+            // Unadvises every sink and releases the connection point.
+            this.Cleanup();
+            // Cleanup has already run by hand, so suppressing finalization here keeps the GC from running
             // the cleanup a second time.
             GC.SuppressFinalize(this);
         }

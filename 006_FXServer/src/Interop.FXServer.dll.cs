@@ -107,7 +107,8 @@ namespace FXServer
 								// fields are nulled, so the next add_ call runs Init again.
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -183,7 +184,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -254,7 +256,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -325,7 +328,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -396,7 +400,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -467,7 +472,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -538,7 +544,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -609,7 +616,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -680,7 +688,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -751,7 +760,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -822,7 +832,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -893,7 +904,8 @@ namespace FXServer
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -925,13 +937,100 @@ namespace FXServer
 			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
+		event IDDriveOscilloscopeEvents_SamplingStartedEventHandler IDDriveOscilloscopeEvents_Event.SamplingStarted
+		{
+			add { this.add_SamplingStarted(value); }
+			remove { this.remove_SamplingStarted(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_SamplingStoppedEventHandler IDDriveOscilloscopeEvents_Event.SamplingStopped
+		{
+			add { this.add_SamplingStopped(value); }
+			remove { this.remove_SamplingStopped(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_ConfigSetupFinishedEventHandler IDDriveOscilloscopeEvents_Event.ConfigSetupFinished
+		{
+			add { this.add_ConfigSetupFinished(value); }
+			remove { this.remove_ConfigSetupFinished(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_RecordingStartedEventHandler IDDriveOscilloscopeEvents_Event.RecordingStarted
+		{
+			add { this.add_RecordingStarted(value); }
+			remove { this.remove_RecordingStarted(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_RecordingStoppedEventHandler IDDriveOscilloscopeEvents_Event.RecordingStopped
+		{
+			add { this.add_RecordingStopped(value); }
+			remove { this.remove_RecordingStopped(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_RecordingCompletedEventHandler IDDriveOscilloscopeEvents_Event.RecordingCompleted
+		{
+			add { this.add_RecordingCompleted(value); }
+			remove { this.remove_RecordingCompleted(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_RecordingValueChangedEventHandler IDDriveOscilloscopeEvents_Event.RecordingValueChanged
+		{
+			add { this.add_RecordingValueChanged(value); }
+			remove { this.remove_RecordingValueChanged(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_MeasurePointListChangedEventHandler IDDriveOscilloscopeEvents_Event.MeasurePointListChanged
+		{
+			add { this.add_MeasurePointListChanged(value); }
+			remove { this.remove_MeasurePointListChanged(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_RecordingFailedEventHandler IDDriveOscilloscopeEvents_Event.RecordingFailed
+		{
+			add { this.add_RecordingFailed(value); }
+			remove { this.remove_RecordingFailed(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_MeasurePointListFailedEventHandler IDDriveOscilloscopeEvents_Event.MeasurePointListFailed
+		{
+			add { this.add_MeasurePointListFailed(value); }
+			remove { this.remove_MeasurePointListFailed(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_ConfigSetupChangedEventHandler IDDriveOscilloscopeEvents_Event.ConfigSetupChanged
+		{
+			add { this.add_ConfigSetupChanged(value); }
+			remove { this.remove_ConfigSetupChanged(value); }
+		}
+
+		event IDDriveOscilloscopeEvents_ConfigSetupFailedEventHandler IDDriveOscilloscopeEvents_Event.ConfigSetupFailed
+		{
+			add { this.add_ConfigSetupFailed(value); }
+			remove { this.remove_ConfigSetupFailed(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDDriveOscilloscopeEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+					System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		/// <summary>
-		/// Calls Finalize and then suppresses finalization, so the finalizer does not run a second
-		/// time for this object.
+		/// Calls Cleanup and then suppresses finalization, so no finalizer runs later for this
+		/// object.
 		/// </summary>
 		public void Dispose()
 		{
-			Finalize();
+			Cleanup();
 			System.GC.SuppressFinalize((object)this);
 		}
 	}
@@ -1060,7 +1159,8 @@ namespace FXServer
 								// remain.
 								if (count <= 1)
 								{
-									System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
+										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -1087,9 +1187,30 @@ namespace FXServer
 			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
+		event IDReadNCKSymbolicVariablesEvents_ValueChangedEventHandler IDReadNCKSymbolicVariablesEvents_Event.ValueChanged
+		{
+			add { this.add_ValueChanged(value); }
+			remove { this.remove_ValueChanged(value); }
+		}
+
+		private void Cleanup()
+		{
+			lock (this)
+			{
+				if (this.m_ConnectionPoint == null)
+					return;
+				foreach (IDReadNCKSymbolicVariablesEvents_SinkHelper helper in this.m_aEventSinkHelpers)
+					this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
+				if (System.Runtime.InteropServices.Marshal.IsComObject(this.m_ConnectionPoint))
+					System.Runtime.InteropServices.Marshal.ReleaseComObject(this.m_ConnectionPoint);
+				this.m_ConnectionPoint = null;
+				this.m_aEventSinkHelpers = null;
+			}
+		}
+
 		public void Dispose()
 		{
-			Finalize();
+			Cleanup();
 			System.GC.SuppressFinalize((object)this);
 		}
 	}

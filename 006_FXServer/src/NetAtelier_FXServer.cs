@@ -33,6 +33,9 @@ namespace FXServer
         
         [DispId(8)]
         public extern virtual void FireAll();
+        public virtual extern event IDHomeStatusEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDHomeStatusEvents_ReadOnceValueEventHandler ReadOnceValue;
+        public virtual extern event IDHomeStatusEvents_WrittenEventHandler Written;
     }
     
     [ComImport]
@@ -53,6 +56,7 @@ namespace FXServer
         
         [DispId(6)]
         public extern virtual void Close();
+        public virtual extern event IDInterpoEvents_ValuesChangedEventHandler ValuesChanged;
     }
     
     [ComImport]
@@ -217,6 +221,7 @@ namespace FXServer
         
         [DispId(48)]
         public extern virtual bool HasSystemOptionG248();
+        public virtual extern event IDMainCncDataEvents_UpdatedEventHandler Updated;
     }
     
     /// <summary>
@@ -238,6 +243,7 @@ namespace FXServer
         /// </summary>
         [DispId(2)]
         public extern virtual short ExecuteCommand([In, MarshalAs(UnmanagedType.BStr)] string command);
+        public virtual extern event IDMdiCommandEvents_CommandWrittenEventHandler CommandWritten;
     }
     
     [ComImport]
@@ -266,6 +272,11 @@ namespace FXServer
         [DispId(5)]
         [return: MarshalAs(UnmanagedType.Struct)]
         public extern virtual object GetActiveTaskNames();
+        public virtual extern event IDMonitorEvents_ObjectCountsEventHandler ObjectCounts;
+        public virtual extern event IDMonitorEvents_RTSCommunicationTimesEventHandler RTSCommunicationTimes;
+        public virtual extern event IDMonitorEvents_NCKCommunicationTimesEventHandler NCKCommunicationTimes;
+        public virtual extern event IDMonitorEvents_ProcessInformationEventHandler ProcessInformation;
+        public virtual extern event IDMonitorEvents_ShortNCKCommunicationTimesEventHandler ShortNCKCommunicationTimes;
     }
     
     [ComImport]
@@ -307,6 +318,13 @@ namespace FXServer
         /// </summary>
         [DispId(9)]
         public extern virtual int ConfigSetup2([In] int lHandle, [In] ushort SampleTime, [In] byte TriggerCommand, [In] int TriggerParameter, [In] byte TriggerParameterChannel, [In] double ThresholdValue, [In] ushort PostTriggerSample, [In, MarshalAs(UnmanagedType.Struct)] object TraceParameter, [In, MarshalAs(UnmanagedType.Struct)] object TraceParameterChannel);
+        public virtual extern event IDNCKOscilloscopeEvents_ConfigSetupFinishedEventHandler ConfigSetupFinished;
+        public virtual extern event IDNCKOscilloscopeEvents_SamplingStartedEventHandler SamplingStarted;
+        public virtual extern event IDNCKOscilloscopeEvents_SamplingStoppedEventHandler SamplingStopped;
+        public virtual extern event IDNCKOscilloscopeEvents_RecordingValueChangedEventHandler RecordingValueChanged;
+        public virtual extern event IDNCKOscilloscopeEvents_RecordingStartedEventHandler RecordingStarted;
+        public virtual extern event IDNCKOscilloscopeEvents_RecordingStoppedEventHandler RecordingStopped;
+        public virtual extern event IDNCKOscilloscopeEvents_SamplingStartTimeEventHandler SamplingStartTime;
     }
     
     [ComImport]
@@ -338,6 +356,12 @@ namespace FXServer
         
         [DispId(8)]
         public extern virtual short ReadParameterTable();
+        public virtual extern event IDNCKParameterEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDNCKParameterEvents_ParameterWrittenEventHandler ParameterWritten;
+        public virtual extern event IDNCKParameterEvents_ValueChanged2EventHandler ValueChanged2;
+        public virtual extern event IDNCKParameterEvents_ParameterStaticWrittenEventHandler ParameterStaticWritten;
+        public virtual extern event IDNCKParameterEvents_ParameterTableValueChangedEventHandler ParameterTableValueChanged;
+        public virtual extern event IDNCKParameterEvents_ParameterTableCompletedEventHandler ParameterTableCompleted;
     }
     
     [ComImport]
@@ -371,6 +395,12 @@ namespace FXServer
         
         [DispId(9)]
         public extern virtual void Close();
+        public virtual extern event IDNCKTaskMonitorEvents_ValueChangedEventHandler ValueChanged;
+        public virtual extern event IDNCKTaskMonitorEvents_TaskMonitorStartCompletedEventHandler TaskMonitorStartCompleted;
+        public virtual extern event IDNCKTaskMonitorEvents_TaskMonitorStopCompletedEventHandler TaskMonitorStopCompleted;
+        public virtual extern event IDNCKTaskMonitorEvents_TaskMonitorResetMaxTimeCompletedEventHandler TaskMonitorResetMaxTimeCompleted;
+        public virtual extern event IDNCKTaskMonitorEvents_DynOpMonitorStartCompletedEventHandler DynOpMonitorStartCompleted;
+        public virtual extern event IDNCKTaskMonitorEvents_DynOpMonitorStopCompletedEventHandler DynOpMonitorStopCompleted;
     }
     
     [ComImport]
@@ -406,5 +436,14 @@ namespace FXServer
         
         [DispId(9)]
         public extern virtual short ReadFileExist([In] int lHandle, [In] double programNumber, [In] short zone);
+        public virtual extern event IDNumDirectoryEvents_CompletedEventHandler Completed;
+        public virtual extern event IDNumDirectoryEvents_FailedEventHandler Failed;
+        public virtual extern event IDNumDirectoryEvents_ReadedFileEventHandler ReadedFile;
+        public virtual extern event IDNumDirectoryEvents_DeletedPrgEventHandler DeletedPrg;
+        public virtual extern event IDNumDirectoryEvents_DeleteFailedEventHandler DeleteFailed;
+        public virtual extern event IDNumDirectoryEvents_MemorySizeEventHandler MemorySize;
+        public virtual extern event IDNumDirectoryEvents_DirectoryChangedEventHandler DirectoryChanged;
+        public virtual extern event IDNumDirectoryEvents_FileExistReadEventHandler FileExistRead;
+        public virtual extern event IDNumDirectoryEvents_ReadedFile2EventHandler ReadedFile2;
     }
 }
