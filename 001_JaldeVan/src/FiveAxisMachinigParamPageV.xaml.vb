@@ -4,7 +4,7 @@ Partial Public Class FiveAxisMachinigParamPageV
     Inherits UserControl
 
     ''' <summary>
-    ''' Loads an empty parameter layout grid. This code-behind holds no logic.
+    ''' Loads a layout grid showing the machining's parameters. This code-behind holds no logic.
     ''' </summary>
     Public Sub New()
         InitializeComponent()

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Empty code-behind; the page only binds DescrMach from its DataContext in XAML.
+''' Empty code-behind; the page only binds the machining name (NamePar) from its DataContext in XAML.
 ''' </summary>
 Public Class GenMachiningParamPageV
 

@@ -4,7 +4,7 @@ Partial Public Class ProbingParamPageV
     Inherits UserControl
 
     ''' <summary>
-    ''' Loads a UserControl with no content. This code-behind holds no logic.
+    ''' Loads the machining's parameters and its probing distances. This code-behind holds no logic.
     ''' </summary>
     Public Sub New()
         InitializeComponent()

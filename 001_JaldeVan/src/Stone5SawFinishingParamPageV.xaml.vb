@@ -1,5 +1,5 @@
 ''' <summary>
-''' Empty code-behind; the XAML holds one DescrMach description box and nothing else.
+''' Empty code-behind; the XAML holds one machining name (NamePar) box and nothing else.
 ''' </summary>
 Public Class Stone5SawFinishingParamPageV
 End Class

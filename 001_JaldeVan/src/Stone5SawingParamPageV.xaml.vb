@@ -1,5 +1,5 @@
 ''' <summary>
-''' Empty code-behind; the XAML binds the saw feed and the DescrMach description.
+''' Empty code-behind; the XAML binds the saw feed and the machining name (NamePar).
 ''' </summary>
 Public Class Stone5SawingParamPageV
 End Class

@@ -1,7 +1,7 @@
 Partial Public Class WoodSawParamPageV
 	Inherits System.Windows.Controls.UserControl
 	''' <summary>
-	''' Designer-only page whose whole content is the DrawTxBx TextBlock.
+	''' Page showing the tool's parameters, beside the DrawTxBx TextBlock.
 	''' </summary>
 	Public Sub New()
 
