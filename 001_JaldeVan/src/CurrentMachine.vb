@@ -213,6 +213,7 @@ Public Module CurrentMachine
         m_nShowToolChanger = GetPrivateProfileInt("Tools", "ShowToolChanger", 0, sMachIniFile)
         m_bShowHeadExit = GetPrivateProfileInt("Tools", "ShowHeadExit", 0, sMachIniFile) > 0
         m_nShowUserNotes = GetPrivateProfileInt("Tools", "ShowUserNotes", 0, sMachIniFile)
+        MachineUtility.EnableAdvMachinings = GetPrivateProfileInt("Machinings", "EnableAdvMachinings", 0, sMachIniFile) > 0
         Dim sCurrMat As String = String.Empty
         Dim sKey As String = If(m_bOffice, "CurrOfficeMaterial", "CurrMaterial")
         ' The default "0" selects nothing unless a material with id 0 exists.
@@ -289,7 +290,9 @@ Public Module CurrentMachine
         Dim sDbWjPath As String = m_sMachDir & "\Machinings\" & "WaterjetDb.data"
         Dim mWjMaterialList = New ObservableCollection(Of WjMaterial)
         mWjMaterialList = WaterjetDbWindowVM.LoadWjMaterials(sDbWjPath)
+        m_WjMaterialList = mWjMaterialList
         ' inizializzo qualità
+        m_Qualities.Clear()
         m_Qualities.Add("")
         m_Qualities.Add("Q1")
         m_Qualities.Add("Q2")

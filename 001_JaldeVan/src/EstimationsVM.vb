@@ -114,10 +114,18 @@ Public Class EstimationsVM
     Private m_cmdDetails As System.Windows.Input.ICommand
 
     ''' <summary>
-    ''' The base version leaves both ByRef arguments unchanged and always reports success.
+    ''' sEstFile gets the estimation report of the current project, the project file with the
+    ''' extension .html, and sInfo the current machine's ini, where the report window keeps its
+    ''' place. A project with no file is saved first when bAskSave is True. False when there is
+    ''' still no project file or the report does not exist.
     ''' </summary>
     Public Overridable Function GetEstimationFileName(ByVal bAskSave As Boolean, ByRef sEstFile As String, ByRef sInfo As String) As Boolean
-        Return True
+        Dim MainController As Controller = LibMap.refSceneHostVM.MainController
+        If String.IsNullOrWhiteSpace(MainController.GetCurrFile()) AndAlso bAskSave Then LibMap.refSceneHostVM.SaveProject()
+        If String.IsNullOrWhiteSpace(MainController.GetCurrFile()) Then Return False
+        sEstFile = IO.Path.ChangeExtension(MainController.GetCurrFile(), ".html")
+        sInfo = CurrentMachine.sMachIniFile
+        Return IO.File.Exists(sEstFile)
     End Function
 
     Public ReadOnly Property Details_Command As System.Windows.Input.ICommand
@@ -130,7 +138,16 @@ Public Class EstimationsVM
         End Get
     End Property
 
+    ''' <summary>
+    ''' Opens the estimations window on the report of the current project, if there is one.
+    ''' </summary>
     Public Overridable Sub Details(ByVal [param] As Object)
+        Dim sEstFile As String = String.Empty
+        Dim sInfo As String = String.Empty
+        If GetEstimationFileName(True, sEstFile, sInfo) Then
+            Dim EstimationsDetailsWnd As New EstimationsDetailsWndV(Application.Current.MainWindow, New EstimationsDetailsWndVM(sEstFile, sInfo))
+            EstimationsDetailsWnd.ShowDialog()
+        End If
     End Sub
 
 

@@ -430,7 +430,7 @@ Public Class MachGroupPanelVM
                     ' A group that Oblanor refuses is disabled, and the previous group is made
                     ' current again.
                     value.IsEnabled = False 'aggiorna la proprietà dell'interfaccia
-                    OblanorSetCurrMachGroup(m_SelectedMachGroup.Id) 'imposta il riferimento precedente
+                    If m_SelectedMachGroup IsNot Nothing Then OblanorSetCurrMachGroup(m_SelectedMachGroup.Id) 'imposta il riferimento precedente
                 End If
                 ' manage properly the current instrument
                 OnPostSetCurrMachGroup()
@@ -501,7 +501,7 @@ Public Class MachGroupPanelVM
             MachGroupList.Add(MachGroupTemp)
             ' select new group
             SelectedMachGroup = MachGroupTemp
-            OblanorZoom(ZM.ALL, True)
+            OblanorZoom(ZM.ZOOM_ALL, True)
         End If
     End Sub
 
@@ -542,7 +542,7 @@ Public Class MachGroupPanelVM
             MachGroupList.Clear()
             ' This may open the new-group dialog. Cancelling it leaves the list empty.
             AddMachGroup()
-            OblanorZoom(ZM.ALL, True)
+            OblanorZoom(ZM.ZOOM_ALL, True)
             Exit Sub
         End If
 
@@ -569,7 +569,7 @@ Public Class MachGroupPanelVM
             SelectedMachGroup = MachGroupList(Index - 1)
         End If
         ' zoom all
-        OblanorZoom(ZM.ALL, True)
+        OblanorZoom(ZM.ZOOM_ALL, True)
         ' The entry is removed last, so Index still points at it while the neighbour is selected.
         MachGroupList.RemoveAt(Index)
     End Sub

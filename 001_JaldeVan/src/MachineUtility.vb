@@ -9,8 +9,8 @@ Imports OblanorUILib
 Public Module MachineUtility
 
     ''' <summary>
-    ''' False by default, so the advanced families stay out of the list even when the machine
-    ''' file enables them.
+    ''' False until CurrentMachine.InitCurrentMachine reads [Machinings] EnableAdvMachinings of the
+    ''' machine file, so the advanced families stay out of the list unless that key enables them.
     ''' </summary>
     Private m_bEnableAdvMachinings As Boolean = False
 

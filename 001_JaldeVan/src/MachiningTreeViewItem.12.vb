@@ -703,9 +703,9 @@ Partial Public Class MachiningTreeViewItem
         ' m_UserNotes is rebuilt below and keeps only the notes that match no definition in
         ' MachNotes.ini.
         m_UserNotes = ""
-        ' Milling5Ax reads the "5AxMilling" section of the ini. Every other machining type
+        ' AX5_MILLING reads the "5AxMilling" section of the ini. Every other machining type
         ' reads the section named after its enum value.
-        Dim MachNotesKey As String = If(m_Type.Equals(OblanorInterface.MCH_MY.Milling5Ax), "5AxMilling", m_Type.ToString())
+        Dim MachNotesKey As String = If(m_Type.Equals(OblanorInterface.MCH_MY.AX5_MILLING), "5AxMilling", m_Type.ToString())
         Dim iLine As Integer = 0
         Dim sBuffer As String = ""
         Dim fields As String()

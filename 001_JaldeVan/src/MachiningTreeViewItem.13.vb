@@ -33,9 +33,9 @@ Partial Public Class MachiningTreeViewItem
         Dim NoteListCombo As ObservableCollection(Of NoteListBoxItem) = New ObservableCollection(Of NoteListBoxItem)
         Dim Items As New ObservableCollection(Of String)
         Dim ListDescription As String
-        ' The INI section name is the machining type's name, except Milling5Ax, which reads the
+        ' The INI section name is the machining type's name, except AX5_MILLING, which reads the
         ' "5AxMilling" section.
-        Dim description As String = If(m_Type.Equals(OblanorInterface.MCH_MY.Milling5Ax), "5AxMilling", m_Type.ToString())
+        Dim description As String = If(m_Type.Equals(OblanorInterface.MCH_MY.AX5_MILLING), "5AxMilling", m_Type.ToString())
 
         'Mi va a leggere tutte le note contenute nel file MachNotes.ini e li inserisce nella listbox
         While (OblanorUILib.GenInterface.GetPrivateProfileString(description, nIndex.ToString, "", strValue, strPath & "\MachNotes.ini") > 0)

@@ -67,12 +67,13 @@ Public Class NoteListBoxItem
             Dim refTool = If(Not IsNothing(LibMap.refToolDbWindowVM), LibMap.refToolDbWindowVM.SelTool, Nothing)
             Dim refMachTree As MachiningTreeViewItem = Nothing
 
-            ' The machining window's selection comes first, then the shared sh_SelMach. The tool
-            ' is told only when neither gives a machining.
+            ' The machining window's selection comes first, then the item that the window's
+            ' m_delGetSelectedMachining returns, else the shared sh_SelMach. The tool is told only
+            ' when none gives a machining.
             If Not IsNothing(LibMap.refMachiningDbWindowVM) AndAlso Not IsNothing(LibMap.refMachiningDbWindowVM.SelMachining) Then
                 refMachTree = LibMap.refMachiningDbWindowVM.SelMachining
             Else
-                refMachTree = MachiningTreeViewItem.sh_SelMach
+                refMachTree = If(MachiningTreeViewItem.m_delGetSelectedMachining?.Invoke(), MachiningTreeViewItem.sh_SelMach)
             End If
 
             If Not IsNothing(refMachTree) Then
@@ -198,7 +199,7 @@ Public Class NoteListBoxItem
         If Not IsNothing(LibMap.refMachiningDbWindowVM) AndAlso Not IsNothing(LibMap.refMachiningDbWindowVM.SelMachining) Then
             refMachTree = LibMap.refMachiningDbWindowVM.SelMachining
         Else
-            refMachTree = MachiningTreeViewItem.sh_SelMach
+            refMachTree = If(MachiningTreeViewItem.m_delGetSelectedMachining?.Invoke(), MachiningTreeViewItem.sh_SelMach)
         End If
 
         ' Here the tool comes before the machining, the reverse of the order used in the Value

@@ -45,13 +45,11 @@ Public Class PelneRexParamVisibility
     Public Shared OperationDisposition(0 To 49) As Visibility
 
     ''' <summary>
-    ''' The shared arrays are filled by an instance constructor, so they hold these values only
-    ''' after some instance has been created. Until then every entry reads as Visible. Each further
-    ''' New writes the same values again, which changes nothing unless other code has altered an
-    ''' assigned entry; that change is then undone. Each block writes only its own array, so the
-    ''' order of the blocks has no effect on the result.
+    ''' The shared arrays are filled by the shared constructor, which runs once before any of them
+    ''' is first read. Each block writes only its own array, so the order of the blocks has no
+    ''' effect on the result.
     ''' </summary>
-    Public Sub New()
+    Shared Sub New()
         ' Tipi Utensili
 
         Drill_Std(0) = Visibility.Visible

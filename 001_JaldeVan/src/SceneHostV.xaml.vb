@@ -15,9 +15,14 @@ Partial Public Class SceneHostV
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        m_SceneHostVM = Me.DataContext
-        ' DataContext must already hold a SceneHostVM here; SetMainScene then runs InitScene.
-        m_SceneHostVM.SetMainScene(MainScene)
+    End Sub
+
+    '----------------------------------------------------------------------------
+    Private Sub SceneHostV_DataContextChanged(sender As Object, e As DependencyPropertyChangedEventArgs) Handles Me.DataContextChanged
+        ' The host sets DataContext to a SceneHostVM after construction; SetMainScene then runs
+        ' InitScene.
+        m_SceneHostVM = TryCast(Me.DataContext, SceneHostVM)
+        If m_SceneHostVM IsNot Nothing Then m_SceneHostVM.SetMainScene(MainScene)
     End Sub
 
 End Class

@@ -129,7 +129,7 @@ Public Class SceneHostVM
             'così la view apre il browser dalla cartella corrente
             sFile = Path.GetDirectoryName(sFile)
         End If
-        sFile.TrimEnd("\")
+        sFile = sFile.TrimEnd("\")
         bRes = m_MainController.InsertProject(sFile, True)
         Return bRes
     End Function
@@ -145,7 +145,7 @@ Public Class SceneHostVM
             'così la view apre il browser dalla cartella corrente
             sFile = Path.GetDirectoryName(sFile)
         End If
-        sFile.TrimEnd("\")
+        sFile = sFile.TrimEnd("\")
         bRes = m_MainController.ImportProject(sFile, True)
         Return bRes
     End Function
@@ -171,7 +171,7 @@ Public Class SceneHostVM
                 'così la view apre il browser dalla cartella corrente
                 sFile = Path.GetDirectoryName(sFile)
             End If
-            sFile.TrimEnd("\")
+            sFile = sFile.TrimEnd("\")
             bRes = m_MainController.Exec(sFile, True)
         Else
             ' A given script path is run directly with False, with no folder lookup.

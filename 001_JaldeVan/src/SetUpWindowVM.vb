@@ -185,52 +185,52 @@ Public Class SetUpWindowVM
             Dim nSubTypeMill As Integer = 0
             Dim sName As String = Tools(i).Name
 
-            Dim sUUID As String = String.Empty
-            Dim bFound As Boolean = OblanorInterface.OblanorTdbGetFirstTool(Tools(i).Id, sUUID, nSubTypeMill)
+            Dim sToolName As String = String.Empty
+            Dim bFound As Boolean = OblanorInterface.OblanorTdbGetFirstTool(Tools(i).Id, sToolName, nSubTypeMill)
             ' For stone machines the manual milling family keeps only tools whose subtype fits
             ' the family name (table, spindle, or subtype 1024 for the third name); other
             ' subtypes are skipped but the loop still advances.
             If Tools(i).Id = OblanorInterface.MCH_TF.MCH_TF_MILLMAN And ToolDbWindowVM.m_MatType = MaterialType.STONE Then
                 While bFound
-                    OblanorInterface.OblanorTdbSetCurrTool(sUUID)
+                    OblanorInterface.OblanorTdbSetCurrTool(sToolName)
                     Dim nValueInt As Integer = 0
                     Dim sValueStr As String = String.Empty
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_INDEX, nValueInt)
-                    Dim sIndex = nValueInt.ToString()
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_DESC, sValueStr)
-                    Dim sDesc = sValueStr
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_PROG_NUM, sValueStr)
-                    Dim sProgNum = sValueStr
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_MANUF_CODE, sValueStr)
-                    Dim sCode = sValueStr
-                    ' A tool counts as used when its manufacturer code equals the tool value
-                    ' of some operation collected by CreateUsedToolList.
-                    Dim bIsInCurrMachGroup As Boolean = If(UsedToolList.Contains(sCode), True, False)
+                    OblanorInterface.OblanorTdbGetCurrToolParam(8193, nValueInt)
+                    Dim sExit = nValueInt.ToString()
+                    OblanorInterface.OblanorTdbGetCurrToolParam(32769, sValueStr)
+                    Dim sHead = sValueStr
+                    OblanorInterface.OblanorTdbGetCurrToolParam(32773, sValueStr)
+                    Dim sTcPos = sValueStr
+                    OblanorInterface.OblanorTdbGetCurrToolParam(32774, sValueStr)
+                    Dim sUuid = sValueStr
+                    ' A tool counts as used when its uuid equals the tool value of some
+                    ' operation collected by CreateUsedToolList.
+                    Dim bIsInCurrMachGroup As Boolean = If(UsedToolList.Contains(sUuid), True, False)
                     If sName = OblanorInterface.OblanorMsg(90754) And nSubTypeMill = CInt(MillManSubType.AG_TABLE) Then
-                        dFamilyItem.Items.Add(New ToolItem(sUUID, sIndex, nSubTypeMill, sDesc, sProgNum, sCode, bIsInCurrMachGroup))
+                        dFamilyItem.Items.Add(New ToolItem(sToolName, sExit, nSubTypeMill, sHead, sTcPos, sUuid, bIsInCurrMachGroup))
                     ElseIf sName = OblanorInterface.OblanorMsg(90756) And nSubTypeMill = CInt(MillManSubType.AG_SPINDLE) Then
-                        dFamilyItem.Items.Add(New ToolItem(sUUID, sIndex, nSubTypeMill, sDesc, sProgNum, sCode, bIsInCurrMachGroup))
-                    ElseIf sName = OblanorInterface.OblanorMsg(31103) And nSubTypeMill = 1024 Then
-                        dFamilyItem.Items.Add(New ToolItem(sUUID, sIndex, nSubTypeMill, sDesc, sProgNum, sCode, bIsInCurrMachGroup))
+                        dFamilyItem.Items.Add(New ToolItem(sToolName, sExit, nSubTypeMill, sHead, sTcPos, sUuid, bIsInCurrMachGroup))
+                    ElseIf sName = OblanorInterface.OblanorMsg(31003) And nSubTypeMill = 1024 Then
+                        dFamilyItem.Items.Add(New ToolItem(sToolName, sExit, nSubTypeMill, sHead, sTcPos, sUuid, bIsInCurrMachGroup))
                     End If
-                    bFound = OblanorInterface.OblanorTdbGetNextTool(Tools(i).Id, sUUID, nSubTypeMill)
+                    bFound = OblanorInterface.OblanorTdbGetNextTool(Tools(i).Id, sToolName, nSubTypeMill)
                 End While
             Else
                 While bFound
-                    OblanorInterface.OblanorTdbSetCurrTool(sUUID)
+                    OblanorInterface.OblanorTdbSetCurrTool(sToolName)
                     Dim nValueInt As Integer = 0
                     Dim sValueStr As String = String.Empty
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_INDEX, nValueInt)
-                    Dim sIndex = nValueInt.ToString()
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_DESC, sValueStr)
-                    Dim sDesc = sValueStr
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_PROG_NUM, sValueStr)
-                    Dim sProgNum = sValueStr
-                    OblanorInterface.OblanorTdbGetCurrToolParam(ParamId.TUP_MANUF_CODE, sValueStr)
-                    Dim sCode = sValueStr
-                    Dim bIsInCurrMachGroup As Boolean = If(UsedToolList.Contains(sCode), True, False)
-                    dFamilyItem.Items.Add(New ToolItem(sUUID, sIndex, nSubTypeMill, sDesc, sProgNum, sCode, bIsInCurrMachGroup))
-                    bFound = OblanorInterface.OblanorTdbGetNextTool(Tools(i).Id, sUUID, nSubTypeMill)
+                    OblanorInterface.OblanorTdbGetCurrToolParam(8193, nValueInt)
+                    Dim sExit = nValueInt.ToString()
+                    OblanorInterface.OblanorTdbGetCurrToolParam(32769, sValueStr)
+                    Dim sHead = sValueStr
+                    OblanorInterface.OblanorTdbGetCurrToolParam(32773, sValueStr)
+                    Dim sTcPos = sValueStr
+                    OblanorInterface.OblanorTdbGetCurrToolParam(32774, sValueStr)
+                    Dim sUuid = sValueStr
+                    Dim bIsInCurrMachGroup As Boolean = If(UsedToolList.Contains(sUuid), True, False)
+                    dFamilyItem.Items.Add(New ToolItem(sToolName, sExit, nSubTypeMill, sHead, sTcPos, sUuid, bIsInCurrMachGroup))
+                    bFound = OblanorInterface.OblanorTdbGetNextTool(Tools(i).Id, sToolName, nSubTypeMill)
                 End While
             End If
 

@@ -59,7 +59,7 @@ Public Class ShowPanelVM
             m_WireframeIsChecked = value
             If (value) Then
                 ' The scene changes before the view is notified.
-                refSceneHostVM.ShowMode(SM.eShowModeTypeFilled)
+                refSceneHostVM.ShowMode(SM.WIRE_FRAME)
                 NotifyPropertyChanged("WireframeIsChecked")
             End If
         End Set
@@ -75,7 +75,7 @@ Public Class ShowPanelVM
 
             m_HiddenLineIsChecked = value
             If (value) Then
-                refSceneHostVM.ShowMode(SM.eShowModeTypeFilled_z_Buffer)
+                refSceneHostVM.ShowMode(SM.HIDDEN_LINE)
                 NotifyPropertyChanged("HiddenLineIsChecked")
             End If
         End Set
@@ -91,7 +91,7 @@ Public Class ShowPanelVM
 
             m_ShadingIsChecked = value
             If (value) Then
-                refSceneHostVM.ShowMode(SM.eShowModeTypeShaded_z_Buffer)
+                refSceneHostVM.ShowMode(SM.SHADING)
                 NotifyPropertyChanged("ShadingIsChecked")
             End If
         End Set
@@ -131,13 +131,13 @@ Public Class ShowPanelVM
         ' still calls ShowMode on the scene unless that flag is already True. Any other mode
         ' value leaves every flag unchanged.
         Select Case nShowModeType
-            Case SM.eShowModeTypeFilled
+            Case SM.WIRE_FRAME
                 WireframeIsChecked = True
                 Return
-            Case SM.eShowModeTypeFilled_z_Buffer
+            Case SM.HIDDEN_LINE
                 HiddenLineIsChecked = True
                 Return
-            Case SM.eShowModeTypeShaded_z_Buffer
+            Case SM.SHADING
                 ShadingIsChecked = True
                 Return
         End Select

@@ -203,7 +203,7 @@ Public Class StatusBarVM
 
     Public Overridable Sub ClearOutputMessage()
         m_OutputMessage_Foreground = Brushes.Black
-        NotifyPropertyChanged("MsgColor")
+        NotifyPropertyChanged("OutputMessage_Foreground")
         m_OutputMessage = String.Empty
         NotifyPropertyChanged("OutputMessage")
         ' The timer is stopped only if it is running, so this can be called with no timed

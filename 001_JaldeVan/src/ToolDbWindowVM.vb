@@ -1424,8 +1424,13 @@ Public Class ToolDbWindowVM
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Writes the default set-up file, SetUp\Default.stu in the machine folder: one PosN record per
+    ''' tool-changer position read from SetUp.lua, holding the active tools placed on it.
+    ''' </summary>
     Public Overridable Function UpdateDefSetup() As Boolean
-        Return True
+        Dim sSetupFile As String = Path.GetDirectoryName(m_sMachineIniPath) & "\SetUp\Default" & SETUP_FILEEXTENSION
+        Return SetUpUtility.WriteDefSetup(sSetupFile, ToolTreeViewItem.m_OrigTcPosList, ToolsList.Select(Function(Family) CInt(Family.ToolType)))
     End Function
 
     ''' <summary>
@@ -1496,7 +1501,15 @@ Public Class ToolDbWindowVM
             Dim sName As String = String.Empty
             Dim nIndToolInsert As Integer = 0
             OblanorSetCurrentContext(m_ProjectSceneContext)
-            If OblanorTdbGetFirstTool(ToolFamily.Id, sName, currToolType) Then 'Se esiste almeno l utensile
+            ' As in LoadSelectedMachineTools, a stone family with id 1024 keeps only its own type:
+            ' 1025 for the drill family, 1026 for the mill family and 1024 for any other.
+            Dim FitsFamily As Func(Of Boolean) = Function() Not (ToolFamily.Id = 1024 And MatType = MaterialType.STONE) OrElse
+                currToolType = If(ToolFamily.Name = OblanorMsg(90754), 1025, If(ToolFamily.Name = OblanorMsg(90756), 1026, 1024))
+            Dim bFound As Boolean = OblanorTdbGetFirstTool(ToolFamily.Id, sName, currToolType)
+            While bFound AndAlso Not FitsFamily()
+                bFound = OblanorTdbGetNextTool(ToolFamily.Id, sName, currToolType)
+            End While
+            If bFound Then 'Se esiste almeno l utensile
                 ' Tools are placed at their position in the database enumeration. A tool already
                 ' in the tree keeps its item unless its name is in vsImportedTools. In that case
                 ' the item is replaced by a fresh one at this position, so the imported parameters
@@ -1511,6 +1524,7 @@ Public Class ToolDbWindowVM
                 End If
                 nIndToolInsert += 1
                 While OblanorTdbGetNextTool(ToolFamily.Id, sName, currToolType)
+                    If Not FitsFamily() Then Continue While
                     If IsNothing(ToolsList(nIndInsert).Items.FirstOrDefault(Function(Tool As InheritableTreeViewItem) Tool.Name = sName)) Then 'Se la InheritableTreeViewItem non e' presente la aggiunge
                         ToolsList(nIndInsert).Items.Insert(nIndToolInsert, New ToolTreeViewItem(sName))
                     Else
@@ -1935,7 +1949,7 @@ Public Class ToolDbWindowVM
             End If
             ' Se apprezzato ed attivo file Setup, lo scrivo
             If Not bCtrlPressed And m_Active_Visibility Then
-                ' UpdateDefSetup is an overridable hook; in this class it only returns True.
+                ' UpdateDefSetup is an overridable hook; in this class it writes SetUp\Default.stu.
                 UpdateDefSetup()
             End If
             ' Funzioni Main di gestione Tools

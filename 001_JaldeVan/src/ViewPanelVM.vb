@@ -102,10 +102,10 @@ Public Class ViewPanelVM
     End Property
     ''' <summary>
     ''' The param argument is ignored here, as in every handler in this region. Fits the whole scene
-    ''' through ZoomMode(ZM.OVERALL) on the host, not directly on MainScene.
+    ''' through ZoomMode(ZM.ZOOM_ALL) on the host, not directly on MainScene.
     ''' </summary>
     Public Sub ZoomAll(param As Object)
-        refSceneHostVM.ZoomMode(ZM.OVERALL)
+        refSceneHostVM.ZoomMode(ZM.ZOOM_ALL)
     End Sub
     '----------------------------------------------------------------------------- ZoomIn
     Private m_cmdZoomIn As ICommand
@@ -154,7 +154,7 @@ Public Class ViewPanelVM
     ''' isometric views and ViewToCPlane call MainScene directly.
     ''' </summary>
     Public Overridable Sub TopView(param As Object)
-        refSceneHostVM.ViewMode(VT.TOP)
+        refSceneHostVM.ViewMode(VT.TOP_VIEW)
     End Sub
     '----------------------------------------------------------------------------- Camera Front View
     Private m_cmdFrontView As ICommand
@@ -167,7 +167,7 @@ Public Class ViewPanelVM
         End Get
     End Property
     Public Overridable Sub FrontView(param As Object)
-        refSceneHostVM.ViewMode(VT.FRONT)
+        refSceneHostVM.ViewMode(VT.FRONT_VIEW)
     End Sub
     '----------------------------------------------------------------------------- Camera Left View
     Private m_cmdLeftView As ICommand
@@ -180,7 +180,7 @@ Public Class ViewPanelVM
         End Get
     End Property
     Public Overridable Sub LeftView(param As Object)
-        refSceneHostVM.ViewMode(VT.LEFT)
+        refSceneHostVM.ViewMode(VT.LEFT_VIEW)
     End Sub
     '----------------------------------------------------------------------------- Camera Back View
     Private m_cmdBackView As ICommand
@@ -193,7 +193,7 @@ Public Class ViewPanelVM
         End Get
     End Property
     Public Overridable Sub BackView(param As Object)
-        refSceneHostVM.ViewMode(VT.BACK)
+        refSceneHostVM.ViewMode(VT.BACK_VIEW)
     End Sub
     '----------------------------------------------------------------------------- Camera Right View
     Private m_cmdRightView As ICommand
@@ -206,7 +206,7 @@ Public Class ViewPanelVM
         End Get
     End Property
     Public Overridable Sub RightView(param As Object)
-        refSceneHostVM.ViewMode(VT.RIGHT)
+        refSceneHostVM.ViewMode(VT.RIGHT_VIEW)
     End Sub
     '----------------------------------------------------------------------------- Camera Iso Se View
     Private m_cmdIsoViewSE As ICommand
@@ -233,9 +233,9 @@ Public Class ViewPanelVM
     End Property
     Public Overridable Sub IsoViewSW(param As Object)
         ' Unlike the other three isometric handlers, SW goes through
-        ' refSceneHostVM.ViewMode(VT.ISO5), not a MainScene method. Editing the shared ViewMode
+        ' refSceneHostVM.ViewMode(VT.ISO_SW_VIEW), not a MainScene method. Editing the shared ViewMode
         ' path therefore changes SW but not SE, NE or NW.
-        refSceneHostVM.ViewMode(VT.ISO5)
+        refSceneHostVM.ViewMode(VT.ISO_SW_VIEW)
     End Sub
     '----------------------------------------------------------------------------- Camera Iso Ne View
     Private m_cmdIsoViewNE As ICommand

@@ -240,7 +240,7 @@ Public Class WjParam
             Return m_Flux
         End Get
         Set(ByVal value As String)
-            ManageFraction(value, m_Flux)
+            ManageFraction(value, m_Flux, m_IsModifiedFlux)
         End Set
     End Property
 
@@ -257,7 +257,7 @@ Public Class WjParam
             Return m_Q1
         End Get
         Set(ByVal value As String)
-            ManageFraction(value, m_Q1)
+            ManageFraction(value, m_Q1, m_IsModifiedQ1)
         End Set
     End Property
 
@@ -274,7 +274,7 @@ Public Class WjParam
             Return m_Q2
         End Get
         Set(ByVal value As String)
-            ManageFraction(value, m_Q2)
+            ManageFraction(value, m_Q2, m_IsModifiedQ2)
         End Set
     End Property
 
@@ -291,7 +291,7 @@ Public Class WjParam
             Return m_Q3
         End Get
         Set(ByVal value As String)
-            ManageFraction(value, m_Q3)
+            ManageFraction(value, m_Q3, m_IsModifiedQ3)
         End Set
     End Property
 
@@ -308,7 +308,7 @@ Public Class WjParam
             Return m_Q4
         End Get
         Set(ByVal value As String)
-            ManageFraction(value, m_Q4)
+            ManageFraction(value, m_Q4, m_IsModifiedQ4)
         End Set
     End Property
 
@@ -325,7 +325,7 @@ Public Class WjParam
             Return m_Q5
         End Get
         Set(ByVal value As String)
-            ManageFraction(value, m_Q5)
+            ManageFraction(value, m_Q5, m_IsModifiedQ5)
         End Set
     End Property
 
@@ -343,7 +343,7 @@ Public Class WjParam
             Return m_QExtra
         End Get
         Set(ByVal value As String)
-            ManageFraction(value, m_QExtra)
+            ManageFraction(value, m_QExtra, m_IsModifiedQExtra)
         End Set
     End Property
 
@@ -383,7 +383,7 @@ Public Class WjParam
 
     Public ReadOnly Property IsModified As Boolean
         Get
-            Return m_IsModifiedThickness OrElse m_IsModifiedFlux OrElse m_IsModifiedQ1 OrElse m_IsModifiedQ2 OrElse m_IsModifiedQ3 OrElse m_IsModifiedQ4 OrElse m_IsModifiedQ5 OrElse m_IsModifiedQExtra
+            Return m_IsModifiedThickness OrElse m_IsModifiedFlux OrElse m_IsModifiedQ1 OrElse m_IsModifiedQ2 OrElse m_IsModifiedQ3 OrElse m_IsModifiedQ4 OrElse m_IsModifiedQ5 OrElse m_IsModifiedQExtra OrElse m_IsModifiedAngComp
         End Get
     End Property
 
@@ -396,6 +396,7 @@ Public Class WjParam
         m_IsModifiedQ4 = False
         m_IsModifiedQ5 = False
         m_IsModifiedQExtra = False
+        m_IsModifiedAngComp = False
     End Sub
 
     Private m_IsModifiedFlux As Boolean = False
@@ -578,10 +579,11 @@ Public Class WjParam
     End Function
 
     ''' <summary>
-    ''' Compares old and new values as lengths after fraction conversion, with 0.01 tolerance, and
-    ''' stores the new text as typed. The Boolean result is always True.
+    ''' Compares old and new values as lengths after fraction conversion, with 0.01 tolerance, sets
+    ''' the field's own flag bIsModified from that and stores the new text as typed. The Boolean
+    ''' result is always True.
     ''' </summary>
-    Public Function ManageFraction(ByVal value As String, ByRef sParam As String) As Boolean
+    Public Function ManageFraction(ByVal value As String, ByRef sParam As String, ByRef bIsModified As Boolean) As Boolean
 
         Dim dOldValue As Double = 0
         Dim dNewValue As Double = 0
@@ -592,7 +594,7 @@ Public Class WjParam
         StringFractionToStringDecimal(sOldValue, sParam)
         StringToLen(value, dNewValue)
         StringToLen(sParam, dOldValue)
-        m_IsModifiedQExtra = (Math.Abs(dNewValue - dOldValue) > 0.01)
+        bIsModified = (Math.Abs(dNewValue - dOldValue) > 0.01)
         sParam = sNewValue
         Return True
 

@@ -519,7 +519,7 @@ Public Class WaterjetDbWindowVM
                     WriteWaterjetDb()
                     bIsModified = False
                 Case MsgBoxResult.No
-                    RaiseEvent OnCloseWindow(True)
+                    ' The changes are dropped; execution falls through to the OnCloseWindow call.
             End Select
         Else
             ' bIsModified is only set by the list commands in this class, so edited values in
@@ -555,7 +555,7 @@ Public Class WaterjetDbWindowVM
                         WriteWaterjetDb()
                         bIsModified = False
                     Case MsgBoxResult.No
-                        RaiseEvent OnCloseWindow(True)
+                        ' As above, only the final OnCloseWindow call closes the window.
                 End Select
             End If
         End If

@@ -56,7 +56,7 @@ Friend Class Document
 
     Public Sub Zoom(ByVal nZoom As OblanorInterface.ZM)
         Select Case nZoom
-            Case OblanorInterface.ZM.ALL
+            Case OblanorInterface.ZM.ZOOM_ALL
                 ZoomFactor = 1.0
             Case OblanorInterface.ZM.ZOOM_IN
                 ZoomFactor *= 1.25

@@ -23,7 +23,6 @@ Public Module OblanorInterface
         SURF_FINISHING = &H80000
         WATERJET = &H100000
         AX5_MILLING = &H200000
-        Milling5Ax = AX5_MILLING
         PROBING = &H400000
         MCH_MS_ROUPOCCFRF = 1
         MCH_MS_STROUPOCFRF = 2
@@ -113,17 +112,10 @@ Public Module OblanorInterface
         MP_TOOL = MPA_TOOL_UUID
     End Enum
 
-    Public Enum ParamId
-        TUP_INDEX = 8196
-        TUP_DESC = 32768
-        TUP_PROG_NUM = 32775
-        TUP_MANUF_CODE = 32774
-    End Enum
-
     Public Class TDB
-        ''' <summary>NAME is the tool's head and SUBTYPE its exit, the pair a set-up places.</summary>
+        ''' <summary>NAME is the tool's name and SUBTYPE its exit.</summary>
         Public Enum TOOLPARAM
-            NAME = 32769
+            NAME = 32770
             SUBTYPE = 8193
         End Enum
     End Class
@@ -315,26 +307,21 @@ Public Module OblanorInterface
     Public Const MachiningParamInitAngs As Integer = ParamEC.ZAxisSwing
     Public Const MachiningParamBlockedAxis As Integer = ParamEC.BlockedAxis
 
-    ''' <summary>Shading modes; the eShowModeType names are the same three modes.</summary>
+    ''' <summary>Shading modes.</summary>
     Public Enum SM
         WIRE_FRAME = 0
         HIDDEN_LINE = 1
         SHADING = 2
-        eShowModeTypeFilled = WIRE_FRAME
-        eShowModeTypeFilled_z_Buffer = HIDDEN_LINE
-        eShowModeTypeShaded_z_Buffer = SHADING
     End Enum
 
     Public Enum ZM
         NOT_Z = 0
-        ALL = 1
-        ZOOM_ALL = ALL
-        OVERALL = ALL
+        ZOOM_ALL = 1
         ZOOM_IN = 2
         ZOOM_OUT = 3
     End Enum
 
-    ''' <summary>Views; the short names are the same views as the *_VIEW names.</summary>
+    ''' <summary>Views.</summary>
     Public Enum VT
         PAS_PPP = 0
         TOP_VIEW = 1
@@ -347,12 +334,6 @@ Public Module OblanorInterface
         ISO_SE_VIEW = 8
         ISO_NE_VIEW = 9
         ISO_NW_VIEW = 10
-        TOP = TOP_VIEW
-        FRONT = FRONT_VIEW
-        RIGHT = RIGHT_VIEW
-        BACK = BACK_VIEW
-        LEFT = LEFT_VIEW
-        ISO5 = ISO_SW_VIEW
     End Enum
 
 #End Region
