@@ -501,7 +501,7 @@ Public Class WjParam
         sValConverted = sVal
         'to have the string feet inch into 2 1/2" was 2' 1/2"
 
-        Dim sPattern As String = "(-?) *(\d */? *\d*')?( *(?(?=\d+ */ *\d+)\d+ */ *\d+|\d+)""?)*"
+        Dim sPattern As String = "(?<![\d.])(-?) *(\d */? *\d*')?( *(?(?=\d+ */ *\d+)\d+ */ *\d+|\d+)""?)*"
 
         ' The pattern can match empty text, so Matches also returns empty matches. The group 0
         ' check below skips them.

@@ -32,6 +32,8 @@ Public Class ConversionTests
         Assert.Equal("30", sDecimal)
         Assert.True(Param.StringFractionToStringDecimal("-1 1/2", sDecimal))
         Assert.Equal("-1.5", sDecimal)
+        Assert.True(Param.StringFractionToStringDecimal("250.001", sDecimal))
+        Assert.Equal("250.001", sDecimal)
         Assert.False(Param.StringFractionToStringDecimal("abc", sDecimal))
     End Sub
 
