@@ -224,12 +224,15 @@ Public Class WjParam
     End Sub
 
     ''' <summary>
-    ''' Parsed from the Thickness text on every read. Nothing is cached.
+    ''' Parsed from the Thickness text, feet, inches and fractions made decimal first, on every read.
+    ''' Nothing is cached.
     ''' </summary>
     Public ReadOnly Property dThickness As Double
         Get
             Dim dVal As Double = 0
-            StringToLen(Thickness, dVal)
+            Dim sDecimal As String = "0"
+            StringFractionToStringDecimal(Thickness, sDecimal)
+            StringToLen(sDecimal, dVal)
             Return dVal
         End Get
     End Property
@@ -547,6 +550,7 @@ Public Class WjParam
                                         sCpVal = sCpVal.Replace("""", "")
                                         bInchOk = StringToDouble(sCpVal, dInch)
                                     Case 1
+                                        sCpVal = sCpVal.Replace("""", "")
                                         bFracOk = StringToDouble(sCpVal, dFrac)
                                 End Select
                             Next

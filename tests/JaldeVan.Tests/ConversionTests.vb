@@ -32,9 +32,17 @@ Public Class ConversionTests
         Assert.Equal("30", sDecimal)
         Assert.True(Param.StringFractionToStringDecimal("-1 1/2", sDecimal))
         Assert.Equal("-1.5", sDecimal)
+        Assert.True(Param.StringFractionToStringDecimal("2' 6 1/2""", sDecimal))
+        Assert.Equal("30.5", sDecimal)
         Assert.True(Param.StringFractionToStringDecimal("250.001", sDecimal))
         Assert.Equal("250.001", sDecimal)
         Assert.False(Param.StringFractionToStringDecimal("abc", sDecimal))
+    End Sub
+
+    <Fact>
+    Public Sub RowsSortByTheThicknessTheirFeetInchesOrFractionsGive()
+        Dim Rows = {"10", "2 1/2", "2' 6"""}.Select(Function(s) New WjParam(1, s, "2", "3", "4", "5", "6", "7"))
+        Assert.Equal({"2 1/2", "10", "2' 6"""}, From x In Rows Order By x.dThickness Select x.Thickness)
     End Sub
 
     <Fact>
