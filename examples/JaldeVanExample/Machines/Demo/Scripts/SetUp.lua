@@ -19,7 +19,8 @@ end
 
 function STU.GetTcPosHeadGroupFromPos()
   local p = POS[STU.INDEX]
-  if p then STU.TCPOS, STU.HEAD, STU.GROUP, STU.ERR = p.tcpos, p.head, p.group, 0 else STU.ERR = 1 end
+  if p then STU.TCPOS, STU.HEAD, STU.GROUP, STU.ERR = p.tcpos, p.head, p.group, 0
+  else STU.TCPOS, STU.HEAD, STU.GROUP, STU.ERR = "", "", "", 1 end
 end
 
 function STU.GetGroupFromTcPos()
