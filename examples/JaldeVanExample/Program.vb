@@ -1,7 +1,8 @@
 ' Example host of JaldeVan. It does the host program's part and no more: sets the main ini, makes
-' the scene host and status bar view models (each registers in LibMap), shows a main window that
-' holds their views and opens the tool database window over a machine folder under Machines
-' beside the program (first argument, else Demo). WPF runs only on Windows.
+' the scene host and status bar view models (each registers in LibMap; the scene host inits the
+' main scene), sets the status bar's units, shows a main window that holds their views and opens
+' the tool database window over a machine folder under Machines beside the program (first
+' argument, else Demo). WPF runs only on Windows.
 Imports System.IO
 Imports System.Windows
 Imports System.Windows.Controls
@@ -13,8 +14,9 @@ Module Program
     <STAThread>
     Sub Main(ByVal vsArgs As String())
         IniFile.m_sIniFile = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "JaldeVanExample.ini")
-        Dim SceneHost As New SceneHostVM()
+        Dim SceneHost As New MainSceneHostVM()
         Dim StatusBar As New StatusBarVM()
+        StatusBar.SetMeasureUnit(If(OblanorInterface.OblanorUiUnitsAreMM(), 1, 0))
         If Not LibMap.EndInit() Then Return
 
         Dim App As New Application()
@@ -45,3 +47,18 @@ Module Program
     End Sub
 
 End Module
+
+''' <summary>
+''' The host's part for the main scene: inits it, makes its context current and sends its cursor
+''' position to the status bar.
+''' </summary>
+Friend Class MainSceneHostVM
+    Inherits SceneHostVM
+
+    Public Overrides Sub InitScene()
+        If Not MainScene.Init() Then OblanorInterface.OblanorOutLog("Error in main scene creation")
+        OblanorInterface.OblanorSetCurrentContext(MainScene.GetCtx())
+        AddHandler MainScene.OnCursorPos, Sub(sender As Object, sCursorPos As String) LibMap.refStatusBarVM.SetCurrPos(sCursorPos)
+    End Sub
+
+End Class
