@@ -68,6 +68,7 @@ Public Class SceneHostVM
             If String.IsNullOrWhiteSpace(sFile) Then
                 'recupara ultimo file dal registro di FALEG
                 Call IniFile.GetMainPrivateProfileString("MruFiles", "File1", "", sFile)
+                sFile = sFile.Replace("__", "_")
             End If
             If Not String.IsNullOrWhiteSpace(sFile) Then
                 'così la view apre il browser dalla cartella corrente
@@ -107,6 +108,7 @@ Public Class SceneHostVM
         If String.IsNullOrWhiteSpace(sFile) Then
             'recupara ultimo file dal registro di FALEG
             Call IniFile.GetMainPrivateProfileString("MruFiles", "File1", "", sFile)
+            sFile = sFile.Replace("__", "_")
             ' Here the folder keeps a trailing backslash, for example "C:\P\a" gives "C:\P\"; a
             ' current file is passed unchanged.
             If Not String.IsNullOrWhiteSpace(sFile) Then
@@ -125,6 +127,7 @@ Public Class SceneHostVM
         Dim sFile As String = String.Empty
         ' Insert starts from the folder of the first recent project file.
         Call IniFile.GetMainPrivateProfileString("MruFiles", "File1", "", sFile)
+        sFile = sFile.Replace("__", "_")
         If Not String.IsNullOrWhiteSpace(sFile) Then
             'così la view apre il browser dalla cartella corrente
             sFile = Path.GetDirectoryName(sFile)
@@ -141,6 +144,7 @@ Public Class SceneHostVM
         Dim sFile As String = String.Empty
         ' Import reads its own recent list, MruImport, not MruFiles.
         Call IniFile.GetMainPrivateProfileString("MruImport", "File1", "", sFile)
+        sFile = sFile.Replace("__", "_")
         If Not String.IsNullOrWhiteSpace(sFile) Then
             'così la view apre il browser dalla cartella corrente
             sFile = Path.GetDirectoryName(sFile)
@@ -167,6 +171,7 @@ Public Class SceneHostVM
             Dim sFile As String = String.Empty
             ' Scripts use their own recent list, MruScripts.
             Call IniFile.GetMainPrivateProfileString("MruScripts", "File1", "", sFile)
+            sFile = sFile.Replace("__", "_")
             If Not String.IsNullOrWhiteSpace(sFile) Then
                 'così la view apre il browser dalla cartella corrente
                 sFile = Path.GetDirectoryName(sFile)
