@@ -341,6 +341,7 @@ Public Class MachGroupPanelVM
             m_IsEnabledAddRemove = True
             NotifyPropertyChanged("IsEnabledAddRemove")
             m_IsEnabledMachGroups = True
+            NotifyPropertyChanged("IsEnabledMachGroups")
         Else
             ' se gruppi non abilitati
             For Each AxisInstrument As MachGroup In m_MachGroupList
@@ -356,6 +357,7 @@ Public Class MachGroupPanelVM
             m_IsEnabledAddRemove = False
             NotifyPropertyChanged("IsEnabledAddRemove")
             m_IsEnabledMachGroups = False
+            NotifyPropertyChanged("IsEnabledMachGroups")
         End If
 
         Return True
