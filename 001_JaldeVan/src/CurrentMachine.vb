@@ -127,8 +127,9 @@ Public Module CurrentMachine
 
     End Sub
     ''' <summary>
-    ''' Parameter 32773 holds entries "id,...", separated by ";". Removing id 3 from
-    ''' "3,a;5,b;3,c" leaves "5,b". The machining is saved even when the parameter was empty.
+    ''' Parameter 32773 holds entries "id,...", each ended by ";" as SetSystemNotes writes them.
+    ''' Removing id 3 from "3,a;5,b;3,c" leaves "5,b;". The machining is saved even when the
+    ''' parameter was empty.
     ''' </summary>
     Public Sub SearchAndRemoveMat(valueId As Integer)
         ' Estraggo Parametro
@@ -136,7 +137,7 @@ Public Module CurrentMachine
         OblanorMdbGetCurrMachiningParam(32773, sMatList)
         If sMatList <> String.Empty Then
             ' Ricostruisco il parametro senza il materiale da eliminare
-            Dim MatList As String() = sMatList.Split(";".ToCharArray())
+            Dim MatList As String() = sMatList.Split(";".ToCharArray(), StringSplitOptions.RemoveEmptyEntries)
             sMatList = String.Empty
             For Each singleMat As String In MatList
                 If singleMat.Split(",".ToCharArray())(0) <> valueId.ToString() Then
@@ -144,8 +145,6 @@ Public Module CurrentMachine
                 End If
             Next
 
-            ' Each kept entry was appended with a trailing ";", so the final one is trimmed.
-            If sMatList.Length > 0 AndAlso sMatList(sMatList.Length - 1) = ";" Then sMatList = sMatList.Substring(0, sMatList.Length - 1)
             ' Scrivo parametro
             OblanorMdbSetCurrMachiningParam(32773, sMatList)
         End If

@@ -7,6 +7,10 @@ Imports System.Windows.Controls
 Public Class FreeDrillV
     Inherits Control
 
+    Shared Sub New()
+        DefaultStyleKeyProperty.OverrideMetadata(GetType(FreeDrillV), New FrameworkPropertyMetadata(GetType(FreeDrillV)))
+    End Sub
+
     Public Shared ReadOnly IconProperty As DependencyProperty = DependencyProperty.Register("Icon", GetType(Object), GetType(FreeDrillV))
     Public Property Icon As Object
         Get

@@ -689,9 +689,19 @@ Partial Public Class MachiningTreeViewItem
                     m_ToolList = New ObservableCollection(Of String)
                     FindToolByType(MCH_TY.TAP, m_ToolList)
                 Case Else
-                    ' Other operation types have no tool list. Callers, including the VertFeed
-                    ' setter through m_ToolList, then see Nothing rather than an empty collection.
-                    m_ToolList = Nothing
+                    ' Any other type, such as a database machining whose Type is its family, lists
+                    ' every tool of the machine's tool families, each once, so the stored tool is
+                    ' found among them.
+                    m_ToolList = New ObservableCollection(Of String)
+                    For Each ToolFamily As MachineUtility.ToolsFamily In MachineUtility.ReadToolFamilies(MachiningDbWindowVM.m_sMachineIniPath)
+                        Dim ToolMask As Integer = 0
+                        Dim ToolName As String = String.Empty
+                        If OblanorTdbGetFirstTool(ToolFamily.Id, ToolName, ToolMask) Then
+                            Do
+                                If Not m_ToolList.Contains(ToolName) Then m_ToolList.Add(ToolName)
+                            Loop While OblanorTdbGetNextTool(ToolFamily.Id, ToolName, ToolMask)
+                        End If
+                    Next
             End Select
             Return m_ToolList
         End Get

@@ -1412,6 +1412,14 @@ Public Class ToolDbWindowVM
         End If
     End Sub
 
+    ''' <summary>
+    ''' The one tool type a stone family of id 1024 keeps, told apart by its name: 1025 for the
+    ''' Msg90754 family, 1026 for the Msg90756 family, 1024 for any other.
+    ''' </summary>
+    Private Function StoneFamilyToolType(ByVal sFamilyName As String) As Integer
+        Return If(sFamilyName = OblanorMsg(90754), 1025, If(sFamilyName = OblanorMsg(90756), 1026, 1024))
+    End Function
+
     Private Function GetSelectedTool() As ToolTreeViewItem
         For Each Family As FamilyToolTreeViewItem In m_ToolsList
             For Each Tool As InheritableTreeViewItem In Family.Items
@@ -1504,7 +1512,7 @@ Public Class ToolDbWindowVM
             ' As in LoadSelectedMachineTools, a stone family with id 1024 keeps only its own type:
             ' 1025 for the drill family, 1026 for the mill family and 1024 for any other.
             Dim FitsFamily As Func(Of Boolean) = Function() Not (ToolFamily.Id = 1024 And MatType = MaterialType.STONE) OrElse
-                currToolType = If(ToolFamily.Name = OblanorMsg(90754), 1025, If(ToolFamily.Name = OblanorMsg(90756), 1026, 1024))
+                currToolType = StoneFamilyToolType(ToolFamily.Name)
             Dim bFound As Boolean = OblanorTdbGetFirstTool(ToolFamily.Id, sName, currToolType)
             While bFound AndAlso Not FitsFamily()
                 bFound = OblanorTdbGetNextTool(ToolFamily.Id, sName, currToolType)
@@ -1566,7 +1574,9 @@ Public Class ToolDbWindowVM
             ' The new name starts from the family name, or from the source tool name for a copy.
             ' OblanorTdbGetToolNewName changes it in place.
             OblanorTdbGetToolNewName(sName)
-            If OblanorTdbAddTool(sName, SelTF.ToolType) Then
+            ' A stone family of id 1024 makes tools of the one type it keeps, as the load lists them.
+            Dim nNewType As Integer = If(SelTF.ToolType = 1024 And MatType = MaterialType.STONE, StoneFamilyToolType(SelTF.Name), SelTF.ToolType)
+            If OblanorTdbAddTool(sName, nNewType) Then
                 Dim Tool As New ToolTreeViewItem(sName)
                 SelTF.Items.Add(Tool)
                 ' The tool is saved right after it is added, and again after the default
@@ -1634,9 +1644,9 @@ Public Class ToolDbWindowVM
                 For Each ToolFamily As FamilyToolTreeViewItem In ToolsList
                     ' Integer And used as a condition: any shared bit counts as True. The copy
                     ' goes into the first family whose ToolType shares a bit with the copy's param
-                    ' 8194. If no family does, the tool exists in the database but not in the
-                    ' tree.
-                    If (ToolFamily.ToolType And nHeadBits) Then
+                    ' 8194 and, for a stone family of id 1024, that keeps the copy's type. If no
+                    ' family does, the tool exists in the database but not in the tree.
+                    If (ToolFamily.ToolType And nHeadBits) AndAlso (ToolFamily.ToolType <> 1024 OrElse MatType <> MaterialType.STONE OrElse nHeadBits = StoneFamilyToolType(ToolFamily.Name)) Then
                         Dim Tool As New ToolTreeViewItem(sName)
                         ToolFamily.Items.Add(Tool)
                         OblanorTdbSaveCurrTool()

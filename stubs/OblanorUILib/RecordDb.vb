@@ -155,13 +155,24 @@ Friend Class RecordDb
     End Function
 
     ''' <summary>
-    ''' True when the working copy differs from what the database holds.
+    ''' True when a value of the working copy differs from the one the database holds, so writing
+    ''' back the values just read is no change.
     ''' </summary>
     Public Function IsCurrModified() As Boolean
         If m_Curr Is Nothing Then Return False
         Dim rec As Dictionary(Of Integer, String) = FindUuid(Param(m_Curr, m_nUuidId))
-        Return rec Is Nothing OrElse rec.Count <> m_Curr.Count OrElse
-               rec.Any(Function(kv) Param(m_Curr, kv.Key) <> kv.Value OrElse Not m_Curr.ContainsKey(kv.Key))
+        Return rec Is Nothing OrElse rec.Any(Function(kv) Not m_Curr.ContainsKey(kv.Key)) OrElse
+               m_Curr.Any(Function(kv) Not SameValue(kv.Value, Param(rec, kv.Key)))
+    End Function
+
+    ''' <summary>
+    ''' The same text, or the same number: "8" and "8.0" are one value, and a parameter the record
+    ''' lacks (empty) reads as 0.
+    ''' </summary>
+    Private Shared Function SameValue(ByVal sA As String, ByVal sB As String) As Boolean
+        Dim IsNumber As Func(Of String, Boolean) = Function(s) s = String.Empty OrElse
+            Double.TryParse(s, NumberStyles.Float, CultureInfo.InvariantCulture, Nothing)
+        Return sA = sB OrElse (IsNumber(sA) AndAlso IsNumber(sB) AndAlso ParamValue.ToDouble(sA) = ParamValue.ToDouble(sB))
     End Function
 
     ''' <summary>

@@ -57,7 +57,7 @@ Public Class MachineTests
             OblanorInterface.OblanorMdbSetCurrMachining("M" & nFamily)
             Dim sList As String = String.Empty
             OblanorInterface.OblanorMdbGetCurrMachiningParam(32773, sList)
-            Assert.Equal("3,5,6", sList)
+            Assert.Equal("3,5,6;", sList)
         Next
     End Sub
 
