@@ -18,14 +18,14 @@ namespace CydeRio
 		public int m_dwCookie;
 
 		/// <summary>
-		/// This passes the variable index and both values on, and is a no-op on sinks created for
+		/// This passes both values on, and is a no-op on sinks created for
 		/// VariableWritten.
 		/// </summary>
-		public void ValueChanged(int Index, object OldValue, object NewValue)
+		public void ValueChanged(object OldValue, object NewValue)
 		{
 			if (null != m_ValueChangedDelegate)
 			{
-				m_ValueChangedDelegate.Invoke(Index, OldValue, NewValue);
+				m_ValueChangedDelegate.Invoke(OldValue, NewValue);
 			}
 			else
 			{
@@ -37,11 +37,11 @@ namespace CydeRio
 		/// This forwards the server's write result unchanged, and is a no-op on sinks created for
 		/// ValueChanged.
 		/// </summary>
-		public void VariableWritten(int Index, int WriteResult)
+		public void VariableWritten(short WriteResult)
 		{
 			if (null != m_VariableWrittenDelegate)
 			{
-				m_VariableWrittenDelegate.Invoke(Index, WriteResult);
+				m_VariableWrittenDelegate.Invoke(WriteResult);
 			}
 			else
 			{
