@@ -18,14 +18,14 @@ namespace CydeRio
 		public int m_dwCookie;
 
 		/// <summary>
-		/// This passes both values on, and is a no-op on sinks created for
+		/// This passes the index and value arrays on, and is a no-op on sinks created for
 		/// VariableWritten.
 		/// </summary>
-		public void ValueChanged(object OldValue, object NewValue)
+		public void ValueChanged(object vtArrayIndex, object vtArrayValues)
 		{
 			if (null != m_ValueChangedDelegate)
 			{
-				m_ValueChangedDelegate.Invoke(OldValue, NewValue);
+				m_ValueChangedDelegate.Invoke(vtArrayIndex, vtArrayValues);
 			}
 			else
 			{

@@ -28,14 +28,14 @@ namespace CydeRio {
         /// Events with no assigned delegate are ignored, because each instance handles only one
         /// event kind.
         /// </summary>
-        public	void ValueChanged(object displayType, object Value) {
+        public	void ValueChanged(object vtArrayIndex, object vtArrayValues) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(displayType, Value);
+                this.m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
             }
         }
-        public	void VariableWritten(short Index) {
+        public	void VariableWritten(short errorcode) {
             if ((this.m_VariableWrittenDelegate != null)) {
-                this.m_VariableWrittenDelegate(Index);
+                this.m_VariableWrittenDelegate(errorcode);
             }
         }
         #endregion
