@@ -152,9 +152,9 @@ namespace CydeRio {
         /// Called by the server through the connection point. With no handler attached, the event
         /// is ignored rather than throwing.
         /// </summary>
-        public void ValueChanged(object oldValue, object newValue) {
+        public void ValueChanged(object vtArrayIndex, object vtArrayValues) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(oldValue, newValue);
+                this.m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
             }
         }
 
@@ -297,18 +297,18 @@ namespace CydeRio {
         /// <summary>
         /// The null check is what lets a LineWritten-only sink ignore LineRead callbacks.
         /// </summary>
-        public void LineRead(short line, short var, short parameter, string data) {
+        public void LineRead(short id, short offset, short errorcode, string line) {
             if ((this.m_LineReadDelegate != null)) {
-                this.m_LineReadDelegate(line, var, parameter, data);
+                this.m_LineReadDelegate(id, offset, errorcode, line);
             }
         }
 
         /// <summary>
         /// The null check lets a LineRead-only sink ignore LineWritten callbacks.
         /// </summary>
-        public void LineWritten(short line, short var) {
+        public void LineWritten(short id, short errorcode) {
             if ((this.m_LineWrittenDelegate != null)) {
-                this.m_LineWrittenDelegate(line, var);
+                this.m_LineWrittenDelegate(id, errorcode);
             }
         }
 
@@ -488,12 +488,12 @@ namespace CydeRio {
         public IDDriveMemoryEvents_MemoryReadEventHandler m_MemoryReadDelegate;
         public int m_dwCookie;
         /// <summary>
-        /// The mode and payload are passed through unchanged. Payload is an object, so its actual
+        /// The id and buffer are passed through unchanged. The buffer is an object, so its actual
         /// type is whatever the server marshals.
         /// </summary>
-        public void MemoryRead(short mode, object random) {
+        public void MemoryRead(short id, object buffer) {
             if ((this.m_MemoryReadDelegate != null)) {
-                this.m_MemoryReadDelegate(mode, random);
+                this.m_MemoryReadDelegate(id, buffer);
             }
         }
 
@@ -647,18 +647,18 @@ namespace CydeRio {
         /// </summary>
         public IDCncModeEvents_CncModeWrittenEventHandler m_CncModeWrittenDelegate;
         public int m_dwCookie;
-        public void ValueChanged(short nOldValue, short nNewValue) {
+        public void ValueChanged(short mode, short preselected) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(nOldValue, nNewValue);
+                this.m_ValueChangedDelegate(mode, preselected);
             }
         }
 
         /// <summary>
         /// Ignored when this sink was added for ValueChanged only.
         /// </summary>
-        public void CncModeWritten(short byModeNumber) {
+        public void CncModeWritten(short errorcode) {
             if ((this.m_CncModeWrittenDelegate != null)) {
-                this.m_CncModeWrittenDelegate(byModeNumber);
+                this.m_CncModeWrittenDelegate(errorcode);
             }
         }
 
@@ -828,9 +828,9 @@ namespace CydeRio {
     public sealed class IDDriveStatusEvents_SinkHelper : IDDriveStatusEvents {
         public IDDriveStatusEvents_ValueChangedEventHandler m_ValueChangedDelegate;
         public int m_dwCookie;
-        public void ValueChanged(object oldValue, object newValue) {
+        public void ValueChanged(object vtArrayIndex, object vtArrayValues) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(oldValue, newValue);
+                this.m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
             }
         }
 

@@ -262,14 +262,14 @@ namespace CydeRio {
         m_ToolDataChangedDelegate(abyToolData, abyToolStatus);
     }
 
-    public void ToolDataWritten(int lToolData, short iBit) {
+    public void ToolDataWritten(int nHandle, short nErrorcode) {
       if (m_ToolDataWrittenDelegate != null)
-        m_ToolDataWrittenDelegate(lToolData, iBit);
+        m_ToolDataWrittenDelegate(nHandle, nErrorcode);
     }
 
-    public void DynamicToolDataWritten(int lToolData, short iBit) {
+    public void DynamicToolDataWritten(int Handle, short errorcode) {
       if (m_DynamicToolDataWrittenDelegate != null)
-        m_DynamicToolDataWrittenDelegate(lToolData, iBit);
+        m_DynamicToolDataWrittenDelegate(Handle, errorcode);
     }
 
     internal IDToolEvents_SinkHelper() {
@@ -463,9 +463,9 @@ namespace CydeRio {
     public IDFunctionsGEvents_GFunctionsChangedEventHandler m_GFunctionsChangedDelegate;
     public int m_dwCookie;
 
-    public void GFunctionsChanged(Object iCount) {
+    public void GFunctionsChanged(Object vtArrayValue) {
       if (m_GFunctionsChangedDelegate != null)
-        m_GFunctionsChangedDelegate(iCount);
+        m_GFunctionsChangedDelegate(vtArrayValue);
     }
 
     internal IDFunctionsGEvents_SinkHelper() {
@@ -569,9 +569,9 @@ namespace CydeRio {
     /// <summary>
     /// Both arguments are passed through untyped; the handler must cast them.
     /// </summary>
-    public void MFunctionsChanged(Object iCount, Object enPlcMemoryType) {
+    public void MFunctionsChanged(Object vtArrayIndex, Object vtArrayValue) {
       if (m_MFunctionsChangedDelegate != null)
-        m_MFunctionsChangedDelegate(iCount, enPlcMemoryType);
+        m_MFunctionsChangedDelegate(vtArrayIndex, vtArrayValue);
     }
 
     internal IDFunctionsMEvents_SinkHelper() {
@@ -675,9 +675,9 @@ namespace CydeRio {
     /// <summary>
     /// Both values are passed on as objects without conversion.
     /// </summary>
-    public void ValuesChanged(Object value1, Object value2) {
+    public void ValuesChanged(Object vtArrayIndex, Object vtArrayValues) {
       if (m_ValuesChangedDelegate != null)
-        m_ValuesChangedDelegate(value1, value2);
+        m_ValuesChangedDelegate(vtArrayIndex, vtArrayValues);
     }
 
     internal IDSpindleEvents_SinkHelper() {
@@ -793,27 +793,27 @@ namespace CydeRio {
         m_CompletedDelegate();
     }
 
-    public void Failed(short lError, short enPlcMemoryType) {
+    public void Failed(short nSeq, short nReason) {
       if (m_FailedDelegate != null)
-        m_FailedDelegate(lError, enPlcMemoryType);
+        m_FailedDelegate(nSeq, nReason);
     }
 
     /// <summary>
-    /// The name string is passed on as marshalled, with no null check.
+    /// The comment string is passed on as marshalled, with no null check.
     /// </summary>
-    public void ReadedFile(int iCount, int iNum, short enPlcMemoryType, string bstrName) {
+    public void ReadedFile(int lPrg, int lFileSize, short bHidden, string lpszComment) {
       if (m_ReadedFileDelegate != null)
-        m_ReadedFileDelegate(iCount, iNum, enPlcMemoryType, bstrName);
+        m_ReadedFileDelegate(lPrg, lFileSize, bHidden, lpszComment);
     }
 
-    public void DeletedPrg(int iNum) {
+    public void DeletedPrg(int lPrg) {
       if (m_DeletedPrgDelegate != null)
-        m_DeletedPrgDelegate(iNum);
+        m_DeletedPrgDelegate(lPrg);
     }
 
-    public void DeleteFailed(int lError, short enPlcMemoryType) {
+    public void DeleteFailed(int lPrg, short nReason) {
       if (m_DeleteFailedDelegate != null)
-        m_DeleteFailedDelegate(lError, enPlcMemoryType);
+        m_DeleteFailedDelegate(lPrg, nReason);
     }
 
     /// <summary>

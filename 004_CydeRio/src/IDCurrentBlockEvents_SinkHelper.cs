@@ -20,11 +20,11 @@ namespace CydeRio
 		/// <summary>
 		/// The call returns without doing anything when no handler is attached.
 		/// </summary>
-		public void ValuesChanged(string text, int first, int second, int third)
+		public void ValuesChanged(string text, int lSequence, int lStatus, int lNumber)
 		{
             if (this.m_ValuesChangedDelegate != null)
             {
-                this.m_ValuesChangedDelegate(text, first, second, third);
+                this.m_ValuesChangedDelegate(text, lSequence, lStatus, lNumber);
             }
 		}
 

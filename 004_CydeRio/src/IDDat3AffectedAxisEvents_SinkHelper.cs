@@ -15,22 +15,22 @@ namespace CydeRio
         public CydeRio.IDDat3AffectedAxisEvents_WrittenEventHandler m_WrittenDelegate = null;
         public int m_dwCookie = 0;
 
-        public void ValueChanged(short avalue)
+        public void ValueChanged(short affectedAxis)
         {
             if (this.m_ValueChangedDelegate != null)
             {
-                this.m_ValueChangedDelegate(avalue);
+                this.m_ValueChangedDelegate(affectedAxis);
             }
         }
         /// <summary>
         /// Forwarded only on sinks created by add_Written; on the others this delegate stays null
         /// and the call is ignored.
         /// </summary>
-        public void Written(short avalue)
+        public void Written(short errorcode)
         {
             if (this.m_WrittenDelegate != null)
             {
-                this.m_WrittenDelegate(avalue);
+                this.m_WrittenDelegate(errorcode);
             }
         }
 

@@ -21,29 +21,29 @@ namespace CydeRio
         /// </summary>
         public int m_dwCookie;
 
-        public void ActivateStatus(short activationType, short channelNumber)
+        public void ActivateStatus(short progression, short errorcode)
         {
             // A sink may carry only one of the three delegates. Events with no delegate set are
             // dropped.
             if (m_ActivateStatusDelegate != null)
             {
-                m_ActivateStatusDelegate(activationType, channelNumber);
+                m_ActivateStatusDelegate(progression, errorcode);
             }
         }
 
-        public void TransferStatus(int credits, short howMuchRead, short channelNumber)
+        public void TransferStatus(int bytes, short errorcode, short errorSequence)
         {
             if (m_TransferStatusDelegate != null)
             {
-                m_TransferStatusDelegate(credits, howMuchRead, channelNumber);
+                m_TransferStatusDelegate(bytes, errorcode, errorSequence);
             }
         }
 
-        public void TransferFinished(short channelNumber)
+        public void TransferFinished(short errorcode)
         {
             if (m_TransferFinishedDelegate != null)
             {
-                m_TransferFinishedDelegate(channelNumber);
+                m_TransferFinishedDelegate(errorcode);
             }
         }
 

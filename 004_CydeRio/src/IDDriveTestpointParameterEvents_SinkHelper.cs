@@ -18,14 +18,14 @@ namespace CydeRio
 		public int m_dwCookie;
 
 		/// <summary>
-		/// The server calls this on every change; it forwards the old and new values unchanged and
+		/// The server calls this on every change; it forwards the index and value arrays unchanged and
 		/// does nothing when no handler is set.
 		/// </summary>
-		public void ValueChanged(object OldValue, object NewValue)
+		public void ValueChanged(object vtArrayIndex, object vtArrayValues)
 		{
 			if (null != m_ValueChangedDelegate)
 			{
-				m_ValueChangedDelegate.Invoke(OldValue, NewValue);
+				m_ValueChangedDelegate.Invoke(vtArrayIndex, vtArrayValues);
 			}
 			else
 			{

@@ -21,11 +21,11 @@ namespace CydeRio
 		/// <summary>
 		/// This is a no-op on sinks that were created for SettingsWritten.
 		/// </summary>
-		public void ValueChanged(object OldValue, object NewValue)
+		public void ValueChanged(object vtArrayIndex, object vtArrayValues)
 		{
 			if (null != m_ValueChangedDelegate)
 			{
-				m_ValueChangedDelegate.Invoke(OldValue, NewValue);
+				m_ValueChangedDelegate.Invoke(vtArrayIndex, vtArrayValues);
 			}
 			else
 			{
@@ -34,14 +34,14 @@ namespace CydeRio
 		}
 
 		/// <summary>
-		/// This forwards the server's short success flag as is, and is a no-op on sinks created for
+		/// This forwards the server's short error code as is, and is a no-op on sinks created for
 		/// ValueChanged.
 		/// </summary>
-		public void SettingsWritten(short Success)
+		public void SettingsWritten(short errorcode)
 		{
 			if (null != m_SettingsWrittenDelegate)
 			{
-				m_SettingsWrittenDelegate.Invoke(Success);
+				m_SettingsWrittenDelegate.Invoke(errorcode);
 			}
 			else
 			{

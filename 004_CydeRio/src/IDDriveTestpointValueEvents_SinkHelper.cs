@@ -17,13 +17,13 @@ namespace CydeRio
 		public int m_dwCookie;
 
 		/// <summary>
-		/// It forwards the old and new values unchanged; without a handler the call is ignored.
+		/// It forwards the index and value arrays unchanged; without a handler the call is ignored.
 		/// </summary>
-		public void ValueChanged(object OldValue, object NewValue)
+		public void ValueChanged(object vtArrayIndex, object vtArrayValues)
 		{
 			if (null != m_ValueChangedDelegate)
 			{
-				m_ValueChangedDelegate.Invoke(OldValue, NewValue);
+				m_ValueChangedDelegate.Invoke(vtArrayIndex, vtArrayValues);
 			}
 			else
 			{

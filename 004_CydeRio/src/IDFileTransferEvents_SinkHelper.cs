@@ -27,28 +27,28 @@ namespace CydeRio
 		/// Each callback checks its delegate for null, because a sink usually carries only the one
 		/// handler it was created for and the server calls every method.
 		/// </summary>
-		public void BytesTransfered(int Progiesp, int Latest)
+		public void BytesTransfered(int lHandle, int lBytes)
 		{
 			if (this.m_BytesTransferedDelegate != null)
 			{
-				this.m_BytesTransferedDelegate(Progiesp, Latest);
+				this.m_BytesTransferedDelegate(lHandle, lBytes);
 			}
 		}
-		public void Completed(int Progiesp)
+		public void Completed(int lHandle)
 		{
 			if (this.m_CompletedDelegate != null)
 			{
-				this.m_CompletedDelegate(Progiesp);
+				this.m_CompletedDelegate(lHandle);
 			}
 		}
 		/// <summary>
-		/// ErrorCode and ChannelNo are passed on unchanged as the server sends them.
+		/// nSeq and nReason are passed on unchanged as the server sends them.
 		/// </summary>
-		public void Failed(int Progiesp, short ErrorCode, short ChannelNo)
+		public void Failed(int lHandle, short nSeq, short nReason)
 		{
 			if (this.m_FailedDelegate != null)
 			{
-				this.m_FailedDelegate(Progiesp, ErrorCode, ChannelNo);
+				this.m_FailedDelegate(lHandle, nSeq, nReason);
 			}
 		}
 		public void AllCompleted()
@@ -58,49 +58,49 @@ namespace CydeRio
 				this.m_AllCompletedDelegate();
 			}
 		}
-		public void TransferStarted(int Progiesp)
+		public void TransferStarted(int lHandle)
 		{
 			if (this.m_TransferStartedDelegate != null)
 			{
-				this.m_TransferStartedDelegate(Progiesp);
+				this.m_TransferStartedDelegate(lHandle);
 			}
 		}
-		public void ProgDeleted(int Progiesp)
+		public void ProgDeleted(int lHandle)
 		{
 			if (this.m_ProgDeletedDelegate != null)
 			{
-				this.m_ProgDeletedDelegate(Progiesp);
+				this.m_ProgDeletedDelegate(lHandle);
 			}
 		}
-		public void DownloadChannelCleared(short ChannelNo)
+		public void DownloadChannelCleared(short errorcode)
 		{
 			if (this.m_DownloadChannelClearedDelegate != null)
 			{
-				this.m_DownloadChannelClearedDelegate(ChannelNo);
+				this.m_DownloadChannelClearedDelegate(errorcode);
 			}
 		}
-		public void UploadChannelCleared(short ChannelNo)
+		public void UploadChannelCleared(short errorcode)
 		{
 			if (this.m_UploadChannelClearedDelegate != null)
 			{
-				this.m_UploadChannelClearedDelegate(ChannelNo);
+				this.m_UploadChannelClearedDelegate(errorcode);
 			}
 		}
 		/// <summary>
-		/// FileName is passed through as received and may be null.
+		/// The text is passed through as received and may be null.
 		/// </summary>
-		public void GenericIsoBlockError(short ChannelNo, short ErrorCode, string FileName)
+		public void GenericIsoBlockError(short errorLine, short errorNumber, string text)
 		{
 			if (this.m_GenericIsoBlockErrorDelegate != null)
 			{
-				this.m_GenericIsoBlockErrorDelegate(ChannelNo, ErrorCode, FileName);
+				this.m_GenericIsoBlockErrorDelegate(errorLine, errorNumber, text);
 			}
 		}
-		public void FileRenamed(short ChannelNo)
+		public void FileRenamed(short errorcode)
 		{
 			if (this.m_FileRenamedDelegate != null)
 			{
-				this.m_FileRenamedDelegate(ChannelNo);
+				this.m_FileRenamedDelegate(errorcode);
 			}
 		}
 		internal IDFileTransferEvents_SinkHelper()

@@ -37,21 +37,21 @@ namespace CydeRio
         /// Every callback follows the same pattern: a null delegate means this sink was not made
         /// for that event, so the call is dropped quietly.
         /// </summary>
-        public void AdoptMachinparameterWritten(short wCncChannel)
+        public void AdoptMachinparameterWritten(short errorcode)
         {
             if (this.m_AdoptMachinparameterWrittenDelegate != null)
             {
                 // A handler that throws passes the exception back across the COM boundary to the
                 // event source.
-                this.m_AdoptMachinparameterWrittenDelegate(wCncChannel);
+                this.m_AdoptMachinparameterWrittenDelegate(errorcode);
             }
         }
 
-        public void CncModeWritten(short wCncChannel)
+        public void CncModeWritten(short errorcode)
         {
             if (this.m_CncModeWrittenDelegate != null)
             {
-                this.m_CncModeWrittenDelegate(wCncChannel);
+                this.m_CncModeWrittenDelegate(errorcode);
             }
         }
 
@@ -67,91 +67,91 @@ namespace CydeRio
             }
         }
 
-        public void JogIncrementWritten(short wCncChannel)
+        public void JogIncrementWritten(short errorcode)
         {
             if (this.m_JogIncrementWrittenDelegate != null)
             {
-                this.m_JogIncrementWrittenDelegate(wCncChannel);
+                this.m_JogIncrementWrittenDelegate(errorcode);
             }
         }
 
-        public void OnClearCncMemory(short wCncChannel)
+        public void OnClearCncMemory(short errorcode)
         {
             if (this.m_OnClearCncMemoryDelegate != null)
             {
-                this.m_OnClearCncMemoryDelegate(wCncChannel);
+                this.m_OnClearCncMemoryDelegate(errorcode);
             }
         }
 
-        public void OnCncReboot(short wCncChannel)
+        public void OnCncReboot(short errorcode)
         {
             if (this.m_OnCncRebootDelegate != null)
             {
-                this.m_OnCncRebootDelegate(wCncChannel);
+                this.m_OnCncRebootDelegate(errorcode);
             }
         }
 
-        public void OnCncReset(short wCncChannel)
+        public void OnCncReset(short errorcode)
         {
             if (this.m_OnCncResetDelegate != null)
             {
-                this.m_OnCncResetDelegate(wCncChannel);
+                this.m_OnCncResetDelegate(errorcode);
             }
         }
 
-        public void OnCncStart(short wCncChannel)
+        public void OnCncStart(short errorcode)
         {
             if (this.m_OnCncStartDelegate != null)
             {
-                this.m_OnCncStartDelegate(wCncChannel);
+                this.m_OnCncStartDelegate(errorcode);
             }
         }
 
-        public void OnCncStop(short wCncChannel)
+        public void OnCncStop(short errorcode)
         {
             if (this.m_OnCncStopDelegate != null)
             {
-                this.m_OnCncStopDelegate(wCncChannel);
+                this.m_OnCncStopDelegate(errorcode);
             }
         }
 
-        public void OnPlcInit(short wCncChannel)
+        public void OnPlcInit(short errorcode)
         {
             if (this.m_OnPlcInitDelegate != null)
             {
-                this.m_OnPlcInitDelegate(wCncChannel);
+                this.m_OnPlcInitDelegate(errorcode);
             }
         }
 
-        public void OnPlcRun(short wCncChannel)
+        public void OnPlcRun(short errorcode)
         {
             if (this.m_OnPlcRunDelegate != null)
             {
-                this.m_OnPlcRunDelegate(wCncChannel);
+                this.m_OnPlcRunDelegate(errorcode);
             }
         }
 
-        public void OnPlcStop(short wCncChannel)
+        public void OnPlcStop(short errorcode)
         {
             if (this.m_OnPlcStopDelegate != null)
             {
-                this.m_OnPlcStopDelegate(wCncChannel);
+                this.m_OnPlcStopDelegate(errorcode);
             }
         }
 
-        public void ProgramActivated(short wCncChannel)
+        public void ProgramActivated(short nErrorcode)
         {
             if (this.m_ProgramActivatedDelegate != null)
             {
-                this.m_ProgramActivatedDelegate(wCncChannel);
+                this.m_ProgramActivatedDelegate(nErrorcode);
             }
         }
 
-        public void VariableWritten(short wCncChannel)
+        public void VariableWritten(short errorcode)
         {
             if (this.m_VariableWrittenDelegate != null)
             {
-                this.m_VariableWrittenDelegate(wCncChannel);
+                this.m_VariableWrittenDelegate(errorcode);
             }
         }
 

@@ -37,11 +37,11 @@ namespace CydeRio
             }
 		}
 
-		public void AssignmentChanged(short slot, short state)
+		public void AssignmentChanged(short CncNumber, short AxisGroup)
 		{
             if (this.m_AssignmentChangedDelegate != null)
             {
-                this.m_AssignmentChangedDelegate(slot, state);
+                this.m_AssignmentChangedDelegate(CncNumber, AxisGroup);
             }
 		}
 

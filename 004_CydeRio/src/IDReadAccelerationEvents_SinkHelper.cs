@@ -14,11 +14,11 @@ namespace CydeRio
         /// <summary>
         /// The server calls this with the new value; it is forwarded only when a delegate is set.
         /// </summary>
-        public void ValueChanged(int avalue)
+        public void ValueChanged(int acceleration)
         {
             if (this.m_ValueChangedDelegate != null)
             {
-                this.m_ValueChangedDelegate(avalue);
+                this.m_ValueChangedDelegate(acceleration);
             }
         }
 

@@ -11,13 +11,13 @@ namespace CydeRio
         public int m_dwCookie = 0;
 
         /// <summary>
-        /// Both parts of the offset are forwarded as received, with no conversion.
+        /// The valid flag and the angle are forwarded as received, with no conversion.
         /// </summary>
-        public void ValueChanged(short angular_part, int line_part)
+        public void ValueChanged(short valid, int angle)
         {
             if (this.m_ValueChangedDelegate != null)
             {
-                this.m_ValueChangedDelegate(angular_part, line_part);
+                this.m_ValueChangedDelegate(valid, angle);
             }
         }
 

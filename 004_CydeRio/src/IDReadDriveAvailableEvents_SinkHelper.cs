@@ -13,12 +13,12 @@ namespace CydeRio
         /// <summary>
         /// Called by the server; the arguments go to the subscriber unchanged.
         /// </summary>
-        public void ValueChanged(System.Object NotificationConfiguration, System.Object bsafeValueTunnel)
+        public void ValueChanged(System.Object vtArrayIndex, System.Object vtArrayValues)
         {
             // Sinks without a delegate ignore the call.
             if (this.m_ValueChangedDelegate != null)
             {
-                this.m_ValueChangedDelegate(NotificationConfiguration, bsafeValueTunnel);
+                this.m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
             }
         }
 

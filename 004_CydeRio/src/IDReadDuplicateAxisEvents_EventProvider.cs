@@ -18,40 +18,40 @@ namespace CydeRio
         public IDReadDuplicateAxisEvents_DeltaChangedEventHandler m_DeltaChangedDelegate;
         public IDReadDuplicateAxisEvents_OffsetChangedEventHandler m_OffsetChangedDelegate;
         public int m_dwCookie;
-        public void ValidChanged(object newVal1, object newVal2)
+        public void ValidChanged(object vtArrayIndex, object vtArrayValues)
         {
             // Every sink advised on this interface receives all four callbacks. The null check
             // makes a sink forward only the event it was created for.
             if (m_ValidChangedDelegate != null)
             {
-                m_ValidChangedDelegate(newVal1, newVal2);
+                m_ValidChangedDelegate(vtArrayIndex, vtArrayValues);
                 return;
             }
         }
-        public void PositionChanged(object newVal1, object newVal2)
+        public void PositionChanged(object vtArrayIndex, object vtArrayValues)
         {
             // Position callbacks on sinks that were created for another event stop here.
             if (m_PositionChangedDelegate != null)
             {
-                m_PositionChangedDelegate(newVal1, newVal2);
+                m_PositionChangedDelegate(vtArrayIndex, vtArrayValues);
                 return;
             }
         }
-        public void DeltaChanged(object newVal1, object newVal2)
+        public void DeltaChanged(object vtArrayIndex, object vtArrayValues)
         {
             // Delta callbacks reach only sinks whose DeltaChanged delegate was set.
             if (m_DeltaChangedDelegate != null)
             {
-                m_DeltaChangedDelegate(newVal1, newVal2);
+                m_DeltaChangedDelegate(vtArrayIndex, vtArrayValues);
                 return;
             }
         }
-        public void OffsetChanged(object newVal1, object newVal2)
+        public void OffsetChanged(object vtArrayIndex, object vtArrayValues)
         {
             // Offset callbacks reach only sinks whose OffsetChanged delegate was set.
             if (m_OffsetChangedDelegate != null)
             {
-                m_OffsetChangedDelegate(newVal1, newVal2);
+                m_OffsetChangedDelegate(vtArrayIndex, vtArrayValues);
                 return;
             }
         }

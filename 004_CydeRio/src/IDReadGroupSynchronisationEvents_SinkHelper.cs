@@ -14,12 +14,12 @@ namespace CydeRio
         /// Called by the server through the connection point; both arguments are passed on
         /// unchanged.
         /// </summary>
-        public void ValueChanged(System.Object NotificationConfiguration, System.Object bsafeValueTunnel)
+        public void ValueChanged(System.Object vtArrayIndex, System.Object vtArrayValues)
         {
             // A sink created before its delegate is set ignores calls.
             if (this.m_ValueChangedDelegate != null)
             {
-                this.m_ValueChangedDelegate(NotificationConfiguration, bsafeValueTunnel);
+                this.m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
             }
         }
 

@@ -15,13 +15,13 @@ namespace CydeRio
     {
         public IDReadLoopCountEvents_ValueChangedEventHandler m_ValueChangedDelegate;
         public int m_dwCookie;
-        public void ValueChanged(short x, short y)
+        public void ValueChanged(short count, short residue)
         {
             // The event is dropped when no delegate is set, for example right after Advise and
             // before the provider assigns the handler.
             if (m_ValueChangedDelegate != null)
             {
-                m_ValueChangedDelegate(x, y);
+                m_ValueChangedDelegate(count, residue);
                 return;
             }
         }

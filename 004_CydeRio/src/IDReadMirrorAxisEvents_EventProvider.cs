@@ -15,12 +15,12 @@ namespace CydeRio
     {
         public IDReadMirrorAxisEvents_ValueChangedEventHandler m_ValueChangedDelegate;
         public int m_dwCookie;
-        public void ValueChanged(object newVal1, object newVal2)
+        public void ValueChanged(object vtArrayIndex, object vtArrayValues)
         {
             // A null delegate means the event is silently ignored.
             if (m_ValueChangedDelegate != null)
             {
-                m_ValueChangedDelegate(newVal1, newVal2);
+                m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
                 return;
             }
         }

@@ -16,11 +16,11 @@ namespace CydeRio
 		/// Called by the server on its own thread context; does nothing when no handler is
 		/// attached.
 		/// </summary>
-		public void ValueChanged(object Obj, object Object)
+		public void ValueChanged(object vtArrayIndex, object vtArrayValues)
 		{
 			if (this.m_ValueChangedDelegate != null)
 			{
-				this.m_ValueChangedDelegate(Obj, Object);
+				this.m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
 			}
 		}
 		internal IDReadPhysicalAxesEvents_SinkHelper()

@@ -23,12 +23,12 @@ namespace CydeRio
         /// </summary>
         public int m_dwCookie;
 
-        public void ValueChanged(object pCurVal, object pIntVal)
+        public void ValueChanged(object vtArrayIndex, object vtArrayValues)
         {
             // The null check drops events that arrive before the delegate is assigned.
             if (m_ValueChangedDelegate != null)
             {
-                m_ValueChangedDelegate(pCurVal, pIntVal);
+                m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
             }
         }
 

@@ -13,11 +13,11 @@ namespace CydeRio
         /// <summary>
         /// Both arguments pass through untouched; the subscriber interprets them.
         /// </summary>
-        public void ValueChanged(System.Object NotificationConfiguration, System.Object bsafeValueTunnel)
+        public void ValueChanged(System.Object vtArrayIndex, System.Object vtArrayValues)
         {
             if (this.m_ValueChangedDelegate != null)
             {
-                this.m_ValueChangedDelegate(NotificationConfiguration, bsafeValueTunnel);
+                this.m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
             }
         }
 

@@ -12,12 +12,12 @@ namespace CydeRio
     {
         public IDReadTestExectimeEvents_ValueChangedEventHandler m_ValueChangedDelegate;
         public int m_dwCookie;
-        public void ValueChanged(int newVal)
+        public void ValueChanged(int time)
         {
             // With no delegate assigned, the value is dropped.
             if (m_ValueChangedDelegate != null)
             {
-                m_ValueChangedDelegate(newVal);
+                m_ValueChangedDelegate(time);
                 return;
             }
         }

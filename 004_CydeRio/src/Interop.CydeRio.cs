@@ -1035,18 +1035,18 @@ namespace CydeRio
         /// a handler is assigned or after it has been cleared. Arguments are passed through
         /// unchanged.
         /// </summary>
-        public void LineChanged(short boolNcLine, short boolNewState, string bstrLineName)
+        public void LineChanged(short nIndex, short bError, string szLine)
         {
-            if (m_LineChangedDelegate != null) m_LineChangedDelegate(boolNcLine, boolNewState, bstrLineName);
+            if (m_LineChangedDelegate != null) m_LineChangedDelegate(nIndex, bError, szLine);
         }
 
         /// <summary>
         /// Same null-checked pass-through as LineChanged. An exception thrown by the handler
         /// propagates back to the COM caller.
         /// </summary>
-        public void StatusChanged(short boolNewState, short boolFirstTimeEntered)
+        public void StatusChanged(short nLineActive, short nLineOnError)
         {
-            if (m_StatusChangedDelegate != null) m_StatusChangedDelegate(boolNewState, boolFirstTimeEntered);
+            if (m_StatusChangedDelegate != null) m_StatusChangedDelegate(nLineActive, nLineOnError);
         }
 
         #endregion

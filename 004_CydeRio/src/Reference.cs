@@ -359,12 +359,12 @@ namespace CydeRio {
         public int m_dwCookie;
         
         /// <summary>
-        /// Passes group, alarm code and text to the handler unchanged; their ranges and meaning
-        /// come from the server.
+        /// Passes error line, error number and text to the handler unchanged; their ranges and
+        /// meaning come from the server.
         /// </summary>
-        public void ValueChanged(short group, short alarmCode, string message) {
+        public void ValueChanged(short nErrorLine, short nErrorNumber, string message) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(group, alarmCode, message);
+                this.m_ValueChangedDelegate(nErrorLine, nErrorNumber, message);
             }
         }
         
@@ -473,12 +473,12 @@ namespace CydeRio {
         public int m_dwCookie;
         
         /// <summary>
-        /// Passes the two message numbers and the text through unchanged, in the order the server
-        /// gave them.
+        /// Passes the line number, message number and text through unchanged, in the order the
+        /// server gave them.
         /// </summary>
-        public void ValueChanged(short messageNumber1, short messageNumber2, string message) {
+        public void ValueChanged(short nLineNumber, short nMsgNumer, string message) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(messageNumber1, messageNumber2, message);
+                this.m_ValueChangedDelegate(nLineNumber, nMsgNumer, message);
             }
         }
         
@@ -587,11 +587,11 @@ namespace CydeRio {
         public int m_dwCookie;
         
         /// <summary>
-        /// Passes the group and text through unchanged.
+        /// Passes the message number and text through unchanged.
         /// </summary>
-        public void ValueChanged(short group, string message) {
+        public void ValueChanged(short nMessageNumber, string message) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(group, message);
+                this.m_ValueChangedDelegate(nMessageNumber, message);
             }
         }
         
@@ -700,12 +700,11 @@ namespace CydeRio {
         public int m_dwCookie;
         
         /// <summary>
-        /// Passes the value type, value and index through unchanged. The value is a double whatever
-        /// its type code says.
+        /// Passes the handle, value and error code through unchanged.
         /// </summary>
-        public void ValueChanged(short valueType, double parameterValue, short valueIndex) {
+        public void ValueChanged(short nHandle, double dValue, short nErrorcode) {
             if ((this.m_ValueChangedDelegate != null)) {
-                this.m_ValueChangedDelegate(valueType, parameterValue, valueIndex);
+                this.m_ValueChangedDelegate(nHandle, dValue, nErrorcode);
             }
         }
         
