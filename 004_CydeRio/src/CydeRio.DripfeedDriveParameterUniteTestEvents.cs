@@ -25,7 +25,7 @@ namespace CydeRio {
             // match the sink helper's event interface or FindConnectionPoint fails.
             System.Guid tmpGuid = new System.Guid(new byte[] {224, 219, 200, 248, 206, 152, 222, 77, 146, 40, 47, 239, unchecked((byte)(207)), unchecked((byte)(251)), unchecked((byte)(150)), unchecked((byte)(150))});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmpGuid, out tmp);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmp));
+            this.m_ConnectionPoint = tmp;
             // A fresh list is created each time Init runs, so it is always present while
             // m_ConnectionPoint is set.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -274,7 +274,7 @@ namespace CydeRio {
             // implements.
             System.Guid tmpGuid = new System.Guid(new byte[] {58, 218, 120, 7, 105, 149, 91, 72, 174, 131, 184, 12, 152, 45, 16, 12});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmpGuid, out tmp);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmp));
+            this.m_ConnectionPoint = tmp;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         #endregion
@@ -716,7 +716,7 @@ namespace CydeRio {
             // IDUniteTestEvents_SinkHelper.
             Guid tmpGuid = new Guid(new byte[] {31, 169, 204, 62, 203, 87, 18, 64, 163, 231, 126, 27, 180, 242, 7, 13});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target)).FindConnectionPoint(ref tmpGuid, out tmp);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmp));
+            this.m_ConnectionPoint = tmp;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         #endregion

@@ -28,7 +28,7 @@ namespace CydeRio {
           0xB4, 0x11, 0x88, 0xF7});
       ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref
       riidEvent, out tmp);
-      m_ConnectionPoint = (IConnectionPoint)tmp;
+      m_ConnectionPoint = tmp;
       m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -167,7 +167,7 @@ namespace CydeRio {
           0xFA, 0x85, 0xAB, 0x44});
       ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref
       riidEvent, out tmp);
-      m_ConnectionPoint = (IConnectionPoint)tmp;
+      m_ConnectionPoint = tmp;
       m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -293,7 +293,7 @@ namespace CydeRio {
           0x53, 0x43, 0x6E, 0x81});
       ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref
       riidEvent, out tmp);
-      m_ConnectionPoint = (IConnectionPoint)tmp;
+      m_ConnectionPoint = tmp;
       m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -487,7 +487,7 @@ namespace CydeRio {
           0xDC, 0x86, 0x4A, 0x16});
       ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref
       riidEvent, out tmp);
-      m_ConnectionPoint = (IConnectionPoint)tmp;
+      m_ConnectionPoint = tmp;
       m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -593,7 +593,7 @@ namespace CydeRio {
           0x3D, 0x3A, 0x5D, 0xE2});
       ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref
       riidEvent, out tmp);
-      m_ConnectionPoint = (IConnectionPoint)tmp;
+      m_ConnectionPoint = tmp;
       m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -699,7 +699,7 @@ namespace CydeRio {
           0x89, 0x92, 0x94, 0x4F});
       ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref
       riidEvent, out tmp);
-      m_ConnectionPoint = (IConnectionPoint)tmp;
+      m_ConnectionPoint = tmp;
       m_aEventSinkHelpers = new ArrayList();
     }
 

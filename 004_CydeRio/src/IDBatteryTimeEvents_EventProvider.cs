@@ -27,7 +27,7 @@ namespace CydeRio
             // point is found.
             id1 = new Guid(new Byte[] {135, 188, 184, 17, 167, 2, 235, 65, 149, 119, 71, 199, 140, 221, 0, 246});
             ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_ConnectionPoint = val1;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>

@@ -20,7 +20,7 @@ namespace CydeRio
             // events.
             System.Guid riid = new System.Guid(new System.Byte[]{0xfd,0xa6,0xda,0xb5,0xdf,0xd,0xd7,0x4f,0x94,0xf8,0x97,0x97,0x67,0xf0,0x4c,0x89});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riid, out pConnectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pConnectionPoint;
+            this.m_ConnectionPoint = pConnectionPoint;
 
             // create a list to hold sink helpers
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();

@@ -103,7 +103,7 @@ namespace CydeRio
 			});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer connectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target;
             connectionPointContainer.FindConnectionPoint(ref guid,out obj);
-			this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)obj;
+			this.m_ConnectionPoint = obj;
 			this.m_aEventSinkHelpers = new ArrayList();
 		}
 

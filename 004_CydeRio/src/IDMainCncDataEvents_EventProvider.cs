@@ -53,7 +53,7 @@ namespace CydeRio
             // point. It must match the server's source interface.
             id1 = new Guid(new Byte[] {4, 48, 158, 119, 23, 162, 174, 65, 184, 221, 241, 192, 84, 120, 165, 104});
             ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_ConnectionPoint = val1;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>

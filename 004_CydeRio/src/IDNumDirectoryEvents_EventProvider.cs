@@ -36,7 +36,7 @@ namespace CydeRio
             Guid empty = new Guid(new byte[] { 0x24, 0x21, 0x86, 0xd9, 0x7c, 0x45, 0xcb, 0x4b, 0xbd, 150, 0x9d, 0xec, 40, 0x68, 0xb3, 0x93 });
             IConnectionPoint ppCP = null;
             ((IConnectionPointContainer) this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref empty, out ppCP);
-            this.m_ConnectionPoint = (IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             // A fresh list replaces any old one, so Init must only run while no helpers are
             // advised, which the null check in each add_ method ensures.
             this.m_aEventSinkHelpers = new ArrayList();

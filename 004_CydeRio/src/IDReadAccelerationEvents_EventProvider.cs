@@ -20,7 +20,7 @@ namespace CydeRio
             // fails.
             System.Guid riid = new System.Guid(new System.Byte[]{0x13,0xd8,0x91,0x8d,0x4,0x37,0x9,0x43,0x90,0x35,0xd1,0x64,0xbd,0xf,0x96,0xc4});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riid, out pConnectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pConnectionPoint;
+            this.m_ConnectionPoint = pConnectionPoint;
 
             // create a list to hold sink helpers
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();

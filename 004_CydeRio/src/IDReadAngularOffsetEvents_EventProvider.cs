@@ -19,7 +19,7 @@ namespace CydeRio
             // Must equal the server's source interface id for this event set.
             System.Guid riid = new System.Guid(new System.Byte[]{0x82,0xd3,0x26,0xd1,0x5,0xad,0x1f,0x42,0x9b,0xd4,0xa8,0x1f,0xbd,0x92,0x6a,0xc5});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riid, out pConnectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pConnectionPoint;
+            this.m_ConnectionPoint = pConnectionPoint;
 
             // create a list to hold sink helpers
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();

@@ -34,7 +34,7 @@ namespace CydeRio
 				178,
 				92});
 			(this.m_wkConnectionPointContainer.Target as System.Runtime.InteropServices.ComTypes.IConnectionPointContainer).FindConnectionPoint(ref g, out icp);
-			this.m_ConnectionPoint = (icp as System.Runtime.InteropServices.ComTypes.IConnectionPoint);
+			this.m_ConnectionPoint = icp;
 			this.m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 		public void add_ValueChanged(IDReadDriveAvailableEvents_ValueChangedEventHandler eventHandler)

@@ -94,7 +94,7 @@ namespace CydeRio
             // connection point.
             id1 = new Guid(new Byte[] {24, 243, 224, 125, 132, 243, 59, 73, 148, 60, 106, 92, 191, 7, 140, 15});
             ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_ConnectionPoint = val1;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>

@@ -20,7 +20,7 @@ namespace CydeRio
             // source interface id.
             System.Guid riid = new System.Guid(new System.Byte[]{0xf4,0x94,0x9a,0xea,0xce,0x95,0x13,0x47,0xa1,0xe9,0xf0,0x2b,0xf8,0x5d,0x2c,0xa5});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riid, out pConnectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pConnectionPoint;
+            this.m_ConnectionPoint = pConnectionPoint;
 
             // create a list to hold sink helpers
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();

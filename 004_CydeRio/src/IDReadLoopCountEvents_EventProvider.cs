@@ -49,7 +49,7 @@ namespace CydeRio
             // matching connection point on the container.
             id1 = new Guid(new Byte[] {70, 152, 55, 164, 198, 130, 0, 66, 183, 237, 4, 57, 220, 79, 88, 135});
             ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_ConnectionPoint = val1;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>

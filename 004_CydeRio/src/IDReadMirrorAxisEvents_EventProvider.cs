@@ -48,7 +48,7 @@ namespace CydeRio
             // FindConnectionPoint.
             id1 = new Guid(new Byte[] {102, 193, 41, 242, 86, 128, 142, 77, 152, 39, 180, 20, 34, 231, 29, 72});
             ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = (IConnectionPoint) val1;
+            m_ConnectionPoint = val1;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>

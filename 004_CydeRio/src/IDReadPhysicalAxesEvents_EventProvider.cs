@@ -37,7 +37,7 @@ namespace CydeRio
 				253
 			});
 			(this.m_wkConnectionPointContainer.Target as System.Runtime.InteropServices.ComTypes.IConnectionPointContainer).FindConnectionPoint(ref g, out icp);
-			this.m_ConnectionPoint = (icp as System.Runtime.InteropServices.ComTypes.IConnectionPoint);
+			this.m_ConnectionPoint = icp;
 			this.m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 		public void add_ValueChanged(IDReadPhysicalAxesEvents_ValueChangedEventHandler eventHandler)

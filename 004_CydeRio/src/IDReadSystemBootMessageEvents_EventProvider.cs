@@ -19,7 +19,7 @@ namespace CydeRio
             // Must equal the server's source interface id for boot messages.
             System.Guid riid = new System.Guid(new System.Byte[]{0x13,0x7,0x9e,0xce,0x8f,0x73,0x68,0x46,0xb2,0xd1,0x4a,0x6e,0xf0,0x47,0xc6,0x1e});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riid, out pConnectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pConnectionPoint;
+            this.m_ConnectionPoint = pConnectionPoint;
 
             // create a list to hold sink helpers
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();

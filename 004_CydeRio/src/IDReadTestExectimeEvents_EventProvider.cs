@@ -18,7 +18,7 @@ namespace CydeRio
             // server exposes or FindConnectionPoint fails.
             System.Guid riid = new System.Guid(new System.Byte[]{0xdc,0xe2,0x2,0x4b,0x72,0x80,0x21,0x49,0x81,0xfc,0x11,0xdc,0x5c,0x90,0x7,0x36});
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riid, out pConnectionPoint);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pConnectionPoint;
+            this.m_ConnectionPoint = pConnectionPoint;
 
             // create a list to hold sink helpers
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();

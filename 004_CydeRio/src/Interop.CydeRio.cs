@@ -162,7 +162,7 @@ namespace CydeRio
             Guid csguid = new Guid(0x732d66b2, 0xd171, 0x4cb6, 0x93, 0x37, 0xfa, 0xa0, 0x23, 0x0f, 0x98, 0xfc);
 
             ((IConnectionPointContainer)m_wkConnectionPointContainer.Target).FindConnectionPoint(ref csguid, out cp);
-            m_ConnectionPoint = (IConnectionPoint)cp;
+            m_ConnectionPoint = cp;
             // A fresh list is created on every Init, so helpers from an earlier connection point
             // are never mixed with the new one.
             m_aEventSinkHelpers = new ArrayList();

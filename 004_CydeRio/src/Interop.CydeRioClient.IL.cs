@@ -31,7 +31,7 @@ namespace CydeRio
             // Interface ID of this provider's outgoing event interface, given as raw bytes.
             Guid riid = new Guid(new byte[] { 0xfc, 0x85, 0x63, 0x51, 0x77, 90, 0x7f, 0x42, 130, 160, 0xcc, 0xbc, 0x7a, 0x1c, 0xb3, 0xdd });
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) connectionPointContainer).FindConnectionPoint(ref riid, out pCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+            this.m_ConnectionPoint = pCP;
             // The list starts empty and is only filled by add; remove relies on its null state to
             // mean no subscriptions.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -172,7 +172,7 @@ namespace CydeRio
             // Interface ID of the PLC variable list event interface, given as raw bytes.
             Guid riid = new Guid(new byte[] { 0xe7, 13, 0x2b, 0xe7, 0x23, 0x4c, 0xfe, 0x41, 0x8a, 170, 0x1a, 0xc6, 0x9f, 0x92, 2, 0xea });
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) connectionPointContainer).FindConnectionPoint(ref riid, out pCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -297,7 +297,7 @@ namespace CydeRio
             // Interface ID of the program tree event interface, given as raw bytes.
             Guid riid = new Guid(new byte[] { 0xd8, 0xb9, 0xf8, 0xc0, 0x41, 5, 0x26, 0x4a, 190, 0xc6, 0xc0, 0xff, 0xe6, 0xcb, 0x8b, 0x39 });
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) connectionPointContainer).FindConnectionPoint(ref riid, out pCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -418,7 +418,7 @@ namespace CydeRio
             // Interface ID of the single machine parameter event interface, given as raw bytes.
             Guid riid = new Guid(new byte[] { 0xfc, 0xb7, 0xa7, 0x95, 0x71, 0x53, 0x62, 0x42, 0xba, 0xe2, 0x9a, 0xd4, 30, 0x8a, 0xc9, 0x13 });
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) connectionPointContainer).FindConnectionPoint(ref riid, out pCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -536,7 +536,7 @@ namespace CydeRio
             // Interface ID of the solicited input event interface, given as raw bytes.
             Guid riid = new Guid(new byte[] { 10, 0xf6, 0x59, 0x43, 40, 0x36, 0x3c, 0x47, 0x9b, 0xf7, 0xbf, 0x5c, 14, 0xf9, 0x36, 0xb7 });
             ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer) connectionPointContainer).FindConnectionPoint(ref riid, out pCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

@@ -287,7 +287,7 @@ namespace CydeRio
             // by.
             Guid riid = new Guid("344A51C6-7354-45FE-BFBB-A6BB07986696");
             ((IConnectionPointContainer) connectionPointContainer).FindConnectionPoint(ref riid, out pCP);
-            this.m_ConnectionPoint = (IConnectionPoint) pCP;
+            this.m_ConnectionPoint = pCP;
             // A fresh list on every Init; the old one was discarded when the last sink was
             // removed.
             this.m_aEventSinkHelpers = new ArrayList();

@@ -25,7 +25,7 @@ namespace CydeRio {
             // container alive.
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpCPC = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target));
             tmpCPC.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             // A new list is made here, so every sink in the list belongs to the connection point
             // found in this same call.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -265,7 +265,7 @@ namespace CydeRio {
             System.Guid tmpIID = new System.Guid(new byte[] {55, 74, 252, 251, 93, 164, 49, 71, 128, 72, 180, 13, 226, 113, 34, 147});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpCPC = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target));
             tmpCPC.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -387,7 +387,7 @@ namespace CydeRio {
             System.Guid tmpIID = new System.Guid(new byte[] {105, 61, 37, 134, 153, 96, 253, 67, 178, 155, 114, 103, 92, 50, 149, 182});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpCPC = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target));
             tmpCPC.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -501,7 +501,7 @@ namespace CydeRio {
             System.Guid tmpIID = new System.Guid(new byte[] {65, 216, 193, 82, 62, 94, 187, 79, 163, 176, 104, 115, 93, 204, 96, 166});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpCPC = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target));
             tmpCPC.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -614,7 +614,7 @@ namespace CydeRio {
             System.Guid tmpIID = new System.Guid(new byte[] {52, 81, 168, 157, 169, 45, 155, 65, 164, 220, 130, 197, 171, 137, 218, 226});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpCPC = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target));
             tmpCPC.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -727,7 +727,7 @@ namespace CydeRio {
             System.Guid tmpIID = new System.Guid(new byte[] {235, 88, 95, 50, 170, 209, 207, 67, 164, 100, 111, 107, 72, 252, 44, 151});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpCPC = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target));
             tmpCPC.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
@@ -845,7 +845,7 @@ namespace CydeRio {
             System.Guid tmpIID = new System.Guid(new byte[] {182, 84, 56, 248, 185, 81, 86, 66, 180, 16, 143, 89, 255, 42, 33, 85});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer tmpCPC = ((System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)(this.m_wkConnectionPointContainer.Target));
             tmpCPC.FindConnectionPoint(ref tmpIID, out tmpConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmpConnectionPoint));
+            this.m_ConnectionPoint = tmpConnectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
         
