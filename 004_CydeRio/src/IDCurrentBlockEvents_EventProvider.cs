@@ -64,14 +64,14 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDCurrentBlockEvents_SinkHelper groupImportEvents_SinkHelper = new IDCurrentBlockEvents_SinkHelper();
+				IDCurrentBlockEvents_SinkHelper currentBlockEvents_SinkHelper = new IDCurrentBlockEvents_SinkHelper();
                 int pdwCookie = 0;
                 // The cookie from Advise is saved on the sink, because it is needed later for
                 // Unadvise.
-                this.m_ConnectionPoint.Advise(groupImportEvents_SinkHelper, out pdwCookie);
-				groupImportEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupImportEvents_SinkHelper.m_ValuesChangedDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupImportEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(currentBlockEvents_SinkHelper, out pdwCookie);
+				currentBlockEvents_SinkHelper.m_dwCookie = pdwCookie;
+				currentBlockEvents_SinkHelper.m_ValuesChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(currentBlockEvents_SinkHelper);
 			}
 			finally
 			{
@@ -93,11 +93,11 @@ namespace CydeRio
                     int count = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; i < count; i++)
                     {
-                        IDCurrentBlockEvents_SinkHelper groupImportEvents_SinkHelperObj = (IDCurrentBlockEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (groupImportEvents_SinkHelperObj.m_ValuesChangedDelegate != null && groupImportEvents_SinkHelperObj.m_ValuesChangedDelegate.Equals(handler))
+                        IDCurrentBlockEvents_SinkHelper currentBlockEvents_SinkHelperObj = (IDCurrentBlockEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (currentBlockEvents_SinkHelperObj.m_ValuesChangedDelegate != null && currentBlockEvents_SinkHelperObj.m_ValuesChangedDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(groupImportEvents_SinkHelperObj.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(currentBlockEvents_SinkHelperObj.m_dwCookie);
                             // count is the size before removal, so a value of 1 or less means the
                             // last sink was just removed. The connection point is released and
                             // Init runs again on the next add.

@@ -119,14 +119,14 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDGroupManagerEvents_SinkHelper groieSinkHelper_SinkHelper = new IDGroupManagerEvents_SinkHelper();
+				IDGroupManagerEvents_SinkHelper groupManagerEvents_SinkHelper = new IDGroupManagerEvents_SinkHelper();
                 int pdwCookie = 0;
                 // Advise runs before the sink is stored. If Advise throws, nothing is added, and
                 // the connection point stays initialised with an empty list.
-                this.m_ConnectionPoint.Advise(groieSinkHelper_SinkHelper, out pdwCookie);
-				groieSinkHelper_SinkHelper.m_dwCookie = pdwCookie;
-				groieSinkHelper_SinkHelper.m_ErrorHandlerDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groieSinkHelper_SinkHelper);
+                this.m_ConnectionPoint.Advise(groupManagerEvents_SinkHelper, out pdwCookie);
+				groupManagerEvents_SinkHelper.m_dwCookie = pdwCookie;
+				groupManagerEvents_SinkHelper.m_ErrorHandlerDelegate = handler;
+				this.m_aEventSinkHelpers.Add(groupManagerEvents_SinkHelper);
 			}
 			finally
 			{

@@ -62,14 +62,14 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDMdiCommandEvents_SinkHelper groupSequenceSectionEvents_SinkHelper = new IDMdiCommandEvents_SinkHelper();
+				IDMdiCommandEvents_SinkHelper mdiCommandEvents_SinkHelper = new IDMdiCommandEvents_SinkHelper();
                 int pdwCookie = 0;
                 // If Advise fails, the sink is not stored, so the list only ever holds sinks that
                 // are attached.
-                this.m_ConnectionPoint.Advise(groupSequenceSectionEvents_SinkHelper, out pdwCookie);
-				groupSequenceSectionEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupSequenceSectionEvents_SinkHelper.m_CommandWrittenDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupSequenceSectionEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(mdiCommandEvents_SinkHelper, out pdwCookie);
+				mdiCommandEvents_SinkHelper.m_dwCookie = pdwCookie;
+				mdiCommandEvents_SinkHelper.m_CommandWrittenDelegate = handler;
+				this.m_aEventSinkHelpers.Add(mdiCommandEvents_SinkHelper);
 			}
 			finally
 			{
@@ -92,11 +92,11 @@ namespace CydeRio
                     int count = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; i < count; i++)
                     {
-                        IDMdiCommandEvents_SinkHelper groupSequenceSectionEvents_SinkHelperObj = (IDMdiCommandEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (groupSequenceSectionEvents_SinkHelperObj.m_CommandWrittenDelegate != null && groupSequenceSectionEvents_SinkHelperObj.m_CommandWrittenDelegate.Equals(handler))
+                        IDMdiCommandEvents_SinkHelper mdiCommandEvents_SinkHelperObj = (IDMdiCommandEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (mdiCommandEvents_SinkHelperObj.m_CommandWrittenDelegate != null && mdiCommandEvents_SinkHelperObj.m_CommandWrittenDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(groupSequenceSectionEvents_SinkHelperObj.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(mdiCommandEvents_SinkHelperObj.m_dwCookie);
                             // count is the size before RemoveAt, so 1 means no sinks remain. The
                             // connection point is released, and the next add attaches again.
                             if (count <= 1)

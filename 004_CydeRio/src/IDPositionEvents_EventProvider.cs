@@ -72,13 +72,13 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDPositionEvents_SinkHelper groupExportEvents_SinkHelper = new IDPositionEvents_SinkHelper();
+				IDPositionEvents_SinkHelper positionEvents_SinkHelper = new IDPositionEvents_SinkHelper();
                 int pdwCookie = 0;
                 // The sink is stored only after Advise has returned a cookie.
-                this.m_ConnectionPoint.Advise(groupExportEvents_SinkHelper, out pdwCookie);
-				groupExportEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupExportEvents_SinkHelper.m_ValidAxisChangedDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupExportEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(positionEvents_SinkHelper, out pdwCookie);
+				positionEvents_SinkHelper.m_dwCookie = pdwCookie;
+				positionEvents_SinkHelper.m_ValidAxisChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(positionEvents_SinkHelper);
 			}
 			finally
 			{
@@ -101,11 +101,11 @@ namespace CydeRio
                     int count = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; i < count; i++)
                     {
-                        IDPositionEvents_SinkHelper groupExportEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (groupExportEvents_SinkHelperObj.m_ValidAxisChangedDelegate != null && groupExportEvents_SinkHelperObj.m_ValidAxisChangedDelegate.Equals(handler))
+                        IDPositionEvents_SinkHelper positionEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (positionEvents_SinkHelperObj.m_ValidAxisChangedDelegate != null && positionEvents_SinkHelperObj.m_ValidAxisChangedDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(positionEvents_SinkHelperObj.m_dwCookie);
                             // count is taken before removal and counts sinks of every event kind.
                             // The connection point is released only when this sink was the last of
                             // all of them.
@@ -139,12 +139,12 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDPositionEvents_SinkHelper groupExportEvents_SinkHelper = new IDPositionEvents_SinkHelper();
+				IDPositionEvents_SinkHelper positionEvents_SinkHelper = new IDPositionEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise(groupExportEvents_SinkHelper, out pdwCookie);
-				groupExportEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupExportEvents_SinkHelper.m_PositionChangedDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupExportEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(positionEvents_SinkHelper, out pdwCookie);
+				positionEvents_SinkHelper.m_dwCookie = pdwCookie;
+				positionEvents_SinkHelper.m_PositionChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(positionEvents_SinkHelper);
 			}
 			finally
 			{
@@ -206,12 +206,12 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDPositionEvents_SinkHelper groupExportEvents_SinkHelper = new IDPositionEvents_SinkHelper();
+				IDPositionEvents_SinkHelper positionEvents_SinkHelper = new IDPositionEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise(groupExportEvents_SinkHelper, out pdwCookie);
-				groupExportEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupExportEvents_SinkHelper.m_DeltaChangedDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupExportEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(positionEvents_SinkHelper, out pdwCookie);
+				positionEvents_SinkHelper.m_dwCookie = pdwCookie;
+				positionEvents_SinkHelper.m_DeltaChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(positionEvents_SinkHelper);
 			}
 			finally
 			{
@@ -233,11 +233,11 @@ namespace CydeRio
                     int count = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; i < count; i++)
                     {
-                        IDPositionEvents_SinkHelper groupExportEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (groupExportEvents_SinkHelperObj.m_DeltaChangedDelegate != null && groupExportEvents_SinkHelperObj.m_DeltaChangedDelegate.Equals(handler))
+                        IDPositionEvents_SinkHelper positionEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (positionEvents_SinkHelperObj.m_DeltaChangedDelegate != null && positionEvents_SinkHelperObj.m_DeltaChangedDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(positionEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
@@ -269,12 +269,12 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDPositionEvents_SinkHelper groupExportEvents_SinkHelper = new IDPositionEvents_SinkHelper();
+				IDPositionEvents_SinkHelper positionEvents_SinkHelper = new IDPositionEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise(groupExportEvents_SinkHelper, out pdwCookie);
-				groupExportEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupExportEvents_SinkHelper.m_OffsetChangedDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupExportEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(positionEvents_SinkHelper, out pdwCookie);
+				positionEvents_SinkHelper.m_dwCookie = pdwCookie;
+				positionEvents_SinkHelper.m_OffsetChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(positionEvents_SinkHelper);
 			}
 			finally
 			{
@@ -297,11 +297,11 @@ namespace CydeRio
                     int count = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; i < count; i++)
                     {
-                        IDPositionEvents_SinkHelper groupExportEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (groupExportEvents_SinkHelperObj.m_OffsetChangedDelegate != null && groupExportEvents_SinkHelperObj.m_OffsetChangedDelegate.Equals(handler))
+                        IDPositionEvents_SinkHelper positionEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (positionEvents_SinkHelperObj.m_OffsetChangedDelegate != null && positionEvents_SinkHelperObj.m_OffsetChangedDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(positionEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
@@ -333,12 +333,12 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDPositionEvents_SinkHelper groupExportEvents_SinkHelper = new IDPositionEvents_SinkHelper();
+				IDPositionEvents_SinkHelper positionEvents_SinkHelper = new IDPositionEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise(groupExportEvents_SinkHelper, out pdwCookie);
-				groupExportEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupExportEvents_SinkHelper.m_EndposChangedDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupExportEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(positionEvents_SinkHelper, out pdwCookie);
+				positionEvents_SinkHelper.m_dwCookie = pdwCookie;
+				positionEvents_SinkHelper.m_EndposChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(positionEvents_SinkHelper);
 			}
 			finally
 			{
@@ -361,11 +361,11 @@ namespace CydeRio
                     int count = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; i < count; i++)
                     {
-                        IDPositionEvents_SinkHelper groupExportEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (groupExportEvents_SinkHelperObj.m_EndposChangedDelegate != null && groupExportEvents_SinkHelperObj.m_EndposChangedDelegate.Equals(handler))
+                        IDPositionEvents_SinkHelper positionEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (positionEvents_SinkHelperObj.m_EndposChangedDelegate != null && positionEvents_SinkHelperObj.m_EndposChangedDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(positionEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
@@ -398,12 +398,12 @@ namespace CydeRio
 				{
 					this.Init();
 				}
-				IDPositionEvents_SinkHelper groupExportEvents_SinkHelper = new IDPositionEvents_SinkHelper();
+				IDPositionEvents_SinkHelper positionEvents_SinkHelper = new IDPositionEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise(groupExportEvents_SinkHelper, out pdwCookie);
-				groupExportEvents_SinkHelper.m_dwCookie = pdwCookie;
-				groupExportEvents_SinkHelper.m_ValuesChangedDelegate = handler;
-				this.m_aEventSinkHelpers.Add(groupExportEvents_SinkHelper);
+                this.m_ConnectionPoint.Advise(positionEvents_SinkHelper, out pdwCookie);
+				positionEvents_SinkHelper.m_dwCookie = pdwCookie;
+				positionEvents_SinkHelper.m_ValuesChangedDelegate = handler;
+				this.m_aEventSinkHelpers.Add(positionEvents_SinkHelper);
 			}
 			finally
 			{
@@ -426,11 +426,11 @@ namespace CydeRio
                     int count = this.m_aEventSinkHelpers.Count;
                     for (int i = 0; i < count; i++)
                     {
-                        IDPositionEvents_SinkHelper groupExportEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (groupExportEvents_SinkHelperObj.m_ValuesChangedDelegate != null && groupExportEvents_SinkHelperObj.m_ValuesChangedDelegate.Equals(handler))
+                        IDPositionEvents_SinkHelper positionEvents_SinkHelperObj = (IDPositionEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (positionEvents_SinkHelperObj.m_ValuesChangedDelegate != null && positionEvents_SinkHelperObj.m_ValuesChangedDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(groupExportEvents_SinkHelperObj.m_dwCookie);
+                            this.m_ConnectionPoint.Unadvise(positionEvents_SinkHelperObj.m_dwCookie);
                             if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
