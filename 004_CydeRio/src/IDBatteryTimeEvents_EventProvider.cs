@@ -20,14 +20,14 @@ namespace CydeRio
         /// </summary>
         private void Init()
         {
-            IConnectionPoint val1 = null;
-            Guid id1;
+            IConnectionPoint connectionPoint = null;
+            Guid riidEvent;
             // This is the interface ID of the outgoing event interface passed to
             // FindConnectionPoint. It must match the server's source interface, or no connection
             // point is found.
-            id1 = new Guid(new Byte[] {135, 188, 184, 17, 167, 2, 235, 65, 149, 119, 71, 199, 140, 221, 0, 246});
-            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = val1;
+            riidEvent = new Guid(new Byte[] {135, 188, 184, 17, 167, 2, 235, 65, 149, 119, 71, 199, 140, 221, 0, 246});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riidEvent, out connectionPoint);
+            m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>
@@ -40,18 +40,18 @@ namespace CydeRio
             // Init runs and the list changes.
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDBatteryTimeEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDBatteryTimeEvents_SinkHelper();
-                num1 = 0;
+                cookie = 0;
                 // The cookie from Advise is the only handle Unadvise accepts later, so it is
                 // stored on the sink that owns it.
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 // This sink sets only the ValueChanged delegate. Its TimeWritten callbacks find a
                 // null delegate and are dropped.
                 SinkHelper.m_ValueChangedDelegate = handler;
@@ -66,26 +66,26 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDBatteryTimeEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDBatteryTimeEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDBatteryTimeEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_ValueChangedDelegate != null) && (SinkHelper.m_ValueChangedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
                                 // The count was taken before RemoveAt. A value of 1 means the list
                                 // was holding its last sink, so the connection point is released
                                 // and both fields are reset for a later Init.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -94,9 +94,9 @@ namespace CydeRio
                                 }
                                 break;
                              }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }
@@ -108,16 +108,16 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDBatteryTimeEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDBatteryTimeEvents_SinkHelper();
-                num1 = 0;
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                cookie = 0;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_TimeWrittenDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -130,23 +130,23 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDBatteryTimeEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDBatteryTimeEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDBatteryTimeEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_TimeWrittenDelegate != null) && (SinkHelper.m_TimeWrittenDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -155,9 +155,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }

@@ -79,7 +79,7 @@ namespace CydeRio
 
 		private void Init()
 		{
-            System.Runtime.InteropServices.ComTypes.IConnectionPoint obj = null;
+            System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			// This is the connection point interface identifier for the event interface. It must
 			// match the server's type library or FindConnectionPoint fails.
 			Guid guid = new Guid(new byte[]
@@ -102,8 +102,8 @@ namespace CydeRio
 				225
 			});
             System.Runtime.InteropServices.ComTypes.IConnectionPointContainer connectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)this.m_wkConnectionPointContainer.Target;
-            connectionPointContainer.FindConnectionPoint(ref guid,out obj);
-			this.m_ConnectionPoint = obj;
+            connectionPointContainer.FindConnectionPoint(ref guid,out connectionPoint);
+			this.m_ConnectionPoint = connectionPoint;
 			this.m_aEventSinkHelpers = new ArrayList();
 		}
 

@@ -47,13 +47,13 @@ namespace CydeRio
         private IConnectionPoint m_ConnectionPoint;
         private void Init()
         {
-            IConnectionPoint val1 = null;
-            Guid id1;
+            IConnectionPoint connectionPoint = null;
+            Guid riidEvent;
             // This is the interface ID of the event interface used to look up the connection
             // point. It must match the server's source interface.
-            id1 = new Guid(new Byte[] {4, 48, 158, 119, 23, 162, 174, 65, 184, 221, 241, 192, 84, 120, 165, 104});
-            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = val1;
+            riidEvent = new Guid(new Byte[] {4, 48, 158, 119, 23, 162, 174, 65, 184, 221, 241, 192, 84, 120, 165, 104});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riidEvent, out connectionPoint);
+            m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>
@@ -64,18 +64,18 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDMainCncDataEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDMainCncDataEvents_SinkHelper();
-                num1 = 0;
+                cookie = 0;
                 // Advise comes before the delegate is stored. Events that arrive in between reach
                 // a sink with no delegate and are ignored.
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_UpdatedDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -88,26 +88,26 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDMainCncDataEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDMainCncDataEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDMainCncDataEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_UpdatedDelegate != null) && (SinkHelper.m_UpdatedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
                                 // The count was taken before removal, so 1 means the list just
                                 // emptied. The connection point is then released so the next add
                                 // runs Init again.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -116,9 +116,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }

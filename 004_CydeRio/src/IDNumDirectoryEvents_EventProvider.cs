@@ -33,9 +33,9 @@ namespace CydeRio
         {
             // The connection-point interface ID is built from a fixed 16-byte table;
             // FindConnectionPoint fails if the source does not expose this interface.
-            Guid empty = new Guid(new byte[] { 0x24, 0x21, 0x86, 0xd9, 0x7c, 0x45, 0xcb, 0x4b, 0xbd, 150, 0x9d, 0xec, 40, 0x68, 0xb3, 0x93 });
+            Guid riidEvent = new Guid(new byte[] { 0x24, 0x21, 0x86, 0xd9, 0x7c, 0x45, 0xcb, 0x4b, 0xbd, 150, 0x9d, 0xec, 40, 0x68, 0xb3, 0x93 });
             IConnectionPoint ppCP = null;
-            ((IConnectionPointContainer) this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref empty, out ppCP);
+            ((IConnectionPointContainer) this.m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riidEvent, out ppCP);
             this.m_ConnectionPoint = ppCP;
             // A fresh list replaces any old one, so Init must only run while no helpers are
             // advised, which the null check in each add_ method ensures.

@@ -88,13 +88,13 @@ namespace CydeRio
         /// </summary>
         private void Init()
         {
-            IConnectionPoint val1 = null;
-            Guid id1;
+            IConnectionPoint connectionPoint = null;
+            Guid riidEvent;
             // This is the interface ID of the duplicate-axis event interface, used to locate the
             // connection point.
-            id1 = new Guid(new Byte[] {24, 243, 224, 125, 132, 243, 59, 73, 148, 60, 106, 92, 191, 7, 140, 15});
-            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = val1;
+            riidEvent = new Guid(new Byte[] {24, 243, 224, 125, 132, 243, 59, 73, 148, 60, 106, 92, 191, 7, 140, 15});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riidEvent, out connectionPoint);
+            m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>
@@ -106,17 +106,17 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
-                num1 = 0;
+                cookie = 0;
                 // The cookie must be kept with the sink because Unadvise needs it.
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_ValidChangedDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -129,25 +129,25 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_ValidChangedDelegate != null) && (SinkHelper.m_ValidChangedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
-                                // num1 is the shared count before removal. The connection point is
+                                // count is the list size before removal. The connection point is
                                 // released only when this was the last sink of any event.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -156,9 +156,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }
@@ -171,16 +171,16 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
-                num1 = 0;
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                cookie = 0;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_PositionChangedDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -193,25 +193,25 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_PositionChangedDelegate != null) && (SinkHelper.m_PositionChangedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
                                 // Releases only when the whole shared list held a single sink
                                 // before this removal.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -220,9 +220,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }
@@ -235,16 +235,16 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
-                num1 = 0;
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                cookie = 0;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_DeltaChangedDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -256,25 +256,25 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_DeltaChangedDelegate != null) && (SinkHelper.m_DeltaChangedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
                                 // The whole shared list has just emptied, so the COM connection is
                                 // dropped and state is reset.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -283,9 +283,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }
@@ -298,16 +298,16 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDReadDuplicateAxisEvents_SinkHelper();
-                num1 = 0;
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                cookie = 0;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_OffsetChangedDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -320,25 +320,25 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDReadDuplicateAxisEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_OffsetChangedDelegate != null) && (SinkHelper.m_OffsetChangedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
                                 // Same last-sink rule as the other removals, because the list is
                                 // shared.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -347,9 +347,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }

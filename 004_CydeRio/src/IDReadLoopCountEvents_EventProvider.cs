@@ -43,13 +43,13 @@ namespace CydeRio
         private IConnectionPoint m_ConnectionPoint;
         private void Init()
         {
-            IConnectionPoint val1 = null;
-            Guid id1;
+            IConnectionPoint connectionPoint = null;
+            Guid riidEvent;
             // This is the interface ID of the loop-count event interface, used to find the
             // matching connection point on the container.
-            id1 = new Guid(new Byte[] {70, 152, 55, 164, 198, 130, 0, 66, 183, 237, 4, 57, 220, 79, 88, 135});
-            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = val1;
+            riidEvent = new Guid(new Byte[] {70, 152, 55, 164, 198, 130, 0, 66, 183, 237, 4, 57, 220, 79, 88, 135});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riidEvent, out connectionPoint);
+            m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>
@@ -60,17 +60,17 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDReadLoopCountEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDReadLoopCountEvents_SinkHelper();
-                num1 = 0;
+                cookie = 0;
                 // The cookie identifies this advise to the server and must be kept for Unadvise.
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_ValueChangedDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -83,26 +83,26 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDReadLoopCountEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDReadLoopCountEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDReadLoopCountEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_ValueChangedDelegate != null) && (SinkHelper.m_ValueChangedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
-                                // num1 is the count before RemoveAt. When it was 1, the last
+                                // count is the list size before RemoveAt. When it was 1, the last
                                 // subscriber is gone, so the COM reference is released and state
                                 // returns to uninitialised.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -111,9 +111,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }

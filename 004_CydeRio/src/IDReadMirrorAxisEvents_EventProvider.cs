@@ -42,13 +42,13 @@ namespace CydeRio
         private IConnectionPoint m_ConnectionPoint;
         private void Init()
         {
-            IConnectionPoint val1 = null;
-            Guid id1;
+            IConnectionPoint connectionPoint = null;
+            Guid riidEvent;
             // This is the interface ID of the mirror-axis event interface, passed to
             // FindConnectionPoint.
-            id1 = new Guid(new Byte[] {102, 193, 41, 242, 86, 128, 142, 77, 152, 39, 180, 20, 34, 231, 29, 72});
-            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref id1, out val1);
-            m_ConnectionPoint = val1;
+            riidEvent = new Guid(new Byte[] {102, 193, 41, 242, 86, 128, 142, 77, 152, 39, 180, 20, 34, 231, 29, 72});
+            ((IConnectionPointContainer) m_wkConnectionPointContainer.Target).FindConnectionPoint(ref riidEvent, out connectionPoint);
+            m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>
@@ -59,17 +59,17 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
+                int cookie;
                 IDReadMirrorAxisEvents_SinkHelper SinkHelper;
                 if (m_ConnectionPoint == null)
                 {
                     Init();
                 }
                 SinkHelper = new IDReadMirrorAxisEvents_SinkHelper();
-                num1 = 0;
+                cookie = 0;
                 // The stored cookie is what the provider later passes to Unadvise.
-                m_ConnectionPoint.Advise(SinkHelper, out num1);
-                SinkHelper.m_dwCookie = num1;
+                m_ConnectionPoint.Advise(SinkHelper, out cookie);
+                SinkHelper.m_dwCookie = cookie;
                 SinkHelper.m_ValueChangedDelegate = handler;
                 m_aEventSinkHelpers.Add(SinkHelper);
             }
@@ -82,26 +82,26 @@ namespace CydeRio
         {
             lock (this)
             {
-                int num1;
-                int num2;
+                int count;
+                int index;
                 IDReadMirrorAxisEvents_SinkHelper SinkHelper;
                 if (m_aEventSinkHelpers != null)
                 {
-                    num1 = m_aEventSinkHelpers.Count;
-                    num2 = 0;
-                    if (num2 < num1)
+                    count = m_aEventSinkHelpers.Count;
+                    index = 0;
+                    if (index < count)
                     {
                         do
                         {
-                            SinkHelper = (IDReadMirrorAxisEvents_SinkHelper) m_aEventSinkHelpers[num2];
+                            SinkHelper = (IDReadMirrorAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             if ((SinkHelper.m_ValueChangedDelegate != null) && (SinkHelper.m_ValueChangedDelegate.Equals(handler) == true))
                             {
-                                m_aEventSinkHelpers.RemoveAt(num2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(SinkHelper.m_dwCookie);
                                 // The count was taken before removal, so 1 means the list is now
                                 // empty. The connection point is released and the fields are
                                 // cleared so a later add starts over.
-                                if (num1 <= 1)
+                                if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(m_ConnectionPoint))
                                         Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -110,9 +110,9 @@ namespace CydeRio
                                 }
                                 break;
                             }
-                            num2 = (num2 + 1);
+                            index = (index + 1);
                         }
-                        while (num2 < num1);
+                        while (index < count);
                     }
                 }
             }
