@@ -162,14 +162,14 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
                     // Advise comes before storing the delegate and adding the helper to the list.
                     // If Advise throws, no helper is kept and nothing is left to unadvise.
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorFromActiveCncDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorFromActiveCncDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             // Removes only the first helper whose delegate equals the one given. A delegate added
@@ -229,12 +229,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorOnCncDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorOnCncDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -282,12 +282,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorOnOtherChannelDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorOnOtherChannelDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -335,12 +335,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ExceptionDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ExceptionDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -388,12 +388,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorFromActiveCnc2Delegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorFromActiveCnc2Delegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -435,9 +435,9 @@ namespace FXLog
         /// The argument must be the COM object that raises these events. The cast throws
         /// InvalidCastException if it does not implement IConnectionPointContainer.
         /// </summary>
-        public _IErrorHandlerEvents_EventProvider(object A_1)
+        public _IErrorHandlerEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
@@ -571,12 +571,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _ILookHistoryEvents_SinkHelper obj2 = new _ILookHistoryEvents_SinkHelper();
+                    _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_EndOfHisDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_EndOfHisDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -628,12 +628,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _ILookHistoryEvents_SinkHelper obj2 = new _ILookHistoryEvents_SinkHelper();
+                    _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_HisLineDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_HisLineDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -681,12 +681,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _ILookHistoryEvents_SinkHelper obj2 = new _ILookHistoryEvents_SinkHelper();
+                    _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_HisLineNumberDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_HisLineNumberDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -724,9 +724,9 @@ namespace FXLog
             }
         }
 
-        public _ILookHistoryEvents_EventProvider(object A_1)
+        public _ILookHistoryEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
@@ -790,9 +790,9 @@ namespace FXLog
         /// <summary>
         /// The argument must implement IConnectionPointContainer, or the cast throws.
         /// </summary>
-        public _IPcMessageManagerEvents_EventProvider(object A_1)
+        public _IPcMessageManagerEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
@@ -908,12 +908,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IConfigEvents_SinkHelper obj2 = new _IConfigEvents_SinkHelper();
+                    _IConfigEvents_SinkHelper helper = new _IConfigEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ReadCompleteDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ReadCompleteDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -958,9 +958,9 @@ namespace FXLog
         /// The argument must be the configuration COM object. It is cast to
         /// IConnectionPointContainer for later lookups.
         /// </summary>
-        public _IConfigEvents_EventProvider(object A_1)
+        public _IConfigEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
