@@ -456,7 +456,7 @@ namespace FXLog
             // does not source this interface. In that case the fields keep their previous null
             // values.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -741,7 +741,7 @@ namespace FXLog
                 8, 60, 0xd6, 0xc0, 0x8d, 0x5c
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -807,7 +807,7 @@ namespace FXLog
                 0, 200, 0x48, 0x72, 0xc4, 0x58
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -975,7 +975,7 @@ namespace FXLog
                 0xe1, 0xa5, 0x56, 0xc5, 110, 8
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
