@@ -95,31 +95,31 @@ namespace APLog
     /// Each sink holds at most one non-null delegate; calls for the other events arrive here too
     /// and are ignored by the null checks.
     /// </summary>
-    public void ErrorFromActiveCnc(short a, short b, object c, object d, object e, object f, object g)
+    public void ErrorFromActiveCnc(short CncNumber, short numberOfError, object ErrorTyp, object ErrorIndex, object ErrorNumber, object ErrorLine, object ErrorMessage)
       {
            if (this.m_ErrorFromActiveCncDelegate != null) {
-                this.m_ErrorFromActiveCncDelegate.Invoke(a, b, c, d, e, f, g);
+                this.m_ErrorFromActiveCncDelegate.Invoke(CncNumber, numberOfError, ErrorTyp, ErrorIndex, ErrorNumber, ErrorLine, ErrorMessage);
           } return;
         }
     
-    public void ErrorOnCnc(short a, short b, short c)
+    public void ErrorOnCnc(short cnc, short channel, short set)
       {
            if (this.m_ErrorOnCncDelegate != null) {
-                this.m_ErrorOnCncDelegate.Invoke(a, b, c);
+                this.m_ErrorOnCncDelegate.Invoke(cnc, channel, set);
           } return;
         }
     
-    public void ErrorOnOtherChannel(short a)
+    public void ErrorOnOtherChannel(short status)
       {
            if (this.m_ErrorOnOtherChannelDelegate != null) {
-                this.m_ErrorOnOtherChannelDelegate.Invoke(a);
+                this.m_ErrorOnOtherChannelDelegate.Invoke(status);
           } return;
         }
     
-    public void Exception(short a)
+    public void Exception(short status)
       {
            if (this.m_ExceptionDelegate != null) {
-                this.m_ExceptionDelegate.Invoke(a);
+                this.m_ExceptionDelegate.Invoke(status);
           } return;
         }
 
@@ -502,17 +502,17 @@ namespace APLog
     
     public int m_dwCookie;
 
-    public void HisLine(string a, short b, short c, string d, int e, string f, short g)
+    public void HisLine(string Time, short cnc, short Component, string Type, int ErrorNumber, string Line, short status)
       {
            if (this.m_HisLineDelegate != null) {
-                this.m_HisLineDelegate.Invoke(a, b, c, d, e, f, g);
+                this.m_HisLineDelegate.Invoke(Time, cnc, Component, Type, ErrorNumber, Line, status);
           } return;
         }
     
-    public void EndOfHis(string a)
+    public void EndOfHis(string Date)
       {
            if (this.m_EndOfHisDelegate != null) {
-                this.m_EndOfHisDelegate.Invoke(a);
+                this.m_EndOfHisDelegate.Invoke(Date);
           } return;
         }
 

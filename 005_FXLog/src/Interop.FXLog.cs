@@ -82,35 +82,35 @@ namespace FXLog
         /// A call from the component is dropped silently when this helper was not created for this
         /// event.
         /// </summary>
-        public void ErrorFromActiveCnc(short a, short b, object c, object d, object e, object f, object g)
+        public void ErrorFromActiveCnc(short CncNumber, short numberOfError, object ErrorTyp, object ErrorIndex, object ErrorNumber, object ErrorLine, object ErrorMessage)
         {
             if (this.m_ErrorFromActiveCncDelegate != null)
             {
-                this.m_ErrorFromActiveCncDelegate(a, b, c, d, e, f, g);
+                this.m_ErrorFromActiveCncDelegate(CncNumber, numberOfError, ErrorTyp, ErrorIndex, ErrorNumber, ErrorLine, ErrorMessage);
             }
         }
 
-        public void ErrorOnCnc(short a, short b, short c)
+        public void ErrorOnCnc(short cnc, short channel, short set)
         {
             if (this.m_ErrorOnCncDelegate != null)
             {
-                this.m_ErrorOnCncDelegate(a, b, c);
+                this.m_ErrorOnCncDelegate(cnc, channel, set);
             }
         }
 
-        public void ErrorOnOtherChannel(short a)
+        public void ErrorOnOtherChannel(short status)
         {
             if (this.m_ErrorOnOtherChannelDelegate != null)
             {
-                this.m_ErrorOnOtherChannelDelegate(a);
+                this.m_ErrorOnOtherChannelDelegate(status);
             }
         }
 
-        public void Exception(short a)
+        public void Exception(short status)
         {
             if (this.m_ExceptionDelegate != null)
             {
-                this.m_ExceptionDelegate(a);
+                this.m_ExceptionDelegate(status);
             }
         }
 
@@ -118,11 +118,11 @@ namespace FXLog
         /// This has the same arguments as ErrorFromActiveCnc plus one more object. It is a separate
         /// event with its own delegate field.
         /// </summary>
-        public void ErrorFromActiveCnc2(short a, short b, object c, object d, object e, object f, object g, object h)
+        public void ErrorFromActiveCnc2(short CncNumber, short numberOfError, object ErrorTyp, object ErrorIndex, object ErrorNumber, object ErrorLine, object ErrorMessage, object ErrorTime)
         {
             if (this.m_ErrorFromActiveCnc2Delegate != null)
             {
-                this.m_ErrorFromActiveCnc2Delegate(a, b, c, d, e, f, g, h);
+                this.m_ErrorFromActiveCnc2Delegate(CncNumber, numberOfError, ErrorTyp, ErrorIndex, ErrorNumber, ErrorLine, ErrorMessage, ErrorTime);
             }
         }
     }
@@ -518,11 +518,11 @@ namespace FXLog
             this.m_HisLineNumberDelegate = null;
         }
 
-        public void EndOfHis(string a)
+        public void EndOfHis(string Date)
         {
             if (this.m_EndOfHisDelegate != null)
             {
-                this.m_EndOfHisDelegate(a);
+                this.m_EndOfHisDelegate(Date);
             }
         }
 
@@ -530,11 +530,11 @@ namespace FXLog
         /// Each call delivers one history line. The arguments are passed on unchanged to the
         /// subscribed handler.
         /// </summary>
-        public void HisLine(string a, short b, short c, string d, int e, string f, short g, short h)
+        public void HisLine(string Time, short cnc, short Component, string Type, int ErrorNumber, string Line, short status, short LineNumber)
         {
             if (this.m_HisLineDelegate != null)
             {
-                this.m_HisLineDelegate(a, b, c, d, e, f, g, h);
+                this.m_HisLineDelegate(Time, cnc, Component, Type, ErrorNumber, Line, status, LineNumber);
             }
         }
 
@@ -542,11 +542,11 @@ namespace FXLog
         /// Forwards a line count or line number as given by the component. No range is checked
         /// here.
         /// </summary>
-        public void HisLineNumber(int a)
+        public void HisLineNumber(int LineNumber)
         {
             if (this.m_HisLineNumberDelegate != null)
             {
-                this.m_HisLineNumberDelegate(a);
+                this.m_HisLineNumberDelegate(LineNumber);
             }
         }
     }
