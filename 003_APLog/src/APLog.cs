@@ -177,12 +177,12 @@ namespace APLog
     {
       add
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
           // The provider instance is the lock; every add and remove for all events of this
           // provider shares it, keeping the sink list and connection point consistent.
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           // Init runs lazily on the first add or after the last remove, so the connection point is
           // only looked up while handlers exist.
           if (this.m_ConnectionPoint == null)
@@ -200,18 +200,18 @@ namespace APLog
         }
         finally
         {
-          // flag is true only if the lock was taken, so Exit is never called for a lock this
+          // lockTaken is true only if the lock was taken, so Exit is never called for a lock this
           // thread does not hold.
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
       remove
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           // A null list means no handler was ever added or the last one was removed; removing an
           // unknown handler is a silent no-op.
           if (this.m_aEventSinkHelpers == null)
@@ -244,7 +244,7 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
@@ -254,10 +254,10 @@ namespace APLog
     {
       add
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_ConnectionPoint == null)
             this.Init();
           _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
@@ -269,16 +269,16 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
       remove
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_aEventSinkHelpers == null)
             return;
           int count = this.m_aEventSinkHelpers.Count;
@@ -303,7 +303,7 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
@@ -313,10 +313,10 @@ namespace APLog
     {
       add
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_ConnectionPoint == null)
             this.Init();
           _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
@@ -328,16 +328,16 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
       remove
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_aEventSinkHelpers == null)
             return;
           int count = this.m_aEventSinkHelpers.Count;
@@ -362,7 +362,7 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
@@ -372,10 +372,10 @@ namespace APLog
     {
       add
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_ConnectionPoint == null)
             this.Init();
           _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
@@ -387,16 +387,16 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
       remove
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_aEventSinkHelpers == null)
             return;
           int count = this.m_aEventSinkHelpers.Count;
@@ -421,7 +421,7 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
@@ -563,10 +563,10 @@ namespace APLog
     {
       add
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_ConnectionPoint == null)
             this.Init();
           _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
@@ -578,16 +578,16 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
       remove
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_aEventSinkHelpers == null)
             return;
           int count = this.m_aEventSinkHelpers.Count;
@@ -612,7 +612,7 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
@@ -622,10 +622,10 @@ namespace APLog
     {
       add
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_ConnectionPoint == null)
             this.Init();
           _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
@@ -637,16 +637,16 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
       remove
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_aEventSinkHelpers == null)
             return;
           int count = this.m_aEventSinkHelpers.Count;
@@ -671,7 +671,7 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
@@ -764,10 +764,10 @@ namespace APLog
     {
       add
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_ConnectionPoint == null)
             this.Init();
           _IConfigEvents_SinkHelper helper = new _IConfigEvents_SinkHelper();
@@ -779,16 +779,16 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
       remove
       {
-        bool flag = false;
+        bool lockTaken = false;
         try
         {
-          Monitor.Enter(this, ref flag);
+          Monitor.Enter(this, ref lockTaken);
           if (this.m_aEventSinkHelpers == null)
             return;
           int count = this.m_aEventSinkHelpers.Count;
@@ -813,7 +813,7 @@ namespace APLog
         }
         finally
         {
-          if (flag)
+          if (lockTaken)
             Monitor.Exit(this);
         }
       }
