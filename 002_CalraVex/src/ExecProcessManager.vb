@@ -37,7 +37,7 @@ Public Class ExecProcessManager
     Private m_StatisticsTimer As New System.Windows.Threading.DispatcherTimer(System.Windows.Threading.DispatcherPriority.Background)
 
     Private m_ProcessManagerState As ProcessManagerStates
-    Private m_bReturnMode As ReturnModes
+    Private m_ReturnMode As ReturnModes
     Private m_nGroupId As Integer = 0
     Private m_ExecEnvironment As Constants.EXECENVIRONMENTS = 0
     Private m_ExecutionThread As Threading.Thread
@@ -92,14 +92,14 @@ Public Class ExecProcessManager
         ByVal sProcessFileName As String,
         ByVal sProcessArguments As String,
         ByVal nMaxCamInstances As Integer,
-        ByVal bReturnMode As ReturnModes
+        ByVal nReturnMode As ReturnModes
         )
         m_nGroupId = nGroupId
         m_ExecEnvironment = nEnvironment
         m_sProcessFileName = sProcessFileName
         m_sProcessArguments = sProcessArguments
         SetMaxCamInstances(nMaxCamInstances)
-        m_bReturnMode = bReturnMode
+        m_ReturnMode = nReturnMode
 
         m_StatisticsTimer.Interval = TimeSpan.FromMinutes(1)
         AddHandler m_StatisticsTimer.Tick, AddressOf StatisticsTimer_Tick
@@ -281,13 +281,13 @@ Public Class ExecProcessManager
                 ' all of them have ended before clearing the slots.
                 If m_ThreadList IsNot Nothing AndAlso m_ThreadList.Count > 0 AndAlso m_ThreadList(0) IsNot Nothing Then
                     m_bStopProcess = True
-                    Dim bExit As Boolean = True
-                    Do While bExit = True
-                        bExit = False
+                    Dim bAnyAlive As Boolean = True
+                    Do While bAnyAlive = True
+                        bAnyAlive = False
                         For Each myThread As Threading.Thread In m_ThreadList
                             If myThread IsNot Nothing Then
                                 If myThread.IsAlive = True Then
-                                    bExit = True
+                                    bAnyAlive = True
                                 End If
                             End If
                         Next
@@ -374,12 +374,12 @@ Public Class ExecProcessManager
             ' queue stays empty, so the event fires whenever no engine is busy. It repeats on
             ' every one-second pass while that holds.
             If nQueueCount = 0 Then
-                Dim bReady As Boolean = False
+                Dim bBusy As Boolean = False
                 For Each myThreadData As ThreadData In m_ThreadDataList
                     If myThreadData.ProcessStatus = ThreadData.ProcessStatuses.WAITINGANSWER _
-                        OrElse myThreadData.ProcessStatus = ThreadData.ProcessStatuses.ANSWERRECEIVED Then bReady = True : Exit For
+                        OrElse myThreadData.ProcessStatus = ThreadData.ProcessStatuses.ANSWERRECEIVED Then bBusy = True : Exit For
                 Next
-                If bReady = False Then
+                If bBusy = False Then
                     ' The event is raised on its own thread so a slow handler does not stall
                     ' restarts and dispatching.
                     Dim thrEvent As New Threading.Thread(Sub()
@@ -462,7 +462,7 @@ Public Class ExecProcessManager
                         ' Counts toward the current minute shown in the next statistics tick.
                         m_nLastMinAnswerCounter += 1
                         ' Each result goes to exactly one destination, chosen by the return mode.
-                        Select Case m_bReturnMode
+                        Select Case m_ReturnMode
                             Case ReturnModes.QUEUE
                                 ArgumentsResultEnqueue(myThreadData.nProcResult)
                             Case ReturnModes.EVENT_
