@@ -166,8 +166,7 @@ Public Class ExecProcessManager
     Public Sub SetMaxCamInstances(ByVal nValue As Integer)
         ' The instance count is capped at the processor count. Asking for 12 on an 8-core machine
         ' gives 8.
-        Dim nNewVal As Integer = Math.Min(Environment.ProcessorCount, nValue)
-        m_MaxCamInstances = nNewVal
+        m_MaxCamInstances = Math.Min(Environment.ProcessorCount, nValue)
     End Sub
     Friend ReadOnly Property ExecEnvironment() As Constants.EXECENVIRONMENTS
         Get
@@ -234,8 +233,7 @@ Public Class ExecProcessManager
         End SyncLock
         m_nLastMinAnswerCounter = 0
 
-        Dim myStatistics As New Statistics(nRunningProcesses, nCalculatingProcesses, nOutputStatistics, nOutputMean5, nOutputTotal, nQuestionInQueue)
-        RaiseEvent m_Statistics(myStatistics)
+        RaiseEvent m_Statistics(New Statistics(nRunningProcesses, nCalculatingProcesses, nOutputStatistics, nOutputMean5, nOutputTotal, nQuestionInQueue))
     End Sub
 
     Public Sub StartExecutionThread()
