@@ -39,7 +39,7 @@ Public Class ExecProcessManager
     Private m_ProcessManagerState As ProcessManagerStates
     Private m_ReturnMode As ReturnModes
     Private m_nGroupId As Integer = 0
-    Private m_ExecEnvironment As Constants.EXECENVIRONMENTS = 0
+    Private m_ExecEnvironment As Constants.EXECENVIRONMENTS = Constants.EXECENVIRONMENTS.NULL
     Private m_ExecutionThread As Threading.Thread
     Private m_ExecutionThreadStatus As ExecutionThreadStatuses = ExecutionThreadStatuses.STOPPED
     Private m_ThreadList() As Threading.Thread
