@@ -1212,7 +1212,7 @@ namespace ISOCNC
         /// <summary>
         /// Questa funzione notifica ai client remoting l'update delle coordinate degli assi: asse di creazione del tempo/comando remoto
         /// </summary>
-        public void UpdateAxis(int axis_num, double edit3)
+        public void UpdateAxis(int axis_num, double axis_value)
         {
             // This is called for every coordinate update and returns at once when no one listens,
             // so no time is spent building the invocation list.
@@ -1231,7 +1231,7 @@ namespace ISOCNC
                     DateTime timeout = DateTime.Now;
                     // The arguments go in the order value first, then axis number. This is the
                     // reverse of this method's own parameters.
-                    IAsyncResult iar = handler.BeginInvoke(edit3, axis_num, null, null);
+                    IAsyncResult iar = handler.BeginInvoke(axis_value, axis_num, null, null);
                     time_out = false;
                     while (!iar.IsCompleted)
                     {

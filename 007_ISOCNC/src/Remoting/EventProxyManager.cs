@@ -444,14 +444,14 @@ namespace ISOCNC.Remoting
 
         public event VariableCommandExecutedEventHandler VariableCommandExecuted;
         /// <summary>
-        /// All five arguments, including the bool flag and index, are forwarded unchanged, in the
-        /// same order, to the VariableCommandExecuted handlers.
+        /// All five arguments, including the executed flag and variable type, are forwarded
+        /// unchanged, in the same order, to the VariableCommandExecuted handlers.
         /// </summary>
-        public void LocallyHandleVariableCommandExecuted(int nCommand, bool bIndex, string sVarName,
-            string sParam, int nIndex)
+        public void LocallyHandleVariableCommandExecuted(int nCommand, bool bExecuted, string sVarName,
+            string sVarValue, int nVarType)
         {
             if (VariableCommandExecuted != null)
-                VariableCommandExecuted(nCommand, bIndex, sVarName, sParam, nIndex);
+                VariableCommandExecuted(nCommand, bExecuted, sVarName, sVarValue, nVarType);
         }
 
         public event ProgramActionExecutedEventHandler ProgramActionExecuted;
