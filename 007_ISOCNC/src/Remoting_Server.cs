@@ -256,7 +256,7 @@ namespace ISOCNC
                                 // Each subscriber is started asynchronously and polled for up to
                                 // 20 ms. A subscriber that has not finished by then is skipped
                                 // without EndInvoke, and the overall result becomes false.
-                                IAsyncResult iar = handler.BeginInvoke((int)program_count, "", null, null, null);
+                                IAsyncResult iar = handler.BeginInvoke(program_count, "", null, null, null);
                                 time_out = false;
                                 while (!iar.IsCompleted)
                                 {
