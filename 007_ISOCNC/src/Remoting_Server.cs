@@ -570,7 +570,7 @@ namespace ISOCNC
             if (program_action_event != null)
             {
                 WriteRemotingDebugFile("AddProgramToList: program_action_event is not null");
-                program_action_event(this, new ProgramActionEventArgs(1, program_name, -1));
+                program_action_event(this, new ProgramActionEventArgs((int)ActionsOnPrograms.AddProgramToList, program_name, -1));
                 WriteRemotingDebugFile("AddProgramToList: program_action_event was called after program action notification " + ActionsOnPrograms.AddProgramToList.ToString());
             }
 
@@ -595,7 +595,7 @@ namespace ISOCNC
                 WriteRemotingDebugFile("AddProgramToListAtIndex: program_action_event is not null");
                 // Action code 2 carries the requested index. As with the plain add, the
                 // notification goes out before the bounds are checked.
-                program_action_event(this, new ProgramActionEventArgs(2, program_name, index));
+                program_action_event(this, new ProgramActionEventArgs((int)ActionsOnPrograms.AddProgramToListAtIndex, program_name, index));
                 WriteRemotingDebugFile("AddProgramToListAtIndex: program_action_event was called after program action notification " + ActionsOnPrograms.AddProgramToListAtIndex.ToString() + ", index: " + index.ToString());
             }
 
@@ -632,7 +632,7 @@ namespace ISOCNC
                 WriteRemotingDebugFile("RemoveProgramFromList: program_action_event is not null");
                 // Action code 3 with index -1. Subscribers receive it even when the name turns out
                 // not to be in the list.
-                program_action_event(this, new ProgramActionEventArgs(3, program_name, -1));
+                program_action_event(this, new ProgramActionEventArgs((int)ActionsOnPrograms.RemoveProgramFromList, program_name, -1));
                 WriteRemotingDebugFile("RemoveProgramFromList: program_action_event was called after program action notification " + ActionsOnPrograms.RemoveProgramFromList.ToString());
             }
 
@@ -675,7 +675,7 @@ namespace ISOCNC
                 WriteRemotingDebugFile("RemoveProgramFromListAtIndex: program_action_event is not null");
                 // Action code 4 carries an empty name and the index. It is sent before the index
                 // is checked.
-                program_action_event(this, new ProgramActionEventArgs(4, "", index));
+                program_action_event(this, new ProgramActionEventArgs((int)ActionsOnPrograms.RemoveProgramFromListAtIndex, "", index));
                 WriteRemotingDebugFile("RemoveProgramFromListAtIndex: program_action_event was called after program action notification " + ActionsOnPrograms.RemoveProgramFromListAtIndex.ToString() + ", index: " + index.ToString());
             }
 
@@ -711,7 +711,7 @@ namespace ISOCNC
             {
                 WriteRemotingDebugFile("RemoveAllProgramsFromList: program_action_event is not null");
                 // Action code 5. It is sent before the list is replaced.
-                program_action_event(this, new ProgramActionEventArgs(5, "", -1));
+                program_action_event(this, new ProgramActionEventArgs((int)ActionsOnPrograms.RemoveAllProgramsFromList, "", -1));
                 WriteRemotingDebugFile("RemoveAllProgramsFromList: program_action_event was called after program action notification " + ActionsOnPrograms.RemoveAllProgramsFromList.ToString());
             }
 
@@ -1282,7 +1282,7 @@ namespace ISOCNC
                     DateTime timeout = DateTime.Now;
                     // The leading 0 marks an addition. NotifyAlarmRemoval sends 1 over the same
                     // event.
-                    IAsyncResult iar = handler.BeginInvoke(0, alarm_group, alarm_number, alarm_description, alarm_time, null, null);
+                    IAsyncResult iar = handler.BeginInvoke((int)AlarmOperation.Addition, alarm_group, alarm_number, alarm_description, alarm_time, null, null);
                     time_out = false;
                     while (!iar.IsCompleted)
                     {
@@ -1333,7 +1333,7 @@ namespace ISOCNC
                     DateTime timeout = DateTime.Now;
                     // For a removal the third argument is empty, and the alarm number travels in
                     // the position that carries the description for an addition.
-                    IAsyncResult iar = handler.BeginInvoke(1, alarm_group, "", alarm_number, alarm_time, null, null);
+                    IAsyncResult iar = handler.BeginInvoke((int)AlarmOperation.Deletion, alarm_group, "", alarm_number, alarm_time, null, null);
                     time_out = false;
                     while (!iar.IsCompleted)
                     {
