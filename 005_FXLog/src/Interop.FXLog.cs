@@ -82,35 +82,35 @@ namespace FXLog
         /// A call from the component is dropped silently when this helper was not created for this
         /// event.
         /// </summary>
-        public void ErrorFromActiveCnc(short a, short b, object c, object d, object e, object f, object g)
+        public void ErrorFromActiveCnc(short CncNumber, short numberOfError, object ErrorTyp, object ErrorIndex, object ErrorNumber, object ErrorLine, object ErrorMessage)
         {
             if (this.m_ErrorFromActiveCncDelegate != null)
             {
-                this.m_ErrorFromActiveCncDelegate(a, b, c, d, e, f, g);
+                this.m_ErrorFromActiveCncDelegate(CncNumber, numberOfError, ErrorTyp, ErrorIndex, ErrorNumber, ErrorLine, ErrorMessage);
             }
         }
 
-        public void ErrorOnCnc(short a, short b, short c)
+        public void ErrorOnCnc(short cnc, short channel, short set)
         {
             if (this.m_ErrorOnCncDelegate != null)
             {
-                this.m_ErrorOnCncDelegate(a, b, c);
+                this.m_ErrorOnCncDelegate(cnc, channel, set);
             }
         }
 
-        public void ErrorOnOtherChannel(short a)
+        public void ErrorOnOtherChannel(short status)
         {
             if (this.m_ErrorOnOtherChannelDelegate != null)
             {
-                this.m_ErrorOnOtherChannelDelegate(a);
+                this.m_ErrorOnOtherChannelDelegate(status);
             }
         }
 
-        public void Exception(short a)
+        public void Exception(short status)
         {
             if (this.m_ExceptionDelegate != null)
             {
-                this.m_ExceptionDelegate(a);
+                this.m_ExceptionDelegate(status);
             }
         }
 
@@ -118,11 +118,11 @@ namespace FXLog
         /// This has the same arguments as ErrorFromActiveCnc plus one more object. It is a separate
         /// event with its own delegate field.
         /// </summary>
-        public void ErrorFromActiveCnc2(short a, short b, object c, object d, object e, object f, object g, object h)
+        public void ErrorFromActiveCnc2(short CncNumber, short numberOfError, object ErrorTyp, object ErrorIndex, object ErrorNumber, object ErrorLine, object ErrorMessage, object ErrorTime)
         {
             if (this.m_ErrorFromActiveCnc2Delegate != null)
             {
-                this.m_ErrorFromActiveCnc2Delegate(a, b, c, d, e, f, g, h);
+                this.m_ErrorFromActiveCnc2Delegate(CncNumber, numberOfError, ErrorTyp, ErrorIndex, ErrorNumber, ErrorLine, ErrorMessage, ErrorTime);
             }
         }
     }
@@ -162,14 +162,14 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
                     // Advise comes before storing the delegate and adding the helper to the list.
                     // If Advise throws, no helper is kept and nothing is left to unadvise.
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorFromActiveCncDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorFromActiveCncDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             // Removes only the first helper whose delegate equals the one given. A delegate added
@@ -229,12 +229,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorOnCncDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorOnCncDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -282,12 +282,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorOnOtherChannelDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorOnOtherChannelDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -335,12 +335,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ExceptionDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ExceptionDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -388,12 +388,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IErrorHandlerEvents_SinkHelper obj2 = new _IErrorHandlerEvents_SinkHelper();
+                    _IErrorHandlerEvents_SinkHelper helper = new _IErrorHandlerEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ErrorFromActiveCnc2Delegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ErrorFromActiveCnc2Delegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -435,9 +435,9 @@ namespace FXLog
         /// The argument must be the COM object that raises these events. The cast throws
         /// InvalidCastException if it does not implement IConnectionPointContainer.
         /// </summary>
-        public _IErrorHandlerEvents_EventProvider(object A_1)
+        public _IErrorHandlerEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
@@ -456,7 +456,7 @@ namespace FXLog
             // does not source this interface. In that case the fields keep their previous null
             // values.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -518,11 +518,11 @@ namespace FXLog
             this.m_HisLineNumberDelegate = null;
         }
 
-        public void EndOfHis(string a)
+        public void EndOfHis(string Date)
         {
             if (this.m_EndOfHisDelegate != null)
             {
-                this.m_EndOfHisDelegate(a);
+                this.m_EndOfHisDelegate(Date);
             }
         }
 
@@ -530,11 +530,11 @@ namespace FXLog
         /// Each call delivers one history line. The arguments are passed on unchanged to the
         /// subscribed handler.
         /// </summary>
-        public void HisLine(string a, short b, short c, string d, int e, string f, short g, short h)
+        public void HisLine(string Time, short cnc, short Component, string Type, int ErrorNumber, string Line, short status, short LineNumber)
         {
             if (this.m_HisLineDelegate != null)
             {
-                this.m_HisLineDelegate(a, b, c, d, e, f, g, h);
+                this.m_HisLineDelegate(Time, cnc, Component, Type, ErrorNumber, Line, status, LineNumber);
             }
         }
 
@@ -542,11 +542,11 @@ namespace FXLog
         /// Forwards a line count or line number as given by the component. No range is checked
         /// here.
         /// </summary>
-        public void HisLineNumber(int a)
+        public void HisLineNumber(int LineNumber)
         {
             if (this.m_HisLineNumberDelegate != null)
             {
-                this.m_HisLineNumberDelegate(a);
+                this.m_HisLineNumberDelegate(LineNumber);
             }
         }
     }
@@ -571,12 +571,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _ILookHistoryEvents_SinkHelper obj2 = new _ILookHistoryEvents_SinkHelper();
+                    _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_EndOfHisDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_EndOfHisDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -628,12 +628,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _ILookHistoryEvents_SinkHelper obj2 = new _ILookHistoryEvents_SinkHelper();
+                    _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_HisLineDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_HisLineDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -681,12 +681,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _ILookHistoryEvents_SinkHelper obj2 = new _ILookHistoryEvents_SinkHelper();
+                    _ILookHistoryEvents_SinkHelper helper = new _ILookHistoryEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_HisLineNumberDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_HisLineNumberDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -724,9 +724,9 @@ namespace FXLog
             }
         }
 
-        public _ILookHistoryEvents_EventProvider(object A_1)
+        public _ILookHistoryEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
@@ -741,7 +741,7 @@ namespace FXLog
                 8, 60, 0xd6, 0xc0, 0x8d, 0x5c
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -790,9 +790,9 @@ namespace FXLog
         /// <summary>
         /// The argument must implement IConnectionPointContainer, or the cast throws.
         /// </summary>
-        public _IPcMessageManagerEvents_EventProvider(object A_1)
+        public _IPcMessageManagerEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
@@ -807,7 +807,7 @@ namespace FXLog
                 0, 200, 0x48, 0x72, 0xc4, 0x58
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -908,12 +908,12 @@ namespace FXLog
                     {
                         this.Init();
                     }
-                    _IConfigEvents_SinkHelper obj2 = new _IConfigEvents_SinkHelper();
+                    _IConfigEvents_SinkHelper helper = new _IConfigEvents_SinkHelper();
                     int pdwCookie = 0;
-                    this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
-                    obj2.m_dwCookie = pdwCookie;
-                    obj2.m_ReadCompleteDelegate = value;
-                    this.m_aEventSinkHelpers.Add(obj2);
+                    this.m_ConnectionPoint.Advise(helper, out pdwCookie);
+                    helper.m_dwCookie = pdwCookie;
+                    helper.m_ReadCompleteDelegate = value;
+                    this.m_aEventSinkHelpers.Add(helper);
                 }
             }
             remove
@@ -958,9 +958,9 @@ namespace FXLog
         /// The argument must be the configuration COM object. It is cast to
         /// IConnectionPointContainer for later lookups.
         /// </summary>
-        public _IConfigEvents_EventProvider(object A_1)
+        public _IConfigEvents_EventProvider(object ConnectionPointContainer_In)
         {
-            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) A_1;
+            this.m_ConnectionPointContainer = (UCO.ComTypes.IConnectionPointContainer) ConnectionPointContainer_In;
         }
 
         /// <summary>
@@ -975,7 +975,7 @@ namespace FXLog
                 0xe1, 0xa5, 0x56, 0xc5, 110, 8
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref id, out ppCP);
-            this.m_ConnectionPoint = (UCO.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
