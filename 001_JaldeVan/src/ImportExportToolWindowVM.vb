@@ -174,7 +174,7 @@ Public Class ImportExportToolWindowVM
                 Next
                 ' With nothing checked, leave without raising OnCloseWindow, so the window stays
                 ' open.
-                If (vsActive.Count = 0) Then GoTo pippo
+                If (vsActive.Count = 0) Then GoTo label_end
                 'conversione
                 Dim vsActiveArray As String() = vsActive.ToArray
                 'Creazione SaveFileDialog
@@ -183,14 +183,14 @@ Public Class ImportExportToolWindowVM
                 ExportFileDialog.Filter = "File data (*.data)|*.data|Tutti i file (*.*)|*.*"
                 ExportFileDialog.FileName = String.Empty
                 ' A cancelled save dialog skips the export and keeps the window open.
-                If ExportFileDialog.ShowDialog <> System.Windows.Forms.DialogResult.OK Then GoTo pippo 'abort
+                If ExportFileDialog.ShowDialog <> System.Windows.Forms.DialogResult.OK Then GoTo label_end 'abort
                 Dim sFileName As String = String.Empty
                 sFileName = ExportFileDialog.FileName
                 OblanorInterface.OblanorTdbExport(vsActiveArray, sFileName)
         End Select
         ' Reached only after an import or a completed export; both early exits jump past it.
         RaiseEvent OnCloseWindow(True)
-pippo:
+label_end:
     End Sub
 
 #End Region

@@ -56,11 +56,11 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     ''' <summary>
     ''' This callback runs after each change of the effective value, including changes from bindings
     ''' and styles. It does not run for the initial default, and it does not run when the same brush
-    ''' object is set again. dbo is the control whose value changed; the cast throws if the property
+    ''' object is set again. myControl is the control whose value changed; the cast throws if the property
     ''' was set on an object of another type.
     ''' </summary>
     Private Shared Sub GeneralBackground_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -91,7 +91,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub GeneralForeground_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -122,7 +122,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub GeneralBorderBrush_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -148,7 +148,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BorderBrushIsMouseOver_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -174,7 +174,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BorderBrushIsFocused_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -204,7 +204,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BackgroundBrdEnable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -230,7 +230,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BackgroundBrdDisable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -256,7 +256,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BackgroundTxBlDisable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -286,7 +286,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub ForegroundTxBlEnable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -312,7 +312,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub ForegroundTxBlDisable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -373,7 +373,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub MyForegroundGrbColor_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -407,7 +407,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(N
     End Property
 
     Private Shared Sub BackgroundCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -433,7 +433,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub ForegroundCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -486,7 +486,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BorderBrushCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -588,7 +588,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub ForegroundTextBoxCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -614,7 +614,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BackgroundListCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -647,7 +647,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub MyForegroundChColor_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -677,7 +677,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BackgroundIsChecked_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -703,7 +703,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub ForegroundIsChecked_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -729,7 +729,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BorderBrushIsChecked_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -815,7 +815,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub BackgroundDataGrid_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -846,7 +846,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BorderBrushDataGrid_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -876,7 +876,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub BackgroundDataGridRow_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -906,7 +906,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub ForegroundDataGridRow_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -958,7 +958,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BorderBrushDataGridRow_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     ''' <summary>
@@ -1013,7 +1013,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(B
     End Property
 
     Private Shared Sub BorderBrushDataGridCell_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -1046,7 +1046,7 @@ GetType(DataGridHeadersVisibility), GetType(StoneMillingParamPageV), New Framewo
     End Property
 
     Private Shared Sub HeaderVisibility_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -1072,7 +1072,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub BackGroundHeader_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -1098,7 +1098,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(S
     End Property
 
     Private Shared Sub ForegroundHeader_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................
@@ -1124,7 +1124,7 @@ GetType(Brush), GetType(StoneMillingParamPageV), New FrameworkPropertyMetadata(C
     End Property
 
     Private Shared Sub BorderBrushHeader_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim dbo As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
+        Dim myControl As StoneMillingParamPageV = DirectCast(sender, StoneMillingParamPageV)
     End Sub
 
     '.............................................................................

@@ -52,7 +52,7 @@ Partial Public Class StoneSawFinishingParamPageV
     ''' element, the cast would raise InvalidCastException here.
     ''' </summary>
     Private Shared Sub GeneralBackground_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -82,7 +82,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub GeneralForeground_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -111,7 +111,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub GeneralBorderBrush_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -141,7 +141,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsMouseOver_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -170,7 +170,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsFocused_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 #End Region
@@ -201,7 +201,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundBrdEnable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -230,7 +230,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundBrdDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -259,7 +259,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundTxBlDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -289,7 +289,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub ForegroundTxBlEnable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -318,7 +318,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub ForegroundTxBlDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -378,7 +378,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub MyForegroundGrbColor_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -417,7 +417,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -446,7 +446,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub ForegroundCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -505,7 +505,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BorderBrushCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -613,7 +613,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub ForegroundTextBoxCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -642,7 +642,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundListCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -704,7 +704,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundIsChecked_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -729,7 +729,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub ForegroundIsChecked_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -758,7 +758,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsChecked_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -845,7 +845,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundDataGrid_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -875,7 +875,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BorderBrushDataGrid_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -904,7 +904,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackgroundDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -933,7 +933,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub ForegroundDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -990,7 +990,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BorderBrushDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -1049,7 +1049,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BorderBrushDataGridCell_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -1089,7 +1089,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub HeaderVisibility_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -1118,7 +1118,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub BackGroundHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -1143,7 +1143,7 @@ Partial Public Class StoneSawFinishingParamPageV
     End Property
 
     Private Shared Sub ForegroundHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 
@@ -1176,7 +1176,7 @@ Partial Public Class StoneSawFinishingParamPageV
     ''' sender is this page.
     ''' </summary>
     Private Shared Sub BorderBrushHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim mecc As StoneSawFinishingParamPageV = sender
+        Dim myControl As StoneSawFinishingParamPageV = sender
     End Sub
 #End Region
 

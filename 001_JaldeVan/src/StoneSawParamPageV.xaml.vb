@@ -52,7 +52,7 @@ Partial Public Class StoneSawParamPageV
     ''' element would throw InvalidCastException here.
     ''' </summary>
     Private Shared Sub GeneralBackground_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -83,7 +83,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub GeneralForeground_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 
@@ -116,7 +116,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub GeneralBorderBrush_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -147,7 +147,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsMouseOver_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -174,7 +174,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsFocused_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -206,7 +206,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BackgroundBrdEnable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -233,7 +233,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BackgroundBrdDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -260,7 +260,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BackgroundTxBlDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -292,7 +292,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub ForegroundTxBlEnable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -323,7 +323,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub ForegroundTxBlDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -383,7 +383,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub MyForegroundGrbColor_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -420,7 +420,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BackgroundCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 
@@ -448,7 +448,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub ForegroundCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -500,7 +500,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BorderBrushCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -604,7 +604,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub ForegroundTextBoxCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
     End Sub
 #End Region
 
@@ -630,7 +630,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BackgroundListCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 
@@ -666,7 +666,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub MyForegroundChColor_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
     End Sub
 
 
@@ -697,7 +697,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BackgroundButton_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 
@@ -725,7 +725,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub ForegroundButton_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -752,7 +752,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BorderBrushButton_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -812,7 +812,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BackgroundDataGrid_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -843,7 +843,7 @@ Partial Public Class StoneSawParamPageV
     End Property
 
     Private Shared Sub BorderBrushDataGrid_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -870,7 +870,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub BackgroundDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -897,7 +897,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub ForegroundDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -950,7 +950,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub BorderBrushDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -1002,7 +1002,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub BorderBrushDataGridCell_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -1039,7 +1039,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub HeaderVisibility_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -1070,7 +1070,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub BackGroundHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -1097,7 +1097,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub ForegroundHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region
@@ -1124,7 +1124,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     End Property
 
     Private Shared Sub BorderBrushHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim pippo As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
+        Dim myControl As StoneSawParamPageV = CType(sender, StoneSawParamPageV)
 
     End Sub
 #End Region

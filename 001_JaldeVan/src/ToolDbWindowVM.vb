@@ -1192,8 +1192,8 @@ Public Class ToolDbWindowVM
         FamilyToolTreeViewItem.m_delErrorOnTool = AddressOf ErrorOnTool
         ToolTreeViewItem.m_delIsEnabledBtns = AddressOf IsEnabledBtns
         FamilyToolTreeViewItem.m_delIsEnabledBtns = AddressOf IsEnabledBtns
-        ToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf ccc
-        FamilyToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf ccc
+        ToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf UpdateParamPageV
+        FamilyToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf UpdateParamPageV
         ToolTreeViewItem.m_delGetSelectedTool = AddressOf GetSelectedTool
 
         ' Lettura della lista Tools della Macchina Selezionata nello StudDb
@@ -1308,7 +1308,7 @@ Public Class ToolDbWindowVM
     ''' Given to tree items as m_delNotifyPropertyChanged so they can make the view read ParamPageV
     ''' again.
     ''' </summary>
-    Private Sub ccc()
+    Private Sub UpdateParamPageV()
         NotifyPropertyChanged("ParamPageV")
     End Sub
     ''' <summary>

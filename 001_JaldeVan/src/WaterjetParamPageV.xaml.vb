@@ -50,7 +50,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
     Private Shared Sub GeneralBackground_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
         ' The cast assumes the value lives on this page. If SetValue were called with this
         ' property on another DependencyObject, CType would raise InvalidCastException here.
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'foreground
@@ -75,7 +75,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub GeneralForeground_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'borderbrush
@@ -95,7 +95,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub GeneralBorderBrush_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'BorderBrushIsMouseOver
@@ -119,7 +119,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BorderBrushIsMouseOver_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'BorderBrushIsFocused
@@ -143,7 +143,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BorderBrushIsFocused_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'background border
@@ -163,7 +163,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundBrdEnable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
     ''' <summary>
     ''' Each ConvertFromString call creates its own brush, so this default is a separate object from
@@ -186,7 +186,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundBrdDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'background textblock
@@ -206,7 +206,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundTxBlDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'foreground textblock
@@ -226,7 +226,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub ForegroundTxBlEnable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
     ''' <summary>
     ''' The disabled default is the same WindowTextBrush as the enabled one, so disabled text looks
@@ -248,7 +248,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub ForegroundTxBlDisable_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'border thickness generic
@@ -291,7 +291,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub MyForegroundGrbColor_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
 #End Region
@@ -324,7 +324,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'foreground combobox textblock
@@ -344,7 +344,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub ForegroundCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'border thickness combobox textblock
@@ -386,7 +386,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BorderBrushCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'VerticalContent alignment combobox textblock
@@ -470,7 +470,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub ForegroundTextBoxCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'background list combobox textblock
@@ -490,7 +490,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundListCmBxTxBl_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 #End Region
 '-----------------------------------------------------------------------------
@@ -518,7 +518,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub MyForegroundChColor_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 #End Region
 '---------------------------------------------------------------
@@ -541,7 +541,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundButton_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'foreground 
@@ -561,7 +561,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub ForegroundButton_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
 
@@ -582,7 +582,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BorderBrushButton_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
     'border thickness
     Public Shared ReadOnly BorderThicknessButtonProperty As DependencyProperty = DependencyProperty.RegisterAttached("BorderThicknessButton", GetType(Thickness), GetType(WaterjetParamPageV), New FrameworkPropertyMetadata(CType(New Thickness(1), Thickness), FrameworkPropertyMetadataOptions.Inherits))
@@ -631,7 +631,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundDataGrid_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
 
     End Sub
 
@@ -656,7 +656,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BorderBrushDataGrid_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
 
     End Sub
 
@@ -677,7 +677,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackgroundDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
 
     End Sub
 
@@ -701,7 +701,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub ForegroundDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
 
     End Sub
 
@@ -744,7 +744,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BorderBrushDataGridRow_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
 
     End Sub
 
@@ -786,7 +786,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BorderBrushDataGridCell_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
 
     End Sub
 
@@ -811,7 +811,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub HeaderVisibility_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'back intestazione gruppo
@@ -831,7 +831,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub BackGroundHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'for couleur intestazione gruppo
@@ -851,7 +851,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
         End Set
     End Property
     Private Shared Sub ForegroundHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'BorderBrushHeader 
@@ -872,7 +872,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
     End Property
 
     Private Shared Sub BorderBrushHeader_PropertyChanged(sender As DependencyObject, e As DependencyPropertyChangedEventArgs)
-        Dim obj As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
+        Dim myControl As WaterjetParamPageV = CType(sender, WaterjetParamPageV)
     End Sub
 
     'Larghezza del bordo header

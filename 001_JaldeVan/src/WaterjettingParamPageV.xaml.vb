@@ -64,7 +64,7 @@ Partial Public Class WaterjettingParamPageV
         ' DirectCast throws InvalidCastException if this property ever changes on a
         ' DependencyObject that is not a WaterjettingParamPageV, for example through SetValue on a
         ' child element. The same holds for every change callback in this class.
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '-----------------------------------------------------------------------------------------------------------------------------------------
@@ -98,7 +98,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub GeneralForeground_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -131,7 +131,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub GeneralBorderBrush_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '-------------------------------------------------------------------------------------------------------------------------------------------
@@ -165,7 +165,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsMouseOver_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
     '----------------------------------------------------------------------------------------
@@ -199,7 +199,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsFocused_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
     '----------------------------------------------------------------------------------------
@@ -232,7 +232,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundBrdEnable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -261,7 +261,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundBrdDisable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -293,7 +293,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundTxBlDisable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -326,7 +326,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub ForegroundTxBlEnable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -355,7 +355,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub ForegroundTxBlDisable_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
 
@@ -423,7 +423,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub MyForegroundGrbColor_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
 #End Region
@@ -464,7 +464,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -497,7 +497,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub ForegroundCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -558,7 +558,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
 
@@ -673,7 +673,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub ForegroundTextBoxCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '----------------------------------------------------------------------------------------
@@ -705,7 +705,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundListCmBxTxBl_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
 #Region "GeneralCheckBoxes"
@@ -769,7 +769,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundIsChecked_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
     '----------------------------------------------------------------------------------------
     Public Shared ReadOnly ForegroundIsCheckedProperty As DependencyProperty =
@@ -797,7 +797,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub ForegroundIsChecked_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '-----------------------------------------------------------------------------------------
@@ -829,7 +829,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushIsChecked_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 
     '-----------------------------------------------------------------------------------------
@@ -922,7 +922,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundDataGrid_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
     '----------------------------------------------------------------------------------------
@@ -956,7 +956,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushDataGrid_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
 
@@ -991,7 +991,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackgroundDataGridRow_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
     '----------------------------------------------------------------------------------------
@@ -1021,7 +1021,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub ForegroundDataGridRow_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
 
@@ -1083,7 +1083,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushDataGridRow_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
     End Sub
 #End Region
 
@@ -1146,7 +1146,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushDataGridCell_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
 #End Region
@@ -1184,7 +1184,7 @@ Partial Public Class WaterjettingParamPageV
     ''' </summary>
     Private Shared Sub HeaderVisibility_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
 
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
     '----------------------------------------------------------------------------------------
@@ -1219,7 +1219,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BackGroundHeader_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
 
@@ -1253,7 +1253,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub ForegroundHeader_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
 
@@ -1286,7 +1286,7 @@ Partial Public Class WaterjettingParamPageV
     End Property
 
     Private Shared Sub BorderBrushHeader_PropertyChanged(ByVal sender As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
-        Dim myobj As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
+        Dim myControl As WaterjettingParamPageV = DirectCast(sender, WaterjettingParamPageV)
 
     End Sub
     '--------------------------------------------------------------------------------------------------------------
