@@ -87,7 +87,7 @@ Public Class FamilyMachiningTreeViewItem
         For i As Integer = 0 To Items.Count - 1 Step 1
             ' Every child must be a MachiningTreeViewItem, or the cast throws
             ' InvalidCastException.
-            If Not DirectCast(DirectCast(Items(i), MachiningTreeViewItem), MachiningTreeViewItem).m_IsValidTool Then
+            If Not DirectCast(Items(i), MachiningTreeViewItem).m_IsValidTool Then
                 m_HaveInvalidMachining = True
             End If
         Next

@@ -338,8 +338,8 @@ Partial Public Class MachiningTreeViewItem
                     Dim SystemMatCode As String() = splitCurrentItemValue(0).Split(".".ToCharArray)
                     ' An entry whose first field has no ".subId" part never matches in water-jet
                     ' mode.
-                    If SystemMatCode(0) = sMatIdFromFullList.ToString AndAlso SystemMatCode.Count > 1 Then
-                        If SystemMatCode(1) = sMatSubIdFromFullList.ToString Then
+                    If SystemMatCode(0) = sMatIdFromFullList AndAlso SystemMatCode.Count > 1 Then
+                        If SystemMatCode(1) = sMatSubIdFromFullList Then
                             Dim dRes As Double = 0.0
                             StringConversion.StringToDouble(splitCurrentItemValue(1), dRes)
                             ' Field 1 is the minimum thickness and field 2 is the maximum, both

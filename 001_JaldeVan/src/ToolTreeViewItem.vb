@@ -2715,10 +2715,10 @@ Public Class ToolTreeViewItem
                     If sLineSplitted(0).Equals("th") Then
                         'Se la nota y corrisponde al nome della ToolHolder ritorna true
                         m_NotesList.Add(New NoteListBoxItem(UserNotesList(CurrUserList(c)), sLineSplitted(0), sLineSplitted(1), m_THolders))
-                        CType(m_NotesList.Item(m_NotesList.Count - 1), NoteListBoxItem).SelListValue = CurrValueList(c)
+                        m_NotesList.Item(m_NotesList.Count - 1).SelListValue = CurrValueList(c)
                     ElseIf sLineSplitted(0).Equals("tl") Then
                         m_NotesList.Add(New NoteListBoxItem(UserNotesList(CurrUserList(c)), sLineSplitted(0), sLineSplitted(1), m_ToolItemNameList))
-                        CType(m_NotesList.Item(m_NotesList.Count - 1), NoteListBoxItem).SelListValue = CurrValueList(c)
+                        m_NotesList.Item(m_NotesList.Count - 1).SelListValue = CurrValueList(c)
                     ElseIf (sLineSplitted(0).Equals("d") OrElse sLineSplitted(0).Equals("dr")) Then
                         Dim dVal As Double = 0
                         StringConversion.StringToDouble(CurrValueList(c), dVal)
