@@ -32,7 +32,7 @@ Partial Public Class MachiningTreeViewItem
                 ' Parameter 8202 holds an id, not a list position. IndFromId turns it into an
                 ' index so it can be compared with value, which is an index into
                 ' SolChoiceTypeList.
-                OblanorMdbGetCurrMachiningParam(8202, nMachType)
+                OblanorMdbGetCurrMachiningParam(MachiningParamSolutionChoice, nMachType)
                 nMachType = IdNameStruct.IndFromId(nMachType, SolChoiceTypeList)
                 m_IsModifiedSelectedSolChoiceType = (value <> nMachType)
 
@@ -42,7 +42,7 @@ Partial Public Class MachiningTreeViewItem
                 NotifyPropertyChanged("SelectedSolChoiceType")
             Else
                 Dim nTplMachType As Integer = 0
-                OblanorGetMachiningParam(8202, nTplMachType)
+                OblanorGetMachiningParam(ParamEC.SolChoice, nTplMachType)
                 nTplMachType = IdNameStruct.IndFromId(nTplMachType, SolChoiceTypeList)
                 m_IsModifiedSelectedSolChoiceType = (value <> nTplMachType)
                 RaiseEvent m_IsModified(IsModified)
@@ -75,7 +75,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim dSpeed As Double = 0
                 Dim dTextSpeed As Double = 0
-                OblanorMdbGetCurrMachiningParam(16384, dSpeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamSpeed, dSpeed)
                 ' Speed is parsed with StringToDouble, while the feed, offset, angle and
                 ' position fields use StringToLen. Keep that split when adding fields.
                 StringToDouble(value, dTextSpeed)
@@ -113,7 +113,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldSpeed As Double = 0
                 Dim dNewSpeed As Double = 0
-                OblanorGetMachiningParam(16384, dOldSpeed)
+                OblanorGetMachiningParam(ParamEC.Speed, dOldSpeed)
                 StringToDouble(value, dNewSpeed)
                 m_IsModifiedSpeed = (Math.Abs(dNewSpeed - dOldSpeed) > 0.01)
                 ' Template mode reports errors through the m_ErrorOnOperation event, not
@@ -142,7 +142,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dFeed As Double
                 Dim dFeedText As Double
                 dFeed = 0
-                OblanorMdbGetCurrMachiningParam(16385, dFeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamFeed, dFeed)
                 ' Same 0.01 tolerance as Speed. Feed text is parsed with StringToLen before
                 ' the comparison.
                 StringToLen(value, dFeedText)
@@ -164,7 +164,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldFeed As Double = 0
                 Dim dNewFeed As Double = 0
-                OblanorGetMachiningParam(16385, dOldFeed)
+                OblanorGetMachiningParam(ParamEC.Feed, dOldFeed)
                 StringToLen(value, dNewFeed)
                 m_IsModifiedFeed = (Math.Abs(dNewFeed - dOldFeed) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -196,7 +196,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dStartFeed As Double
                 Dim dStartFeedText As Double
                 dStartFeed = 0
-                OblanorMdbGetCurrMachiningParam(16386, dStartFeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStartFeed, dStartFeed)
                 ' StartFeed follows the same pattern as Feed, using machining parameter 16386
                 ' and tool parameter 16389.
                 StringToLen(value, dStartFeedText)
@@ -213,7 +213,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldStartFeed As Double = 0
                 Dim dNewStartFeed As Double = 0
-                OblanorGetMachiningParam(16386, dOldStartFeed)
+                OblanorGetMachiningParam(ParamEC.StartFeed, dOldStartFeed)
                 StringToLen(value, dNewStartFeed)
                 m_IsModifiedStartFeed = (Math.Abs(dNewStartFeed - dOldStartFeed) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -244,7 +244,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dEndFeed As Double
                 Dim dEndFeedText As Double
                 dEndFeed = 0
-                OblanorMdbGetCurrMachiningParam(16387, dEndFeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamEndFeed, dEndFeed)
                 ' EndFeed uses machining parameter 16387 and tool parameter 16388.
                 ' Machining-record ids and tool ids are separate numbering spaces.
                 StringToLen(value, dEndFeedText)
@@ -262,7 +262,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldEndFeed As Double = 0
                 Dim dNewEndFeed As Double = 0
-                OblanorGetMachiningParam(16387, dOldEndFeed)
+                OblanorGetMachiningParam(ParamEC.EndFeed, dOldEndFeed)
                 StringToLen(value, dNewEndFeed)
                 m_IsModifiedEndFeed = (Math.Abs(dNewEndFeed - dOldEndFeed) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -293,7 +293,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dTipFeed As Double
                 Dim dTipFeedText As Double
                 dTipFeed = 0
-                OblanorMdbGetCurrMachiningParam(16388, dTipFeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamTipFeed, dTipFeed)
                 ' TipFeed uses machining parameter 16388 and tool parameter 16390, with the
                 ' same 0.01 tolerance both ways.
                 StringToLen(value, dTipFeedText)
@@ -311,7 +311,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldTipFeed As Double = 0
                 Dim dNewTipFeed As Double = 0
-                OblanorGetMachiningParam(16388, dOldTipFeed)
+                OblanorGetMachiningParam(ParamEC.TipFeed, dOldTipFeed)
                 StringToLen(value, dNewTipFeed)
                 m_IsModifiedTipFeed = (Math.Abs(dNewTipFeed - dOldTipFeed) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -341,7 +341,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dBackFeed As Double
                 Dim dBackFeedText As Double
                 dBackFeed = 0
-                OblanorMdbGetCurrMachiningParam(16424, dBackFeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamBackFeed, dBackFeed)
                 ' BackFeed is read from machining parameter 16424, outside the consecutive
                 ' 16384 to 16395 range used by most other fields.
                 StringToLen(value, dBackFeedText)
@@ -359,7 +359,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldBackFeed As Double = 0
                 Dim dNewBackFeed As Double = 0
-                OblanorGetMachiningParam(16424, dOldBackFeed)
+                OblanorGetMachiningParam(ParamEC.BackFeed, dOldBackFeed)
                 StringToLen(value, dNewBackFeed)
                 m_IsModifiedBackFeed = (Math.Abs(dNewBackFeed - dOldBackFeed) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -389,7 +389,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dSideAngFeed As Double
                 Dim dSideAngFeedText As Double
                 dSideAngFeed = 0
-                OblanorMdbGetCurrMachiningParam(16434, dSideAngFeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamSideAngFeed, dSideAngFeed)
                 ' SideAngFeed is read from machining parameter 16434.
                 StringToLen(value, dSideAngFeedText)
                 m_IsModifiedSideAngFeed = (Math.Abs(dSideAngFeedText - dSideAngFeed) > 0.01)
@@ -406,7 +406,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldSideAngFeed As Double = 0
                 Dim dNewSideAngFeed As Double = 0
-                OblanorGetMachiningParam(16434, dOldSideAngFeed)
+                OblanorGetMachiningParam(ParamEC.SideAngFeed, dOldSideAngFeed)
                 StringToLen(value, dNewSideAngFeed)
                 m_IsModifiedSideAngFeed = (Math.Abs(dNewSideAngFeed - dOldSideAngFeed) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -437,7 +437,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dThicknessFeed As Double
                 Dim dThicknessFeedText As Double
                 dThicknessFeed = 0
-                OblanorMdbGetCurrMachiningParam(16430, dThicknessFeed)
+                OblanorMdbGetCurrMachiningParam(MachiningParamThiknessFeed, dThicknessFeed)
                 ' ThicknessFeed has no tool value to compare against, so it only sets its
                 ' modified flag.
                 StringToLen(value, dThicknessFeedText)
@@ -454,7 +454,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldThicknessFeed As Double = 0
                 Dim dNewThicknessFeed As Double = 0
-                OblanorGetMachiningParam(16430, dOldThicknessFeed)
+                OblanorGetMachiningParam(ParamEC.ThicknessFeed, dOldThicknessFeed)
                 StringToLen(value, dNewThicknessFeed)
                 m_IsModifiedThicknessFeed = (Math.Abs(dNewThicknessFeed - dOldThicknessFeed) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -479,7 +479,7 @@ Partial Public Class MachiningTreeViewItem
                 dOffSr = 0
                 ' OffSr uses machining parameter 16389, and its tool value comes from tool
                 ' parameter 16395.
-                OblanorMdbGetCurrMachiningParam(16389, dOffSr)
+                OblanorMdbGetCurrMachiningParam(MachiningParamOffSr, dOffSr)
                 StringToLen(value, dOffSrText)
                 m_IsModifiedOffSr = (Math.Abs(dOffSrText - dOffSr) > 0.01)
 
@@ -497,7 +497,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldOffSr As Double = 0
                 Dim dNewOffSr As Double = 0
-                OblanorGetMachiningParam(16389, dOldOffSr)
+                OblanorGetMachiningParam(ParamEC.OffsR, dOldOffSr)
                 StringToLen(value, dNewOffSr)
                 m_IsModifiedOffSr = (Math.Abs(dNewOffSr - dOldOffSr) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -529,7 +529,7 @@ Partial Public Class MachiningTreeViewItem
                 dOffSl = 0
                 ' OffSl uses machining parameter 16390, and its tool value comes from tool
                 ' parameter 16394.
-                OblanorMdbGetCurrMachiningParam(16390, dOffSl)
+                OblanorMdbGetCurrMachiningParam(MachiningParamOffSl, dOffSl)
                 StringToLen(value, dOffSlText)
                 m_IsModifiedOffSl = (Math.Abs(dOffSlText - dOffSl) > 0.01)
                 If Me.SelectedTool >= 0 And Me.SelectedTool < Me.m_ToolList.Count Then
@@ -544,7 +544,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldOffSl As Double = 0
                 Dim dNewOffSl As Double = 0
-                OblanorGetMachiningParam(16390, dOldOffSl)
+                OblanorGetMachiningParam(ParamEC.OffsL, dOldOffSl)
                 StringToLen(value, dNewOffSl)
                 m_IsModifiedOffSl = (Math.Abs(dNewOffSl - dOldOffSl) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -577,7 +577,7 @@ Partial Public Class MachiningTreeViewItem
                 dEpicycles = 0
                 ' The epicycle radius and distance have no tool value. Only the modified flag,
                 ' error state and buttons are updated for them.
-                OblanorMdbGetCurrMachiningParam(16436, dEpicycles)
+                OblanorMdbGetCurrMachiningParam(MachiningParamEpicyclesRad, dEpicycles)
                 StringToLen(value, dEpicyclesText)
                 m_IsModifiedEpicyclesRad = (Math.Abs(dEpicyclesText - dEpicycles) > 0.01)
 
@@ -586,7 +586,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldEpicycles As Double = 0
                 Dim dNewEpicycles As Double = 0
-                OblanorGetMachiningParam(16436, dOldEpicycles)
+                OblanorGetMachiningParam(ParamEC.EpicyclesRad, dOldEpicycles)
                 StringToLen(value, dNewEpicycles)
                 m_IsModifiedEpicyclesRad = (Math.Abs(dNewEpicycles - dOldEpicycles) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -618,7 +618,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dEpicyclesText As Double
                 dEpicycles = 0
                 ' Reads machining parameter 16437, next to the radius at 16436.
-                OblanorMdbGetCurrMachiningParam(16437, dEpicycles)
+                OblanorMdbGetCurrMachiningParam(MachiningParamEpicyclesDist, dEpicycles)
                 StringToLen(value, dEpicyclesText)
                 m_IsModifiedEpicyclesDist = (Math.Abs(dEpicyclesText - dEpicycles) > 0.01)
 
@@ -627,7 +627,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldEpicycles As Double = 0
                 Dim dNewEpicycles As Double = 0
-                OblanorGetMachiningParam(16437, dOldEpicycles)
+                OblanorGetMachiningParam(ParamEC.EpicyclesDist, dOldEpicycles)
                 StringToLen(value, dNewEpicycles)
                 m_IsModifiedEpicyclesDist = (Math.Abs(dNewEpicycles - dOldEpicycles) > 0.01)
                 RaiseEvent m_IsModified(IsModified)
@@ -670,7 +670,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dSideAngle As Double
                 Dim dSideAngleText As Double
                 dSideAngle = 0
-                OblanorMdbGetCurrMachiningParam(16392, dSideAngle)
+                OblanorMdbGetCurrMachiningParam(MachiningParamSideAngle, dSideAngle)
                 ' SideAngle is parsed with StringToLen like the length fields, and uses the
                 ' same 0.01 tolerance.
                 StringToLen(value, dSideAngleText)
@@ -689,7 +689,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldSideAngle As Double = 0
                 Dim dNewSideAngle As Double = 0
-                OblanorGetMachiningParam(16392, dOldSideAngle)
+                OblanorGetMachiningParam(ParamEC.SideAng, dOldSideAngle)
                 StringToLen(value, dNewSideAngle)
                 m_IsModifiedSideAngle = (Math.Abs(dNewSideAngle - dOldSideAngle) > 0.01)
 
@@ -713,7 +713,7 @@ Partial Public Class MachiningTreeViewItem
                 Dim dApproxText As Double
                 dApprox = 0
                 ' Approx uses machining parameter 16393.
-                OblanorMdbGetCurrMachiningParam(16393, dApprox)
+                OblanorMdbGetCurrMachiningParam(MachiningParamChordError, dApprox)
                 StringToLen(value, dApproxText)
                 m_IsModifiedApprox = (Math.Abs(dApproxText - dApprox) > 0.01)
 
@@ -730,7 +730,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldApprox As Double = 0
                 Dim dNewApprox As Double = 0
-                OblanorGetMachiningParam(16393, dOldApprox)
+                OblanorGetMachiningParam(ParamEC.Approx, dOldApprox)
                 StringToLen(value, dNewApprox)
                 ' Template mode uses a 0.001 tolerance, tighter than the 0.01 used in
                 ' machining mode. Stored 0.5 with text 0.505 counts as modified here but not
@@ -759,7 +759,7 @@ Partial Public Class MachiningTreeViewItem
                 ' In the machining record, 16394 is StartPos. The same number used as a tool
                 ' parameter is the value OffSl is compared with; the two id spaces are
                 ' separate.
-                OblanorMdbGetCurrMachiningParam(16394, dStartPos)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStartPos, dStartPos)
                 StringToLen(value, dStartPosText)
                 m_IsModifiedStartPos = (Math.Abs(dStartPosText - dStartPos) > 0.01)
 
@@ -776,7 +776,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldStartPos As Double = 0
                 Dim dNewStartPos As Double = 0
-                OblanorGetMachiningParam(16394, dOldStartPos)
+                OblanorGetMachiningParam(ParamEC.StartPos, dOldStartPos)
                 StringToLen(value, dNewStartPos)
                 m_IsModifiedStartPos = (Math.Abs(dNewStartPos - dOldStartPos) > 0.01)
 
@@ -801,7 +801,7 @@ Partial Public Class MachiningTreeViewItem
                 dStartSlowLen = 0
                 ' In the machining record, 16395 is StartSlowLen. The same number used as a
                 ' tool parameter is the value OffSr is compared with.
-                OblanorMdbGetCurrMachiningParam(16395, dStartSlowLen)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStartSlowLen, dStartSlowLen)
                 StringToLen(value, dStartSlowLenText)
                 m_IsModifiedStartSlowLen = (Math.Abs(dStartSlowLenText - dStartSlowLen) > 0.01)
 
@@ -818,7 +818,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim dOldStartSlowLen As Double = 0
                 Dim dNewStartSlowLen As Double = 0
-                OblanorGetMachiningParam(16395, dOldStartSlowLen)
+                OblanorGetMachiningParam(ParamEC.StartSlowLen, dOldStartSlowLen)
                 StringToLen(value, dNewStartSlowLen)
                 ' Same 0.01 tolerance as machining mode. Unlike Approx, this field keeps one
                 ' threshold in both modes.

@@ -104,13 +104,13 @@ Partial Public Class MachiningTreeViewItem
                 ' being edited and only raise m_IsModified, with no PropertyChanged.
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32770, str)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamDepth, str)
                     m_IsModifiedDepthStr = (value <> str)
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                     NotifyPropertyChanged("DepthStr")
                 Else
                     str = String.Empty
-                    OblanorInterface.OblanorGetMachiningParam(32770, str)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.DepthStr, str)
                     m_IsModifiedDepthStr = (value <> str)
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -136,13 +136,13 @@ Partial Public Class MachiningTreeViewItem
                 Dim str As String
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32774, str)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamUserNote, str)
                     m_IsModifiedUserNotes = (value <> str)
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                     NotifyPropertyChanged("UserNotes")
                 Else
                     str = String.Empty
-                    OblanorInterface.OblanorGetMachiningParam(32774, str)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.UserNotes, str)
                     m_IsModifiedUserNotes = (value <> str)
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -162,13 +162,13 @@ Partial Public Class MachiningTreeViewItem
                 Dim str As String
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32777, str)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamInitAngs, str)
                     m_IsModifiedInitAngs = (value <> str)
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                     NotifyPropertyChanged("InitAngs")
                 Else
                     str = String.Empty
-                    OblanorInterface.OblanorGetMachiningParam(32777, str)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.ZAxisSwing, str)
                     m_IsModifiedInitAngs = (value <> str)
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -188,13 +188,13 @@ Partial Public Class MachiningTreeViewItem
                 Dim str As String
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     str = String.Empty
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(32778, str)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamBlockedAxis, str)
                     m_IsModifiedBlockedAxis = (value <> str)
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                     NotifyPropertyChanged("BlockedAxis")
                 Else
                     str = String.Empty
-                    OblanorInterface.OblanorGetMachiningParam(32778, str)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.BlockedAxis, str)
                     m_IsModifiedBlockedAxis = (value <> str)
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -237,7 +237,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorInterface.OblanorMdbGetCurrMachiningParam(16426, OldVal)
+                    OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamForwardAngle, OldVal)
                     ' This is parsed with StringToDouble, not StringToLen, so the text gets no
                     ' length conversion before the comparison.
                     StringConversion.StringToDouble(value, NewVal)
@@ -261,7 +261,7 @@ Partial Public Class MachiningTreeViewItem
                     ' edited, and only raise m_IsModified.
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorInterface.OblanorGetMachiningParam(16426, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.ForwardAngle, OldVal)
                     StringConversion.StringToDouble(value, NewVal)
                     m_IsModifiedForwardAngle = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)
@@ -280,14 +280,14 @@ Partial Public Class MachiningTreeViewItem
                 m_Probing = value
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Boolean = False
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(4099, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamProbing, OldVal)
                     ' Booleans are compared directly, with no threshold. Non-template items raise
                     ' m_IsModified instead of refreshing the buttons themselves.
                     m_IsModifiedProbing = (value <> OldVal)
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                 Else
                     Dim OldVal As Boolean = False
-                    OblanorInterface.OblanorGetMachiningParam(4099, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.Probing, OldVal)
                     m_IsModifiedProbing = (value <> OldVal)
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -306,7 +306,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16427, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamProbingMinDist, OldVal)
                     ' The distance is parsed with StringToLen, like CornSlowLen and LiHoleRad,
                     ' before the 0.01 comparison with the stored value.
                     StringConversion.StringToLen(value, NewVal)
@@ -322,7 +322,7 @@ Partial Public Class MachiningTreeViewItem
                 Else
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorInterface.OblanorGetMachiningParam(16427, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.ProbingMinDist, OldVal)
                     StringConversion.StringToLen(value, NewVal)
                     m_IsModifiedProbingMinDist = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)
@@ -342,7 +342,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16428, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamProbingMaxDist, OldVal)
                     ' The same StringToLen parse and 0.01 rule apply as for ProbingMinDist.
                     StringConversion.StringToLen(value, NewVal)
                     m_IsModifiedProbingMaxDist = Math.Abs(NewVal - OldVal) > 0.01
@@ -357,7 +357,7 @@ Partial Public Class MachiningTreeViewItem
                 Else
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorInterface.OblanorGetMachiningParam(16428, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.ProbingMaxDist, OldVal)
                     StringConversion.StringToLen(value, NewVal)
                     m_IsModifiedProbingMaxDist = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)
@@ -388,7 +388,7 @@ Partial Public Class MachiningTreeViewItem
                 m_SelectedExtCornType = value
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8204, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamExtCornType, OldVal)
                     ' The database stores an id; IndFromId turns it into a position in
                     ' ExtCornTypeList so it can be compared with the selected index.
                     OldVal = IdNameStruct.IndFromId(OldVal, ExtCornTypeList)
@@ -396,7 +396,7 @@ Partial Public Class MachiningTreeViewItem
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                 Else
                     Dim OldVal As Integer = 0
-                    OblanorInterface.OblanorGetMachiningParam(8204, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.ExtCornType, OldVal)
                     OldVal = IdNameStruct.IndFromId(OldVal, ExtCornTypeList)
                     m_IsModifiedSelectedExtCornType = (value <> OldVal)
                     RaiseEvent m_IsModified(IsModified)
@@ -425,7 +425,7 @@ Partial Public Class MachiningTreeViewItem
                 m_SelectedIntCornType = value
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8205, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamIntCornType, OldVal)
                     ' The stored id is mapped to a position in IntCornTypeList before it is
                     ' compared with the selected index.
                     OldVal = IdNameStruct.IndFromId(OldVal, IntCornTypeList)
@@ -436,7 +436,7 @@ Partial Public Class MachiningTreeViewItem
                     NotifyPropertyChanged("SelectedIntCornType")
                 Else
                     Dim OldVal As Integer = 0
-                    OblanorInterface.OblanorGetMachiningParam(8205, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.IntCornType, OldVal)
                     OldVal = IdNameStruct.IndFromId(OldVal, IntCornTypeList)
                     m_IsModifiedSelectedIntCornType = (value <> OldVal)
                     RaiseEvent m_IsModified(IsModified)
@@ -455,7 +455,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16429, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamCornSlowLen, OldVal)
                     StringConversion.StringToLen(value, NewVal)
                     m_IsModifiedCornSlowLen = Math.Abs(NewVal - OldVal) > 0.01
                     If GetNonNumericTextBox(m_CornSlowLen) Then
@@ -469,7 +469,7 @@ Partial Public Class MachiningTreeViewItem
                 Else
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorInterface.OblanorGetMachiningParam(16429, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.CornSlowLen, OldVal)
                     StringConversion.StringToLen(value, NewVal)
                     m_IsModifiedCornSlowLen = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)
@@ -489,7 +489,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8206, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamCornSlowPercent, OldVal)
                     Integer.TryParse(value, NewVal)
                     ' Both sides are Integers, so the 0.01 threshold means any difference of 1 or
                     ' more counts. A failed TryParse leaves NewVal at 0, so unparsable text over a
@@ -507,7 +507,7 @@ Partial Public Class MachiningTreeViewItem
                 Else
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
-                    OblanorInterface.OblanorGetMachiningParam(8206, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.CornSlowPerc, OldVal)
                     Integer.TryParse(value, NewVal)
                     m_IsModifiedCornSlowPerc = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)
@@ -526,12 +526,12 @@ Partial Public Class MachiningTreeViewItem
                 m_LiHole = value
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Boolean = False
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(4100, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamLiHole, OldVal)
                     m_IsModifiedLiHole = (value <> OldVal)
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                 Else
                     Dim OldVal As Boolean = False
-                    OblanorInterface.OblanorGetMachiningParam(4100, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.LiHole, OldVal)
                     m_IsModifiedLiHole = (value <> OldVal)
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -550,7 +550,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(16425, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamLiHoleRad, OldVal)
                     StringConversion.StringToLen(value, NewVal)
                     m_IsModifiedLiHoleRad = Math.Abs(NewVal - OldVal) > 0.01
                     If GetNonNumericTextBox(m_LiHoleRad) Then
@@ -564,7 +564,7 @@ Partial Public Class MachiningTreeViewItem
                 Else
                     Dim OldVal As Double = 0
                     Dim NewVal As Double = 0
-                    OblanorInterface.OblanorGetMachiningParam(16425, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.LiHoleRad, OldVal)
                     StringConversion.StringToLen(value, NewVal)
                     m_IsModifiedLiHoleRad = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)
@@ -584,7 +584,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8207, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamLpTurns, OldVal)
                     Integer.TryParse(value, NewVal)
                     ' The same integer rule as CornSlowPerc applies: a difference of 1 counts, and
                     ' unparsable text compares as 0.
@@ -599,7 +599,7 @@ Partial Public Class MachiningTreeViewItem
                 Else
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
-                    OblanorInterface.OblanorGetMachiningParam(8207, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.LpTurns, OldVal)
                     Integer.TryParse(value, NewVal)
                     m_IsModifiedLpTurns = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)
@@ -619,7 +619,7 @@ Partial Public Class MachiningTreeViewItem
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
-                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(8208, OldVal)
+                    OblanorUILib.OblanorInterface.OblanorMdbGetCurrMachiningParam(MachiningParamHpTurns, OldVal)
                     Integer.TryParse(value, NewVal)
                     ' The same integer rule as CornSlowPerc applies: a difference of 1 counts, and
                     ' unparsable text compares as 0.
@@ -634,7 +634,7 @@ Partial Public Class MachiningTreeViewItem
                 Else
                     Dim OldVal As Integer = 0
                     Dim NewVal As Integer = 0
-                    OblanorInterface.OblanorGetMachiningParam(8208, OldVal)
+                    OblanorInterface.OblanorGetMachiningParam(ParamEC.HpTurns, OldVal)
                     Integer.TryParse(value, NewVal)
                     m_IsModifiedHpTurns = Math.Abs(NewVal - OldVal) > 0.01
                     RaiseEvent m_IsModified(IsModified)

@@ -191,9 +191,9 @@ Partial Public Class MachiningTreeViewItem
         '  scrivo la stringa da salvare nello script!!!
         Dim NotesFull As String = NotesValue & NotesKey
         If (m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB) Then
-            OblanorUILib.OblanorInterface.OblanorMdbSetCurrMachiningParam(32774, NotesFull)
+            OblanorUILib.OblanorInterface.OblanorMdbSetCurrMachiningParam(MachiningParamUserNote, NotesFull)
         Else
-            OblanorUILib.OblanorInterface.OblanorSetMachiningParam(32774, NotesFull)
+            OblanorUILib.OblanorInterface.OblanorSetMachiningParam(ParamEC.UserNotes, NotesFull)
         End If
         NotifyPropertyChanged("UserNotes")
         NotifyPropertyChanged("NotesList")

@@ -38,247 +38,247 @@ Partial Public Class MachiningTreeViewItem
 
         ' Generic data
 
-        OblanorMdbGetCurrMachiningParam(4096, Invert)
+        OblanorMdbGetCurrMachiningParam(MachiningParamInvert, Invert)
 
-        OblanorMdbGetCurrMachiningParam(4097, LeaveTab)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLeaveTab, LeaveTab)
 
-        OblanorMdbGetCurrMachiningParam(4098, InvertToolDir)
+        OblanorMdbGetCurrMachiningParam(MachiningParamInvertToolDir, InvertToolDir)
 
-        OblanorMdbGetCurrMachiningParam(8193, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamWorkSide, nVal)
         ' With no list loaded, the stored id is used directly as the selection. Otherwise the id
         ' is converted to its position in the list.
         SelectedWorkSide = If(IsNothing(WorkSideList), nVal, IdNameStruct.IndFromId(nVal, WorkSideList))
 
-        OblanorMdbGetCurrMachiningParam(8194, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamHeadSide, nVal)
         SelectedHeadSide = If(IsNothing(HeadSideList), nVal, IdNameStruct.IndFromId(nVal, HeadSideList))
 
-        OblanorMdbGetCurrMachiningParam(8195, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLeadInType, nVal)
         SelectedLeadInType = If(IsNothing(LeadInTypeList), nVal, IdNameStruct.IndFromId(nVal, LeadInTypeList))
 
-        OblanorMdbGetCurrMachiningParam(8196, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamExtLinkType, nVal)
         SelectedExtLinkType = If(IsNothing(ExtLinkTypeList), nVal, IdNameStruct.IndFromId(nVal, ExtLinkTypeList))
 
-        OblanorMdbGetCurrMachiningParam(8197, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLeadOutType, nVal)
         SelectedLeadOutType = If(IsNothing(LeadOutTypeList), nVal, IdNameStruct.IndFromId(nVal, LeadOutTypeList))
 
-        OblanorMdbGetCurrMachiningParam(8198, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamCurveUse, nVal)
         SelectedCurveUse = If(IsNothing(CurveUseList), nVal, IdNameStruct.IndFromId(nVal, CurveUseList))
 
-        OblanorMdbGetCurrMachiningParam(8199, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepType, nVal)
         SelectedStepType = If(IsNothing(StepTypeList), nVal, IdNameStruct.IndFromId(nVal, StepTypeList))
 
-        OblanorMdbGetCurrMachiningParam(8200, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSubType, nVal)
         SelectedSubType = If(IsNothing(SubTypeList), nVal, IdNameStruct.IndFromId(nVal, SubTypeList))
 
-        OblanorMdbGetCurrMachiningParam(8201, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLeadLinkType, nVal)
         SelectedLeadLinkType = If(IsNothing(LeadLinkTypeList), nVal, IdNameStruct.IndFromId(nVal, LeadLinkTypeList))
 
-        OblanorMdbGetCurrMachiningParam(8203, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamFaceUseType, nVal)
         SelectedFaceUseType = If(IsNothing(FaceUseTypeList), nVal, IdNameStruct.IndFromId(nVal, FaceUseTypeList))
 
         ' nVal is shared by every integer read, so each If must directly follow its own read. The
         ' order of 8202 and 8203 does not matter.
-        OblanorMdbGetCurrMachiningParam(8202, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSolutionChoice, nVal)
 
         SelectedSolChoiceType = If(IsNothing(SolChoiceTypeList), nVal, IdNameStruct.IndFromId(nVal, SolChoiceTypeList))
 
-        OblanorMdbGetCurrMachiningParam(16384, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSpeed, dVal)
         ' Speed and the angle values go through DoubleToString. Lengths and feeds go through
         ' LenToString.
         Speed = StringConversion.DoubleToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16385, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamFeed, dVal)
         Feed = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16386, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStartFeed, dVal)
         StartFeed = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16387, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamEndFeed, dVal)
         EndFeed = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16388, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamTipFeed, dVal)
         TipFeed = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16424, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamBackFeed, dVal)
         BackFeed = StringConversion.LenToString(dVal, 4)
 
 
-        OblanorMdbGetCurrMachiningParam(16434, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSideAngFeed, dVal)
         SideAngFeed = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16430, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamThiknessFeed, dVal)
         ThicknessFeed = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16389, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamOffSr, dVal)
         OffSr = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16390, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamOffSl, dVal)
         OffSl = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16436, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamEpicyclesRad, dVal)
         EpicyclesRad = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16437, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamEpicyclesDist, dVal)
         EpicyclesDist = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16392, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSideAngle, dVal)
         SideAngle = StringConversion.DoubleToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16393, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamChordError, dVal)
         Approx = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16394, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStartPos, dVal)
         StartPos = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16395, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStartSlowLen, dVal)
         StartSlowLen = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16396, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamEndSlowLen, dVal)
         EndSlowLen = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16397, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamThroughAddLen, dVal)
         ThrouAddLen = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16398, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepPar, dVal)
         StepPar = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16422, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepBack, dVal)
         StepBack = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16435, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepLast, dVal)
         StepLast = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16399, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamReturnPos, dVal)
         ReturnPos = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16421, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamOverlapLen, dVal)
         OverLap = StringConversion.LenToString(dVal, 4)
 
         'TABS DATA
-        OblanorMdbGetCurrMachiningParam(16401, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamTabLen, dVal)
         TabLen = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16402, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamTabDist, dVal)
         TabDist = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16403, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamTabHeight, dVal)
         TabHeight = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16404, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamTabAngle, dVal)
         TabAngle = StringConversion.DoubleToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(8210, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamTabMax, nVal)
         ' Tab counts are integers and are shown without decimals.
         TabMax = nVal.ToString
 
-        OblanorMdbGetCurrMachiningParam(8209, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamTabMin, nVal)
         TabMin = nVal.ToString
 
-        OblanorMdbGetCurrMachiningParam(16405, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiTang, dVal)
         LiTang = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16406, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiPerp, dVal)
         LiPerp = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16407, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiElev, dVal)
         LiElev = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16408, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiCompLen, dVal)
         LiCompLen = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16409, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLoTang, dVal)
         LoTang = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16410, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLoPerp, dVal)
         LoPerp = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16411, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLoElev, dVal)
         LoElev = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16412, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLoCompLen, dVal)
         LoCompLen = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16413, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStartAddLen, dVal)
         StartAddLen = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16414, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamEndAddLen, dVal)
         EndAddLen = StringConversion.LenToString(dVal, 4)
 
 
-        OblanorMdbGetCurrMachiningParam(16416, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepExtArc, dVal)
         StepExtArc = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16417, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepIntArc, dVal)
         StepIntArc = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16418, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSideStep, dVal)
         SideStep = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16438, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSubStep, dVal)
         SubStep = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16420, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepSideAng, dVal)
         StepSideAng = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16423, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamStepSideAngBack, dVal)
         StepSideAngBack = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(16419, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamVertFeed, dVal)
         VertFeed = StringConversion.LenToString(dVal, 4)
 
-        OblanorMdbGetCurrMachiningParam(4101, OscEnable)
+        OblanorMdbGetCurrMachiningParam(MachiningParamOscEnable, OscEnable)
 
-        OblanorMdbGetCurrMachiningParam(16431, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamOscHeight, dVal)
         OscHeight = StringConversion.LenToString(dVal, 4)
-        OblanorMdbGetCurrMachiningParam(16432, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamOscRampLen, dVal)
         OscRampLen = StringConversion.LenToString(dVal, 4)
-        OblanorMdbGetCurrMachiningParam(16433, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamOscFlatLen, dVal)
         OscFlatLen = StringConversion.LenToString(dVal, 4)
-        OblanorMdbGetCurrMachiningParam(32770, DepthStr)
+        OblanorMdbGetCurrMachiningParam(MachiningParamDepth, DepthStr)
         OblanorMdbGetCurrMachiningParam(32772, m_Uuid)
-        OblanorMdbGetCurrMachiningParam(32774, UserNotes)
-        OblanorMdbGetCurrMachiningParam(32777, InitAngs)
-        OblanorMdbGetCurrMachiningParam(32778, BlockedAxis)
-        OblanorMdbGetCurrMachiningParam(16426, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamUserNote, UserNotes)
+        OblanorMdbGetCurrMachiningParam(MachiningParamInitAngs, InitAngs)
+        OblanorMdbGetCurrMachiningParam(MachiningParamBlockedAxis, BlockedAxis)
+        OblanorMdbGetCurrMachiningParam(MachiningParamForwardAngle, dVal)
         ForwardAngle = StringConversion.DoubleToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(4099, Probing)
+        OblanorMdbGetCurrMachiningParam(MachiningParamProbing, Probing)
         ProbingMinDist = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(16427, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamProbingMinDist, dVal)
         ProbingMinDist = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(16428, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamProbingMaxDist, dVal)
         ProbingMaxDist = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(8204, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamExtCornType, nVal)
         SelectedExtCornType = If(IsNothing(ExtCornTypeList), nVal, IdNameStruct.IndFromId(nVal, ExtCornTypeList))
-        OblanorMdbGetCurrMachiningParam(8205, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamIntCornType, nVal)
         SelectedIntCornType = If(IsNothing(IntCornTypeList), nVal, IdNameStruct.IndFromId(nVal, IntCornTypeList))
-        OblanorMdbGetCurrMachiningParam(16429, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamCornSlowLen, dVal)
         CornSlowLen = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(8206, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamCornSlowPercent, nVal)
         CornSlowPerc = nVal.ToString
-        OblanorMdbGetCurrMachiningParam(4100, LiHole)
-        OblanorMdbGetCurrMachiningParam(16425, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiHole, LiHole)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiHoleRad, dVal)
         LiHoleRad = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(8207, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLpTurns, nVal)
         LpTurns = nVal.ToString
-        OblanorMdbGetCurrMachiningParam(8208, nVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamHpTurns, nVal)
         HpTurns = nVal.ToString
         ' These reads set LiTang, LiPerp, LoTang and LoPerp again with three decimals. Because
         ' they come after the earlier four-decimal reads, the three-decimal values are the ones
         ' kept.
-        OblanorMdbGetCurrMachiningParam(16405, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiTang, dVal)
         LiTang = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(16406, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLiPerp, dVal)
         LiPerp = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(16409, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLoTang, dVal)
         LoTang = StringConversion.LenToString(dVal, 3)
-        OblanorMdbGetCurrMachiningParam(16410, dVal)
+        OblanorMdbGetCurrMachiningParam(MachiningParamLoPerp, dVal)
         LoPerp = StringConversion.LenToString(dVal, 3)
 
         'Material Update
 
         CurrentMachine.InitCurrentMachine(MachiningDbWindowVM.m_sMachineIniPath)
 
-        OblanorMdbGetCurrMachiningParam(32773, SystemNotes)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSystemNote, SystemNotes)
 
         ' The list is rebuilt on every call, so it always mirrors the machine loaded just above.
         m_MaterialList.Clear()

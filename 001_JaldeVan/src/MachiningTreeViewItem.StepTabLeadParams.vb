@@ -34,7 +34,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevEndSlowLen = 0.0
 					dCurrEndSlowLen = 0.0
-					OblanorMdbGetCurrMachiningParam(16396, dPrevEndSlowLen)
+					OblanorMdbGetCurrMachiningParam(MachiningParamEndSlowLen, dPrevEndSlowLen)
 					StringConversion.StringToLen(value, dCurrEndSlowLen)
 					' Values within 0.01 of the stored one count as unchanged. With a stored
 					' 10.00, typing 10.005 leaves the flag off and 10.02 sets it. Both locals
@@ -56,7 +56,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dEndSlowLen As Double = 0
 					Dim dCurrEndSlowLen1 As Double = 0
-					OblanorGetMachiningParam(16396, dEndSlowLen)
+					OblanorGetMachiningParam(ParamEC.EndSlowLen, dEndSlowLen)
 					StringConversion.StringToLen(value, dCurrEndSlowLen1)
 					m_IsModifiedEndSlowLen = Math.Abs(dCurrEndSlowLen1 - dEndSlowLen) > 0.01
 					' IsModified is raised, not m_IsModifiedEndSlowLen alone, so listeners receive
@@ -81,7 +81,7 @@ Partial Public Class MachiningTreeViewItem
 					dCurrThrouAddLen = 0.0
 					' This follows the same pattern as EndSlowLen, with this field's own parameter
 					' id.
-					OblanorMdbGetCurrMachiningParam(16397, dPrevThrouAddLen)
+					OblanorMdbGetCurrMachiningParam(MachiningParamThroughAddLen, dPrevThrouAddLen)
 					StringConversion.StringToLen(value, dCurrThrouAddLen)
 					m_IsModifiedThrouAddLen = Math.Abs(dCurrThrouAddLen - dPrevThrouAddLen) > 0.01
 					If GetNonNumericTextBox(m_ThrouAddLen) Then
@@ -95,7 +95,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dThrouAddLen As Double = 0
 					Dim dCurrThrouAddLen1 As Double = 0
-					OblanorGetMachiningParam(16397, dThrouAddLen)
+					OblanorGetMachiningParam(ParamEC.ThrouAddLen, dThrouAddLen)
 					StringConversion.StringToLen(value, dCurrThrouAddLen1)
 					m_IsModifiedThrouAddLen = Math.Abs(dCurrThrouAddLen1 - dThrouAddLen) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -116,7 +116,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevStepPar = 0.0
 					dCurrStepPar = 0.0
-					OblanorMdbGetCurrMachiningParam(16398, dPrevStepPar)
+					OblanorMdbGetCurrMachiningParam(MachiningParamStepPar, dPrevStepPar)
 					StringConversion.StringToLen(value, dCurrStepPar)
 					m_IsModifiedStepPar = Math.Abs(dCurrStepPar - dPrevStepPar) > 0.01
 					If GetNonNumericTextBox(m_StepPar) Then
@@ -130,7 +130,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dStepPar As Double = 0
 					Dim dCurrStepPar1 As Double = 0
-					OblanorGetMachiningParam(16398, dStepPar)
+					OblanorGetMachiningParam(ParamEC.StepPar, dStepPar)
 					StringConversion.StringToLen(value, dCurrStepPar1)
 					m_IsModifiedStepPar = Math.Abs(dCurrStepPar1 - dStepPar) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -151,7 +151,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevStepBack = 0.0
 					dCurrStepBack = 0.0
-					OblanorMdbGetCurrMachiningParam(16422, dPrevStepBack)
+					OblanorMdbGetCurrMachiningParam(MachiningParamStepBack, dPrevStepBack)
 					StringConversion.StringToLen(value, dCurrStepBack)
 					m_IsModifiedStepBack = Math.Abs(dCurrStepBack - dPrevStepBack) > 0.01
 					If GetNonNumericTextBox(m_StepBack) Then
@@ -165,7 +165,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dStepBack As Double = 0
 					Dim dCurrStepBack1 As Double = 0
-					OblanorGetMachiningParam(16422, dStepBack)
+					OblanorGetMachiningParam(ParamEC.StepBack, dStepBack)
 					StringConversion.StringToLen(value, dCurrStepBack1)
 					m_IsModifiedStepBack = Math.Abs(dCurrStepBack1 - dStepBack) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -186,7 +186,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevStepLast = 0.0
 					dCurrStepLast = 0.0
-					OblanorMdbGetCurrMachiningParam(16435, dPrevStepLast)
+					OblanorMdbGetCurrMachiningParam(MachiningParamStepLast, dPrevStepLast)
 					StringConversion.StringToLen(value, dCurrStepLast)
 					m_IsModifiedStepLast = Math.Abs(dCurrStepLast - dPrevStepLast) > 0.01
 					If GetNonNumericTextBox(m_StepLast) Then
@@ -200,7 +200,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dStepLast As Double = 0
 					Dim dCurrStepLast1 As Double = 0
-					OblanorGetMachiningParam(16435, dStepLast)
+					OblanorGetMachiningParam(ParamEC.StepLast, dStepLast)
 					StringConversion.StringToLen(value, dCurrStepLast1)
 					m_IsModifiedStepLast = Math.Abs(dCurrStepLast1 - dStepLast) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -221,7 +221,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevReturnPos = 0.0
 					dCurrReturnPos = 0.0
-					OblanorMdbGetCurrMachiningParam(16399, dPrevReturnPos)
+					OblanorMdbGetCurrMachiningParam(MachiningParamReturnPos, dPrevReturnPos)
 					StringConversion.StringToLen(value, dCurrReturnPos)
 					m_IsModifiedReturnPos = Math.Abs(dCurrReturnPos - dPrevReturnPos) > 0.01
 					If GetNonNumericTextBox(m_ReturnPos) Then
@@ -235,7 +235,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dReturnPos As Double = 0
 					Dim dCurrReturnPos1 As Double = 0
-					OblanorGetMachiningParam(16399, dReturnPos)
+					OblanorGetMachiningParam(ParamEC.ReturnPos, dReturnPos)
 					StringConversion.StringToLen(value, dCurrReturnPos1)
 					m_IsModifiedReturnPos = Math.Abs(dCurrReturnPos1 - dReturnPos) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -259,7 +259,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevOverLap = 0.0
 					dCurrOverLap = 0.0
-					OblanorMdbGetCurrMachiningParam(16421, dPrevOverLap)
+					OblanorMdbGetCurrMachiningParam(MachiningParamOverlapLen, dPrevOverLap)
 					StringConversion.StringToLen(value, dCurrOverLap)
 					m_IsModifiedOverLap = Math.Abs(dCurrOverLap - dPrevOverLap) > 0.01
 					If GetNonNumericTextBox(m_OverLap) Then
@@ -273,7 +273,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dOverLap As Double = 0
 					Dim dCurrOverLap1 As Double = 0
-					OblanorGetMachiningParam(16421, dOverLap)
+					OblanorGetMachiningParam(ParamEC.OverLap, dOverLap)
 					StringConversion.StringToLen(value, dCurrOverLap1)
 					m_IsModifiedOverLap = Math.Abs(dCurrOverLap1 - dOverLap) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -302,7 +302,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabLen = 0.0
 					dCurrTabLen = 0.0
-					OblanorMdbGetCurrMachiningParam(16401, dPrevTabLen)
+					OblanorMdbGetCurrMachiningParam(MachiningParamTabLen, dPrevTabLen)
 					StringConversion.StringToLen(value, dCurrTabLen)
 					m_IsModifiedTabLen = Math.Abs(dCurrTabLen - dPrevTabLen) > 0.01
 					' Tab checks apply only while m_LeaveTab is set. With it off, only IsValid
@@ -320,7 +320,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dTabLen As Double = 0
 					Dim dCurrTabLen1 As Double = 0
-					OblanorGetMachiningParam(16401, dTabLen)
+					OblanorGetMachiningParam(ParamEC.TabLen, dTabLen)
 					StringConversion.StringToLen(value, dCurrTabLen1)
 					m_IsModifiedTabLen = Math.Abs(dCurrTabLen1 - dTabLen) > 0.01
 					' Outside EDIT_LEAD_OUT the tab properties report their error through
@@ -349,7 +349,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabDist = 0.0
 					dCurrTabDist = 0.0
-					OblanorMdbGetCurrMachiningParam(16402, dPrevTabDist)
+					OblanorMdbGetCurrMachiningParam(MachiningParamTabDist, dPrevTabDist)
 					StringConversion.StringToLen(value, dCurrTabDist)
 					m_IsModifiedTabDist = Math.Abs(dCurrTabDist - dPrevTabDist) > 0.01
 					' The forced error here needs m_LeaveTab and none of these:
@@ -366,7 +366,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dTabDist As Double = 0
 					Dim dCurrTabDist1 As Double = 0
-					OblanorGetMachiningParam(16402, dTabDist)
+					OblanorGetMachiningParam(ParamEC.TabDist, dTabDist)
 					StringConversion.StringToLen(value, dCurrTabDist1)
 					m_IsModifiedTabDist = Math.Abs(dCurrTabDist1 - dTabDist) > 0.01
 					If m_LeaveTab AndAlso Not (GetValidationError("TabDist") Or Not GetValidationError("TabLen") Or GetNonNumericTextBox(m_TabDist)) Then
@@ -394,7 +394,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabHeight = 0.0
 					dCurrTabHeight = 0.0
-					OblanorMdbGetCurrMachiningParam(16403, dPrevTabHeight)
+					OblanorMdbGetCurrMachiningParam(MachiningParamTabHeight, dPrevTabHeight)
 					StringConversion.StringToLen(value, dCurrTabHeight)
 					m_IsModifiedTabHeight = Math.Abs(dCurrTabHeight - dPrevTabHeight) > 0.01
 					If m_LeaveTab AndAlso (Not GetValidationError("TabHeight") Or GetNonNumericTextBox(m_TabHeight)) Then
@@ -408,7 +408,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dTabHeight As Double = 0
 					Dim dCurrTabHeight1 As Double = 0
-					OblanorGetMachiningParam(16403, dTabHeight)
+					OblanorGetMachiningParam(ParamEC.TabHeight, dTabHeight)
 					StringConversion.StringToLen(value, dCurrTabHeight1)
 					m_IsModifiedTabHeight = Math.Abs(dCurrTabHeight1 - dTabHeight) > 0.01
 					If m_LeaveTab AndAlso (Not GetValidationError("TabHeight") Or GetNonNumericTextBox(m_TabHeight)) Then
@@ -434,7 +434,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevTabAngle = 0.0
 					dCurrTabAngle = 0.0
-					OblanorMdbGetCurrMachiningParam(16404, dPrevTabAngle)
+					OblanorMdbGetCurrMachiningParam(MachiningParamTabAngle, dPrevTabAngle)
 					' The angle is parsed with StringToDouble, not StringToLen, before the same
 					' 0.01 comparison.
 					StringConversion.StringToDouble(value, dCurrTabAngle)
@@ -450,7 +450,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dTabAngle As Double = 0
 					Dim dCurrTabAngle1 As Double = 0
-					OblanorGetMachiningParam(16404, dTabAngle)
+					OblanorGetMachiningParam(ParamEC.TabAngle, dTabAngle)
 					StringConversion.StringToLen(value, dCurrTabAngle1)
 					m_IsModifiedTabAngle = Math.Abs(dCurrTabAngle1 - dTabAngle) > 0.01
 					If m_LeaveTab AndAlso (Not GetValidationError("TabAngle") Or GetNonNumericTextBox(m_TabAngle)) Then
@@ -478,7 +478,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim nPrevTabMax As Integer = 0
 					Dim nCurrTabMax As Integer = 0
-					OblanorMdbGetCurrMachiningParam(8210, nPrevTabMax)
+					OblanorMdbGetCurrMachiningParam(MachiningParamTabMax, nPrevTabMax)
 					Integer.TryParse(value, nCurrTabMax)
 					' This is an integer comparison, so any difference of 1 or more marks the
 					' field modified. Integer.TryParse leaves 0 on failure, so "", "3.5" or "abc"
@@ -498,7 +498,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim nTabMax As Integer = 0
 					Dim nCurrTabMax1 As Integer = 0
-					OblanorGetMachiningParam(8210, nTabMax)
+					OblanorGetMachiningParam(ParamEC.TabMax, nTabMax)
 					Integer.TryParse(value, nCurrTabMax1)
 					' Same whole-number comparison as in edit mode, against
 					' OblanorGetMachiningParam.
@@ -530,7 +530,7 @@ Partial Public Class MachiningTreeViewItem
 					' On a failed parse this stays 0, as in TabMax. A blank minimum is then
 					' compared with the stored count as 0.
 					Dim nCurrTabMin As Integer = 0
-					OblanorMdbGetCurrMachiningParam(8209, nPrevTabMin)
+					OblanorMdbGetCurrMachiningParam(MachiningParamTabMin, nPrevTabMin)
 					Integer.TryParse(value, nCurrTabMin)
 					m_IsModifiedTabMin = Math.Abs(nCurrTabMin - nPrevTabMin) > 0.01
 					' Unlike TabMax, only this property's own validation and numeric check can
@@ -545,7 +545,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim nTabMin As Integer = 0
 					Dim nCurrTabMin1 As Integer = 0
-					OblanorGetMachiningParam(8209, nTabMin)
+					OblanorGetMachiningParam(ParamEC.TabMin, nTabMin)
 					Integer.TryParse(value, nCurrTabMin1)
 					' Any whole-number difference sets the flag.
 					m_IsModifiedTabMin = Math.Abs(nCurrTabMin1 - nTabMin) > 0.01
@@ -582,7 +582,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiTang = 0.0
 					dCurrLiTang = 0.0
-					OblanorMdbGetCurrMachiningParam(16405, dPrevLiTang)
+					OblanorMdbGetCurrMachiningParam(MachiningParamLiTang, dPrevLiTang)
 					StringConversion.StringToLen(value, dCurrLiTang)
 					m_IsModifiedLiTang = Math.Abs(dCurrLiTang - dPrevLiTang) > 0.01
 					If GetNonNumericTextBox(m_LiTang) Then
@@ -596,7 +596,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dLiTang As Double = 0
 					Dim dCurrLiTang1 As Double = 0
-					OblanorGetMachiningParam(16405, dLiTang)
+					OblanorGetMachiningParam(ParamEC.LiTang, dLiTang)
 					StringConversion.StringToLen(value, dCurrLiTang1)
 					m_IsModifiedLiTang = Math.Abs(dCurrLiTang1 - dLiTang) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -617,7 +617,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiPerp = 0.0
 					dCurrLiPerp = 0.0
-					OblanorMdbGetCurrMachiningParam(16406, dPrevLiPerp)
+					OblanorMdbGetCurrMachiningParam(MachiningParamLiPerp, dPrevLiPerp)
 					StringConversion.StringToLen(value, dCurrLiPerp)
 					m_IsModifiedLiPerp = Math.Abs(dCurrLiPerp - dPrevLiPerp) > 0.01
 					If GetNonNumericTextBox(m_LiPerp) Then
@@ -631,7 +631,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dLiPerp As Double = 0
 					Dim dCurrLiPerp1 As Double = 0
-					OblanorGetMachiningParam(16406, dLiPerp)
+					OblanorGetMachiningParam(ParamEC.LiPerp, dLiPerp)
 					StringConversion.StringToLen(value, dCurrLiPerp1)
 					m_IsModifiedLiPerp = Math.Abs(dCurrLiPerp1 - dLiPerp) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -652,7 +652,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiElev = 0.0
 					dCurrLiElev = 0.0
-					OblanorMdbGetCurrMachiningParam(16407, dPrevLiElev)
+					OblanorMdbGetCurrMachiningParam(MachiningParamLiElev, dPrevLiElev)
 					StringConversion.StringToLen(value, dCurrLiElev)
 					m_IsModifiedLiElev = Math.Abs(dCurrLiElev - dPrevLiElev) > 0.01
 					If GetNonNumericTextBox(m_LiElev) Then
@@ -666,7 +666,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dLiElev As Double = 0
 					Dim dCurrLiElev1 As Double = 0
-					OblanorGetMachiningParam(16407, dLiElev)
+					OblanorGetMachiningParam(ParamEC.LiElev, dLiElev)
 					StringConversion.StringToLen(value, dCurrLiElev1)
 					m_IsModifiedLiElev = Math.Abs(dCurrLiElev1 - dLiElev) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -687,7 +687,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLiCompLen = 0.0
 					dCurrLiCompLen = 0.0
-					OblanorMdbGetCurrMachiningParam(16408, dPrevLiCompLen)
+					OblanorMdbGetCurrMachiningParam(MachiningParamLiCompLen, dPrevLiCompLen)
 					StringConversion.StringToLen(value, dCurrLiCompLen)
 					m_IsModifiedLiCompLen = Math.Abs(dCurrLiCompLen - dPrevLiCompLen) > 0.01
 					If GetNonNumericTextBox(m_LiCompLen) Then
@@ -701,7 +701,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dLiCompLen As Double = 0
 					Dim dCurrLiCompLen1 As Double = 0
-					OblanorGetMachiningParam(16408, dLiCompLen)
+					OblanorGetMachiningParam(ParamEC.LiCompLen, dLiCompLen)
 					StringConversion.StringToLen(value, dCurrLiCompLen1)
 					m_IsModifiedLiCompLen = Math.Abs(dCurrLiCompLen1 - dLiCompLen) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -723,7 +723,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLoTang = 0.0
 					dCurrLoTang = 0.0
-					OblanorMdbGetCurrMachiningParam(16409, dPrevLoTang)
+					OblanorMdbGetCurrMachiningParam(MachiningParamLoTang, dPrevLoTang)
 					StringConversion.StringToLen(value, dCurrLoTang)
 					m_IsModifiedLoTang = Math.Abs(dCurrLoTang - dPrevLoTang) > 0.01
 					If GetNonNumericTextBox(m_LoTang) Then
@@ -737,7 +737,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dLoTang As Double = 0
 					Dim dCurrLoTang1 As Double = 0
-					OblanorGetMachiningParam(16409, dLoTang)
+					OblanorGetMachiningParam(ParamEC.LoTang, dLoTang)
 					StringConversion.StringToLen(value, dCurrLoTang1)
 					m_IsModifiedLoTang = Math.Abs(dCurrLoTang1 - dLoTang) > 0.01
 					RaiseEvent m_IsModified(IsModified)
@@ -758,7 +758,7 @@ Partial Public Class MachiningTreeViewItem
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					dPrevLoPerp = 0.0
 					dCurrLoPerp = 0.0
-					OblanorMdbGetCurrMachiningParam(16410, dPrevLoPerp)
+					OblanorMdbGetCurrMachiningParam(MachiningParamLoPerp, dPrevLoPerp)
 					StringConversion.StringToLen(value, dCurrLoPerp)
 					m_IsModifiedLoPerp = Math.Abs(dCurrLoPerp - dPrevLoPerp) > 0.01
 					' Same rule as the other lead fields. Only non-numeric text overrides IsValid.
@@ -773,7 +773,7 @@ Partial Public Class MachiningTreeViewItem
 				Else
 					Dim dLoPerp As Double = 0
 					Dim dCurrLoPerp1 As Double = 0
-					OblanorGetMachiningParam(16410, dLoPerp)
+					OblanorGetMachiningParam(ParamEC.LoPerp, dLoPerp)
 					StringConversion.StringToLen(value, dCurrLoPerp1)
 					m_IsModifiedLoPerp = Math.Abs(dCurrLoPerp1 - dLoPerp) > 0.01
 					RaiseEvent m_IsModified(IsModified)

@@ -32,7 +32,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16411, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamLoElev, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 ' Stored and typed values count as different only beyond 0.01. With 25.000 stored,
                 ' "25.005" is not a change but "25.02" is. This flag must be set before the button
@@ -55,7 +55,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16411, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.LoElev, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedLoElev = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -75,7 +75,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16412, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamLoCompLen, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedLoCompLen = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_LoCompLen) Then
@@ -90,7 +90,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16412, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.LoCompLen, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedLoCompLen = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -110,7 +110,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16413, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStartAddLen, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStartAddLen = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_StartAddLen) Then
@@ -125,7 +125,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16413, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.StartAddLen, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStartAddLen = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -145,7 +145,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16414, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamEndAddLen, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedEndAddLen = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_EndAddLen) Then
@@ -160,7 +160,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16414, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.EndAddLen, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedEndAddLen = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -180,7 +180,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16416, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStepExtArc, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepExtArc = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_StepExtArc) Then
@@ -195,7 +195,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16416, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.StepExtArc, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepExtArc = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -215,7 +215,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16417, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStepIntArc, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepIntArc = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_StepIntArc) Then
@@ -230,7 +230,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16417, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.StepIntArc, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepIntArc = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -250,7 +250,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16418, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamSideStep, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedSideStep = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_SideStep) Then
@@ -265,7 +265,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16418, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.SideStep, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedSideStep = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -285,7 +285,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16438, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamSubStep, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedSubStep = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_SubStep) Then
@@ -300,7 +300,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16438, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.SubStep, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedSubStep = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -320,7 +320,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16420, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStepSideAng, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepSideAng = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_StepSideAng) Then
@@ -355,7 +355,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16423, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamStepSideAngBack, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepSideAngBack = Math.Abs(StartElev - StartElevDB) > 0.01
                 If GetNonNumericTextBox(m_StepSideAngBack) Then
@@ -390,7 +390,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim StartElevDB As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16419, StartElevDB)
+                OblanorMdbGetCurrMachiningParam(MachiningParamVertFeed, StartElevDB)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedVertFeed = Math.Abs(StartElev - StartElevDB) > 0.01
                 ' SelectedTool is an index into the list built by the most recent ToolList read.
@@ -409,7 +409,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16419, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.VertFeed, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedVertFeed = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -447,13 +447,13 @@ Partial Public Class MachiningTreeViewItem
                 End If
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim StartElevDB As Boolean = False
-                    OblanorMdbGetCurrMachiningParam(4101, StartElevDB)
+                    OblanorMdbGetCurrMachiningParam(MachiningParamOscEnable, StartElevDB)
                     ' A Boolean, so any difference counts as a change, with no tolerance.
                     m_IsModifiedOscEnable = value <> StartElevDB
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                 Else
                     Dim StartElevGdb As Boolean = False
-                    OblanorGetMachiningParam(4101, StartElevGdb)
+                    OblanorGetMachiningParam(ParamEC.OscEnable, StartElevGdb)
                     m_IsModifiedOscEnable = value <> StartElevGdb
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -475,7 +475,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim oscHeightdb As Double = 0.0
                 Dim oscHeight As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16431, oscHeightdb)
+                OblanorMdbGetCurrMachiningParam(MachiningParamOscHeight, oscHeightdb)
                 StringConversion.StringToLen(value, oscHeight)
                 m_IsModifiedOscHeight = Math.Abs(oscHeight - oscHeightdb) > 0.01
                 If GetNonNumericTextBox(m_OscHeight) Then
@@ -489,7 +489,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim oscHeightdb As Double = 0.0
                 Dim oscHeight As Double = 0.0
-                OblanorGetMachiningParam(16431, oscHeightdb)
+                OblanorGetMachiningParam(ParamEC.OscHeight, oscHeightdb)
                 StringConversion.StringToLen(value, oscHeight)
                 m_IsModifiedOscHeight = Math.Abs(oscHeight - oscHeightdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -509,7 +509,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim osCRampLendb As Double = 0.0
                 Dim osCRampLen As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16432, osCRampLendb)
+                OblanorMdbGetCurrMachiningParam(MachiningParamOscRampLen, osCRampLendb)
                 StringConversion.StringToLen(value, osCRampLen)
                 m_IsModifiedOscRampLen = Math.Abs(osCRampLen - osCRampLendb) > 0.01
                 If GetNonNumericTextBox(m_OscRampLen) Then
@@ -523,7 +523,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim osCRampLendb As Double = 0.0
                 Dim osCRampLen As Double = 0.0
-                OblanorGetMachiningParam(16432, osCRampLendb)
+                OblanorGetMachiningParam(ParamEC.OscRampLen, osCRampLendb)
                 StringConversion.StringToLen(value, osCRampLen)
                 m_IsModifiedOscRampLen = Math.Abs(osCRampLen - osCRampLendb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -543,7 +543,7 @@ Partial Public Class MachiningTreeViewItem
             If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                 Dim OscFlatlendb As Double = 0.0
                 Dim OscFlatlen As Double = 0.0
-                OblanorMdbGetCurrMachiningParam(16433, OscFlatlendb)
+                OblanorMdbGetCurrMachiningParam(MachiningParamOscFlatLen, OscFlatlendb)
                 StringConversion.StringToLen(value, OscFlatlen)
                 m_IsModifiedOscFlatLen = Math.Abs(OscFlatlen - OscFlatlendb) > 0.01
                 If GetNonNumericTextBox(m_OscFlatLen) Then
@@ -557,7 +557,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim OscFlatlendb As Double = 0.0
                 Dim OscFlatlen As Double = 0.0
-                OblanorGetMachiningParam(16433, OscFlatlendb)
+                OblanorGetMachiningParam(ParamEC.OscFlatLen, OscFlatlendb)
                 StringConversion.StringToLen(value, OscFlatlen)
                 m_IsModifiedOscFlatLen = Math.Abs(OscFlatlen - OscFlatlendb) > 0.01
                 RaiseEvent m_IsModified(IsModified)

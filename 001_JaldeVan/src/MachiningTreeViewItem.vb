@@ -313,7 +313,7 @@ Partial Public Class MachiningTreeViewItem
 				' the working parameter and the m_IsModified event is raised.
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim retVal As Boolean = False
-                    OblanorMdbGetCurrMachiningParam(4096, retVal)
+                    OblanorMdbGetCurrMachiningParam(MachiningParamInvert, retVal)
                     ' The flag is set by comparing with the stored value, so switching back to the
                     ' original value clears it.
                     m_IsModifiedInvert = (Not (value = retVal))
@@ -321,7 +321,7 @@ Partial Public Class MachiningTreeViewItem
 					NotifyPropertyChanged("Invert")
 				Else
 					Dim retVal As Boolean = False
-                    OblanorGetMachiningParam(4096, retVal)
+                    OblanorGetMachiningParam(ParamEC.Invert, retVal)
                     m_IsModifiedInvert = (Not (value = retVal))
                     ' No property change notification is raised on this branch.
                     RaiseEvent m_IsModified(IsModified)
@@ -347,7 +347,7 @@ Partial Public Class MachiningTreeViewItem
 				m_LeaveTab = value
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim retVal As Boolean = False
-                    OblanorMdbGetCurrMachiningParam(4097, retVal)
+                    OblanorMdbGetCurrMachiningParam(MachiningParamLeaveTab, retVal)
                     m_IsModifiedLeaveTab = (Not (value = retVal))
                     ' A tab entry counts as an error when GetValidationError returns False for it
                     ' or its text is not numeric. Or is not short-circuited, so all twelve checks
@@ -368,7 +368,7 @@ Partial Public Class MachiningTreeViewItem
                     End If
 				Else
 					Dim retVal As Boolean = False
-                    OblanorGetMachiningParam(4097, retVal)
+                    OblanorGetMachiningParam(ParamEC.LeaveTab, retVal)
                     m_IsModifiedLeaveTab = (Not (value = retVal))
                     If m_LeaveTab AndAlso (Not GetValidationError("TabLen") Or GetNonNumericTextBox(m_TabLen) Or Not GetValidationError("TabDist") Or GetNonNumericTextBox(m_TabDist) Or _
                                            Not GetValidationError("TabHeight") Or GetNonNumericTextBox(m_TabHeight) Or Not GetValidationError("TabAngle") Or GetNonNumericTextBox(m_TabAngle) Or _
@@ -396,13 +396,13 @@ Partial Public Class MachiningTreeViewItem
 				m_ToolInvert = value
 				If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
 					Dim retVal As Boolean = False
-                    OblanorMdbGetCurrMachiningParam(4098, retVal)
+                    OblanorMdbGetCurrMachiningParam(MachiningParamInvertToolDir, retVal)
                     m_IsModifiedToolInvert = (Not (value = retVal))
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
 				 	NotifyPropertyChanged("InvertToolDir")
 				Else
 					Dim retVal As Boolean = False
-                    OblanorGetMachiningParam(4098, retVal)
+                    OblanorGetMachiningParam(ParamEC.ToolInvert, retVal)
                     m_IsModifiedToolInvert = (Not (value = retVal))
                     RaiseEvent m_IsModified(IsModified)
                 End If
@@ -445,7 +445,7 @@ Partial Public Class MachiningTreeViewItem
 				m_SelectedWorkSide = value
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim retVal As Integer = 0
-                    OblanorMdbGetCurrMachiningParam(8193, retVal)
+                    OblanorMdbGetCurrMachiningParam(MachiningParamWorkSide, retVal)
                     ' The stored value is an id. IndFromId maps it against the current list so it
                     ' can be compared with SelectedWorkSide.
                     retVal = IdNameStruct.IndFromId(retVal, WorkSideList)
@@ -454,7 +454,7 @@ Partial Public Class MachiningTreeViewItem
                     NotifyPropertyChanged("SelectedWorkSide")
                 Else
                     Dim retVal As Integer = 0
-                    OblanorGetMachiningParam(8193, retVal)
+                    OblanorGetMachiningParam(ParamEC.WorkSide, retVal)
                     retVal = IdNameStruct.IndFromId(retVal, WorkSideList)
                     m_IsModifiedSelectedWorkSide = (Not (value = retVal))
                     RaiseEvent m_IsModified(IsModified)
@@ -487,7 +487,7 @@ Partial Public Class MachiningTreeViewItem
 				m_SelectedHeadSide = value
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim retVal As Integer = 0
-                    OblanorMdbGetCurrMachiningParam(8194, retVal)
+                    OblanorMdbGetCurrMachiningParam(MachiningParamHeadSide, retVal)
                     ' As with the work side, the stored id is mapped through the list before it is
                     ' compared.
                     retVal = IdNameStruct.IndFromId(retVal, HeadSideList)
@@ -496,7 +496,7 @@ Partial Public Class MachiningTreeViewItem
                     NotifyPropertyChanged("SelectedHeadSide")
                 Else
                     Dim retVal As Integer = 0
-                    OblanorGetMachiningParam(8194, retVal)
+                    OblanorGetMachiningParam(ParamEC.HeadSide, retVal)
                     retVal = IdNameStruct.IndFromId(retVal, HeadSideList)
                     m_IsModifiedSelectedHeadSide = (Not (value = retVal))
                     RaiseEvent m_IsModified(IsModified)
