@@ -134,7 +134,7 @@ Public Module CurrentMachine
     Public Sub SearchAndRemoveMat(valueId As Integer)
         ' Estraggo Parametro
         Dim sMatList As String = String.Empty
-        OblanorMdbGetCurrMachiningParam(32773, sMatList)
+        OblanorMdbGetCurrMachiningParam(MachiningParamSystemNote, sMatList)
         If sMatList <> String.Empty Then
             ' Ricostruisco il parametro senza il materiale da eliminare
             Dim MatList As String() = sMatList.Split(";".ToCharArray(), StringSplitOptions.RemoveEmptyEntries)
@@ -146,7 +146,7 @@ Public Module CurrentMachine
             Next
 
             ' Scrivo parametro
-            OblanorMdbSetCurrMachiningParam(32773, sMatList)
+            OblanorMdbSetCurrMachiningParam(MachiningParamSystemNote, sMatList)
         End If
         OblanorMdbSaveCurrMachining()
     End Sub

@@ -1390,7 +1390,7 @@ Public Class MachiningDbWindowVM
                 ' The machining is made current first because the parameter read applies to the
                 ' current machining. The default tool's presence in the tool database is passed to
                 ' the item.
-                OblanorMdbGetCurrMachiningParam(32771, DefaultTool)
+                OblanorMdbGetCurrMachiningParam(MachiningParamToolId, DefaultTool)
                 ' Inserimento della tecnologia nell'albero
                 MachiningFamilyTreeViewItem.Items.Add(New MachiningTreeViewItem(MachiningName, MachiningFamily.Id, ToolDbUtility.IsToolInDb(DefaultTool), MachiningFamilyTreeViewItem))
                 ' Prendo tutti gli altri macining per la tecnologia
@@ -1456,7 +1456,7 @@ Public Class MachiningDbWindowVM
                     Dim DefaultTool As String = String.Empty
                     ' Same default tool check as the initial load. The machining is made current
                     ' first because the read applies to it.
-                    OblanorMdbGetCurrMachiningParam(32771, DefaultTool)
+                    OblanorMdbGetCurrMachiningParam(MachiningParamToolId, DefaultTool)
                     ' Inserimento della tecnologia nell'albero
                     MachiningsList(FamilyPos).Items.Insert(MachiningPos, New MachiningTreeViewItem(MachiningName, MachiningFamily.Id, ToolDbUtility.IsToolInDb(DefaultTool), MachFamily))
                 End If
@@ -1583,7 +1583,7 @@ Public Class MachiningDbWindowVM
                 Dim MachiningFamiliesFlag As Integer = 0
                 ' Read after the copy, so it returns the flags of whichever machining the copy
                 ' left current.
-                OblanorMdbGetCurrMachiningParam(8192, MachiningFamiliesFlag)
+                OblanorMdbGetCurrMachiningParam(MachiningParamType, MachiningFamiliesFlag)
 
                 For Each MachiningFamily In MachiningsList
                     ' Integer And, treated as True when nonzero. Example: family type 2048 against

@@ -1479,7 +1479,7 @@ Public Class ToolDbWindowVM
                         RemoveTool(SelTool)
                     ElseIf SelTool.m_IsModifiedName Then
                         Dim sNamePar As String = String.Empty
-                        OblanorTdbGetCurrToolParam(32770, sNamePar)
+                        OblanorTdbGetCurrToolParam(TDB.TOOLPARAM.NAME, sNamePar)
                         SelTool.NamePar = sNamePar
                     End If
                 Case MsgBoxResult.Cancel
@@ -1719,7 +1719,7 @@ Public Class ToolDbWindowVM
             While Not String.IsNullOrWhiteSpace(sName)
                 OblanorMdbSetCurrMachining(sName)
                 Dim sUuid As String = String.Empty
-                OblanorMdbGetCurrMachiningParam(32771, sUuid)
+                OblanorMdbGetCurrMachiningParam(MachiningParamToolId, sUuid)
                 If sUuid = SelTool.Uuid Then
                     vsMachNames.Add(sName)
                 End If

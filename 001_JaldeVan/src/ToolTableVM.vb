@@ -392,7 +392,7 @@ Public Class ExitToolAssociation
                 Dim StrDiam As String
                 Dim StrLen As String
                 Dim StrTlen As String
-                OblanorTdbGetCurrToolParam(8194, Type)
+                OblanorTdbGetCurrToolParam(TPA_TYPE, Type)
                 OblanorTdbGetCurrToolParam(16385, diam)
                 StrDiam = StringConversion.LenToString(diam, 4)
                 OblanorTdbGetCurrToolParam(16391, diam)

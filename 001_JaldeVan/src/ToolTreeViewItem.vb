@@ -234,7 +234,7 @@ Public Class ToolTreeViewItem
                                     ' Reading the stored name back and assigning it through
                                     ' NamePar clears m_IsModifiedName, because the setter compares
                                     ' against that same stored value.
-                                    OblanorTdbGetCurrToolParam(32770, sToolName)
+                                    OblanorTdbGetCurrToolParam(TDB.TOOLPARAM.NAME, sToolName)
                                     NamePar = sToolName
                                 End If
                         End Select
@@ -1267,7 +1267,7 @@ Public Class ToolTreeViewItem
                 m_Name = value
                 Dim DBValue As String = String.Empty
                 OblanorSetCurrentContext(ToolDbWindowVM.m_ProjectSceneContext)
-                OblanorTdbGetCurrToolParam(32770, DBValue)
+                OblanorTdbGetCurrToolParam(TDB.TOOLPARAM.NAME, DBValue)
                 m_IsModifiedName = (value <> DBValue)
                 Dim sNewValue As String = value
                 OblanorSetCurrentContext(ToolDbWindowVM.m_ProjectSceneContext)
@@ -1359,7 +1359,7 @@ Public Class ToolTreeViewItem
         Get
             OblanorSetCurrentContext(ToolDbWindowVM.m_ProjectSceneContext)
             Dim sCurrTool As String = String.Empty
-            OblanorTdbGetCurrToolParam(32770, sCurrTool)
+            OblanorTdbGetCurrToolParam(TDB.TOOLPARAM.NAME, sCurrTool)
             Dim bToChange As Boolean = (sCurrTool <> Name)
             'nel caso in cui questo tool non sia quello corrente lo rendo corrente per fare la Lettura del valore da DB
             If bToChange Then OblanorTdbSetCurrTool(Name)
@@ -1390,7 +1390,7 @@ Public Class ToolTreeViewItem
             End If
             Dim CurrToolName As String = String.Empty
             'Update the current tool 
-            OblanorTdbGetCurrToolParam(32770, CurrToolName)
+            OblanorTdbGetCurrToolParam(TDB.TOOLPARAM.NAME, CurrToolName)
             ' A tool can be activated only when it has a stored change position and no other
             ' active tool occupies the same position (see VerifyAllPositions). Deactivating has no
             ' checks.
@@ -2242,7 +2242,7 @@ Public Class ToolTreeViewItem
         Dim Value As Integer = 0
         Dim DoubleValue As Double = 0.0
         Dim DbString As String = String.Empty
-        OblanorTdbGetCurrToolParam(8194, Value)
+        OblanorTdbGetCurrToolParam(TPA_TYPE, Value)
         m_Type = Value
         m_TypeM = Value
         NotifyPropertyChanged("Type")
@@ -2472,7 +2472,7 @@ Public Class ToolTreeViewItem
         ' with ids 1 and 3 writes 3.
         OblanorTdbSetCurrToolParam(8193, Value)
         'type
-        OblanorTdbSetCurrToolParam(8194, Type)
+        OblanorTdbSetCurrToolParam(TPA_TYPE, Type)
         'coolant
         Value = If(IsNothing(CoolantList), m_SelCoolant, IdNameStruct.IdFromInd(m_SelCoolant, CoolantList))
         OblanorTdbSetCurrToolParam(8195, Value)
@@ -2567,7 +2567,7 @@ Public Class ToolTreeViewItem
     End Sub
     Public Sub WriteToolName()
         'name
-        OblanorTdbSetCurrToolParam(32770, NamePar)
+        OblanorTdbSetCurrToolParam(TDB.TOOLPARAM.NAME, NamePar)
     End Sub
     ''' <summary>
     ''' Checks every tool of every family listed in the machine ini against this tool's stored
@@ -3050,7 +3050,7 @@ HeadList(SelectedHead).HName, "")
         OblanorTdbGetCurrToolParam(8193, nExitOrig)
 
         Dim nTypeOrig As Integer = 0
-        OblanorTdbGetCurrToolParam(8194, nTypeOrig)
+        OblanorTdbGetCurrToolParam(TPA_TYPE, nTypeOrig)
 
         Dim LenTotOrig As Double = 0
         OblanorTdbGetCurrToolParam(16392, LenTotOrig)
@@ -3096,7 +3096,7 @@ HeadList(SelectedHead).HName, "")
         'exit
         OblanorTdbSetCurrToolParam(8193, nExit)
         'type
-        OblanorTdbSetCurrToolParam(8194, nType)
+        OblanorTdbSetCurrToolParam(TPA_TYPE, nType)
         'op
         OblanorTdbSetCurrToolParam(16392, LenTot)
         OblanorTdbSetCurrToolParam(16391, dLen)
@@ -3128,7 +3128,7 @@ HeadList(SelectedHead).HName, "")
 
         OblanorTdbSetCurrToolParam(8193, nExitOrig)
 
-        OblanorTdbSetCurrToolParam(8194, nTypeOrig)
+        OblanorTdbSetCurrToolParam(TPA_TYPE, nTypeOrig)
 
         'op
         OblanorTdbSetCurrToolParam(16392, LenTotOrig)
