@@ -509,10 +509,10 @@ Public Class ExitToolAssociation
             ' matched by family name and tool type, and every such family is tested. Otherwise the
             ' first family sharing a type bit is used; for example, 1025 And 1024 > 0.
             For i As Integer = 0 To sh_ToolsList.Count - 1
-                If ToolDbWindowVM.m_MatType = MaterialType.STONE And CInt(sh_ToolsList(i).Type) = 1024 Then
-                    If sh_ToolsList(i).Name = OblanorMsg(90754) And CInt(SelectedTool.Type) = 1025 Then
+                If ToolDbWindowVM.m_MatType = MaterialType.STONE And CInt(sh_ToolsList(i).Type) = CInt(MCH_TF.MILL) Then
+                    If sh_ToolsList(i).Name = OblanorMsg(90754) And CInt(SelectedTool.Type) = CInt(MillManSubType.AG_TABLE) Then
                         sh_ToolsList(i).Items.Remove(SelectedTool)
-                    ElseIf sh_ToolsList(i).Name = OblanorMsg(90756) And CInt(SelectedTool.Type) = 1026 Then
+                    ElseIf sh_ToolsList(i).Name = OblanorMsg(90756) And CInt(SelectedTool.Type) = CInt(MillManSubType.AG_SPINDLE) Then
                         sh_ToolsList(i).Items.Remove(SelectedTool)
                     ElseIf sh_ToolsList(i).Name = OblanorMsg(31003) And CInt(SelectedTool.Type) = 1024 Then
                         sh_ToolsList(i).Items.Remove(SelectedTool)
@@ -531,8 +531,8 @@ Public Class ExitToolAssociation
             ' Tool must be set here, since Tool.Type and Tool.Name are read. The tool goes back
             ' into its family by the same rules used to remove it.
             For i As Integer = 0 To sh_ToolsList.Count - 1
-                If ToolDbWindowVM.m_MatType = MaterialType.STONE And CInt(sh_ToolsList(i).Type) = 1024 Then
-                    If sh_ToolsList(i).Name = OblanorMsg(90754) And CInt(Tool.Type) = 1025 Then
+                If ToolDbWindowVM.m_MatType = MaterialType.STONE And CInt(sh_ToolsList(i).Type) = CInt(MCH_TF.MILL) Then
+                    If sh_ToolsList(i).Name = OblanorMsg(90754) And CInt(Tool.Type) = CInt(MillManSubType.AG_TABLE) Then
                         ' The insert index comes from a sorted name list: items "A" and "C" plus
                         ' "B" sort to A, B, C, so it goes at index 1. This assumes the family is
                         ' already sorted. With a duplicate name it goes before the existing one.
@@ -546,7 +546,7 @@ Public Class ExitToolAssociation
                         sh_ToolsList(i).Items.Insert(ind, Tool)
                         sh_ToolsList(i).IsExpanded = True
                         Exit For
-                    ElseIf sh_ToolsList(i).Name = OblanorMsg(90756) And CInt(Tool.Type) = 1026 Then
+                    ElseIf sh_ToolsList(i).Name = OblanorMsg(90756) And CInt(Tool.Type) = CInt(MillManSubType.AG_SPINDLE) Then
                         Dim curritems As New List(Of String)
                         For j = 0 To sh_ToolsList(i).Items.Count - 1
                             curritems.Add(sh_ToolsList(i).Items(j).Name)
