@@ -1192,8 +1192,8 @@ Public Class ToolDbWindowVM
         FamilyToolTreeViewItem.m_delErrorOnTool = AddressOf ErrorOnTool
         ToolTreeViewItem.m_delIsEnabledBtns = AddressOf IsEnabledBtns
         FamilyToolTreeViewItem.m_delIsEnabledBtns = AddressOf IsEnabledBtns
-        ToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf ccc
-        FamilyToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf ccc
+        ToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf UpdateParamPageV
+        FamilyToolTreeViewItem.m_delNotifyPropertyChanged = AddressOf UpdateParamPageV
         ToolTreeViewItem.m_delGetSelectedTool = AddressOf GetSelectedTool
 
         ' Lettura della lista Tools della Macchina Selezionata nello StudDb
@@ -1308,7 +1308,7 @@ Public Class ToolDbWindowVM
     ''' Given to tree items as m_delNotifyPropertyChanged so they can make the view read ParamPageV
     ''' again.
     ''' </summary>
-    Private Sub ccc()
+    Private Sub UpdateParamPageV()
         NotifyPropertyChanged("ParamPageV")
     End Sub
     ''' <summary>
@@ -1479,7 +1479,7 @@ Public Class ToolDbWindowVM
                         RemoveTool(SelTool)
                     ElseIf SelTool.m_IsModifiedName Then
                         Dim sNamePar As String = String.Empty
-                        OblanorTdbGetCurrToolParam(32770, sNamePar)
+                        OblanorTdbGetCurrToolParam(TDB.TOOLPARAM.NAME, sNamePar)
                         SelTool.NamePar = sNamePar
                     End If
                 Case MsgBoxResult.Cancel
@@ -1719,7 +1719,7 @@ Public Class ToolDbWindowVM
             While Not String.IsNullOrWhiteSpace(sName)
                 OblanorMdbSetCurrMachining(sName)
                 Dim sUuid As String = String.Empty
-                OblanorMdbGetCurrMachiningParam(32771, sUuid)
+                OblanorMdbGetCurrMachiningParam(MachiningParamToolId, sUuid)
                 If sUuid = SelTool.Uuid Then
                     vsMachNames.Add(sName)
                 End If
