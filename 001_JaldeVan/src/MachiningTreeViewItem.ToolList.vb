@@ -335,7 +335,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16398, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.StepSideAng, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepSideAng = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
@@ -370,7 +370,7 @@ Partial Public Class MachiningTreeViewItem
             Else
                 Dim StartElevGdb As Double = 0.0
                 Dim StartElev As Double = 0.0
-                OblanorGetMachiningParam(16398, StartElevGdb)
+                OblanorGetMachiningParam(ParamEC.StepSideAngBack, StartElevGdb)
                 StringConversion.StringToLen(value, StartElev)
                 m_IsModifiedStepSideAngBack = Math.Abs(StartElev - StartElevGdb) > 0.01
                 RaiseEvent m_IsModified(IsModified)
