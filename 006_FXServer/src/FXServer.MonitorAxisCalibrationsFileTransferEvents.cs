@@ -52,7 +52,7 @@ namespace FXServer
 			// If the container does not support this IID, the call fails and no fields are
 			// changed.
 			this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out pcpOut);
-			this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pcpOut;
+			this.m_ConnectionPoint = pcpOut;
 			this.m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -627,7 +627,7 @@ namespace FXServer
 				194
 			});
 			this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out pcpOut);
-			this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pcpOut;
+			this.m_ConnectionPoint = pcpOut;
 			this.m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 

@@ -34,7 +34,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
       m_ConnectionPointContainer.FindConnectionPoint(ref _g1, out tmp);
       // This cast cannot fail, because FindConnectionPoint already returns the same ComTypes
       // interface.
-      m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) (tmp);
+      m_ConnectionPoint = tmp;
       // The helper list is created together with the connection point, so the two fields are
       // either both set or both null.
       m_aEventSinkHelpers = new System.Collections.ArrayList();

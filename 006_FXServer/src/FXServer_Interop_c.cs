@@ -115,7 +115,7 @@ namespace FXServer
             // this interface. In that case the connection point stays null and the caller's add_
             // does not complete.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out pCPOut);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pCPOut;
+            this.m_ConnectionPoint = pCPOut;
             // A new list is created on every Init. This is sound because Init runs only when the
             // connection point is null, and in that state the list has also been set to null or
             // never created.

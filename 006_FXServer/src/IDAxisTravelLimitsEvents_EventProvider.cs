@@ -42,7 +42,7 @@ namespace FXServer
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out tmp);
 
             // Set our private IConnectionPoint now that we have successfully found the interface.
-            m_ConnectionPoint = (IConnectionPoint)tmp;
+            m_ConnectionPoint = tmp;
 
             // Intialize our internal array list to hold the references to all the generated sink helpers.
             m_aEventSinkHelpers = new System.Collections.ArrayList();

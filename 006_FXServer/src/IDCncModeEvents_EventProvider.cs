@@ -37,7 +37,7 @@ namespace FXServer
             // If the container does not know the IID, FindConnectionPoint raises a COMException
             // here, before any field has changed.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            this.m_ConnectionPoint = (IConnectionPoint)pCP;
+            this.m_ConnectionPoint = pCP;
             // The list is rebuilt here because the last remove_ set it to null.
             this.m_aEventSinkHelpers = new ArrayList();
         }

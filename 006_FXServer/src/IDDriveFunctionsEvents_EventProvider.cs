@@ -43,7 +43,7 @@ namespace FXServer
             // Throws a COMException if the server exposes no connection point for this interface.
             // In that case m_ConnectionPoint stays null and the next add retries the lookup.
             m_ConnectionPointContainer.FindConnectionPoint(ref IID_IDDriveFunctionsEvents, out tempConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint)tempConnectionPoint;
+            m_ConnectionPoint = tempConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
         public void add_AbsolutePositionWritten(IDDriveFunctionsEvents_AbsolutePositionWrittenEventHandler eventHandler)

@@ -55,7 +55,7 @@ namespace FXServer
             // The cast is a no-op on an IConnectionPoint. The field is only assigned after
             // FindConnectionPoint returns, so a failed lookup leaves it null and the next add
             // retries Init.
-            m_ConnectionPoint = (IConnectionPoint)aConnectionPoint;
+            m_ConnectionPoint = aConnectionPoint;
 
             // A new list is created on every Init. The list is only ever null or set together with
             // m_ConnectionPoint, so remove methods can rely on a non-null list meaning a live

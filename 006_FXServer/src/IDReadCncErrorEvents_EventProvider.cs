@@ -103,7 +103,7 @@ namespace FXServer
             // interface IDReadCncErrorEvents_SinkHelper implements.
             Guid IID_IDReadCncErrorEvents = new Guid(new Byte[] { 0x08,0xa8,0x75,0xa2,0x35,0x5c,0x91,0x42,0x99,0x1f,0xa7,0x28,0x9f,0x36,0xc8,0xe3 });
             m_ConnectionPointContainer.FindConnectionPoint(ref IID_IDReadCncErrorEvents, out tempConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint)tempConnectionPoint;
+            m_ConnectionPoint = tempConnectionPoint;
             m_aEventSinkHelpers = new ArrayList();
         }
         public void add_ValueChanged(IDReadCncErrorEvents_ValueChangedEventHandler eventHandler)

@@ -23,7 +23,7 @@ namespace FXServer
 			IConnectionPoint pCP = null;
 			Guid g_IID_IDReadDynOpCEvents = new Guid(new Byte[] { 29,159,47,40,70,15,248,74,145,103,39,35,39,213,241,11 });
 			m_ConnectionPointContainer.FindConnectionPoint(ref g_IID_IDReadDynOpCEvents , out pCP) ;
-			m_ConnectionPoint = (IConnectionPoint) pCP;
+			m_ConnectionPoint = pCP;
 			m_aEventSinkHelpers = new ArrayList();
 		}
 

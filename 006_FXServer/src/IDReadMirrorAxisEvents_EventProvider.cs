@@ -25,7 +25,7 @@ namespace FXServer
             Guid g = new Guid(new byte[] { 0x9d, 0xfd, 70, 0x8a, 0x4f, 0x24, 0xcb, 0x4a, 0x89, 0x48, 0x29, 0xdf, 0x6c,
                                             9, 0x2f, 0xba});
             this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            this.m_ConnectionPoint = (IConnectionPoint)pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

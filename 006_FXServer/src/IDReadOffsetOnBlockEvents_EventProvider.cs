@@ -24,7 +24,7 @@ namespace FXServer
             Guid g = new Guid(new byte[] { 0xd8, 0x79, 0x54, 0x48, 0xc9, 0x2c, 0x56, 0x41, 0xbd, 0x82, 0x41, 0x18,
                                             0x94, 0xb8,0x88, 10});
             this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            this.m_ConnectionPoint = (IConnectionPoint)pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new ArrayList();
         }
         /// <summary>

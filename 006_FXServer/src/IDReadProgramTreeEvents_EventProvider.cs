@@ -24,7 +24,7 @@ namespace FXServer
 			// match the server's event interface or the lookup fails.
 			Guid g_IID_IDReadProgramTreeEvents = new Guid(new Byte[] { 214,211,189,199,218,39,198,69,168,197,124,13,60,19,72,113 });
 			m_ConnectionPointContainer.FindConnectionPoint(ref g_IID_IDReadProgramTreeEvents , out pCP) ;
-			m_ConnectionPoint = (IConnectionPoint) pCP;
+			m_ConnectionPoint = pCP;
 			// Starts an empty helper list each time the connection point is set up again after the
 			// last handler was removed.
 			m_aEventSinkHelpers = new ArrayList();

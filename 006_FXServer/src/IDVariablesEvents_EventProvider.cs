@@ -32,7 +32,7 @@ namespace FXServer
                                             0x30, 0xe7, 0x16, 0xeb, 0x9f, 0x16, 0x22 });
             // A COMException from an unknown IID is raised here, before any field has changed.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref g, out pCP);
-            this.m_ConnectionPoint = (IConnectionPoint)pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -102,7 +102,7 @@ namespace FXServer
 
         private void Init()
         {
-            IConnectionPoint ppcp = (IConnectionPoint)null;
+            IConnectionPoint ppcp = null;
             // Interface ID of the server's outgoing file-event interface, built from its 16-byte
             // layout. It must match the server's type library, or FindConnectionPoint will not
             // find the interface.
@@ -130,7 +130,7 @@ namespace FXServer
             // m_ConnectionPoint is null, so the server connection is made lazily on the first
             // subscription and made again after the last handler has been removed.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppcp);
-            this.m_ConnectionPoint = (IConnectionPoint)ppcp;
+            this.m_ConnectionPoint = ppcp;
             // A new empty list is created each time the connection point is acquired, because the
             // last removal sets the list to null.
             this.m_aEventSinkHelpers = new ArrayList();
@@ -208,7 +208,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     // Stops after the first match, so one remove call undoes
                                     // exactly one add.
@@ -282,7 +282,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -350,7 +350,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -419,7 +419,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -487,7 +487,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -555,7 +555,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -623,7 +623,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -691,7 +691,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -759,7 +759,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -827,7 +827,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }
@@ -895,7 +895,7 @@ namespace FXServer
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
                                         Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
-                                    this.m_ConnectionPoint = (IConnectionPoint)null;
+                                    this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
                                 }

@@ -109,7 +109,7 @@ namespace FXServer
 			// The connection point for this event interface is looked up on the server object by
 			// its interface id. Init runs only under the event lock.
 			m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out pCP);
-			m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(pCP));
+			m_ConnectionPoint = pCP;
 			// Each Init starts a new list, replacing any earlier one. A remove that emptied the
 			// list has already set it to null.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();

@@ -25,7 +25,7 @@ namespace FXServer{
         // If the container does not expose this interface, the call throws and m_ConnectionPoint
         // stays null. The add call that triggered Init then fails without registering anything.
         m_ConnectionPointContainer.FindConnectionPoint(ref g, out cp);
-        m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(cp));
+        m_ConnectionPoint = cp;
         m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -820,7 +820,7 @@ namespace FXServer{
         // If the server has no connection point for this interface, the call throws and the add
         // that triggered Init registers nothing.
         m_ConnectionPointContainer.FindConnectionPoint(ref g, out cp);
-        m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(cp));
+        m_ConnectionPoint = cp;
         // A new empty list is created whenever the connection point is set up again, so helpers
         // from an earlier connection are never reused.
         m_aEventSinkHelpers = new System.Collections.ArrayList();

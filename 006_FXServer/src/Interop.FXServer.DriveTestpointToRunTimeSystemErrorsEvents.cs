@@ -41,7 +41,7 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
         // that case the following Advise call fails inside add_, and nothing has been added to the
         // list.
         m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-        m_ConnectionPoint = (IConnectionPoint)tmp;
+        m_ConnectionPoint = tmp;
         m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -409,7 +409,7 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
         IConnectionPoint tmp = null;
         Guid tmp2 = new Guid(new byte[] { 237, 87, 125, 76, 182, 94, 122, 70, 140, 224, 207, 137, 255, 66, 37, 7 });
         m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-        m_ConnectionPoint = (IConnectionPoint)tmp;
+        m_ConnectionPoint = tmp;
         m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -732,7 +732,7 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
         IConnectionPoint tmp = null;
         Guid tmp2 = new Guid(new byte[] { 110, 116, 100, 42, 97, 139, 84, 67, 133, 21, 204, 116, 192, 0, 189, 110 });
         m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-        m_ConnectionPoint = (IConnectionPoint)tmp;
+        m_ConnectionPoint = tmp;
         m_aEventSinkHelpers = new ArrayList();
     }
 

@@ -13,7 +13,6 @@ namespace FXServer
         private void Init()
         {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pLocConnectionPoint;
-            object o;
             System.Guid guidSink;
             // These 16 bytes form the interface identifier the container is asked for. They must
             // match the sink interface that IDPlcVariablesEvents_SinkHelper implements, or
@@ -23,8 +22,7 @@ namespace FXServer
             // If the container has no point for this identifier, the COM call fails and surfaces
             // as an exception, so neither field is assigned.
             m_ConnectionPointContainer.FindConnectionPoint(ref (guidSink),out(pLocConnectionPoint));
-            o=pLocConnectionPoint;
-            m_ConnectionPoint=((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(o));
+            m_ConnectionPoint=pLocConnectionPoint;
             // A fresh list replaces any earlier one. This is only reached after the previous list
             // was set to null by the last removal, so no live helpers are dropped here.
             m_aEventSinkHelpers= new System.Collections.ArrayList();
@@ -842,15 +840,13 @@ namespace FXServer
         private void Init()
         {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pLocConnectionPoint;
-            object o;
             System.Guid guidSink;
             // These bytes form the identifier of the sink interface implemented by
             // IDNCKParameterEvents_SinkHelper. They must match it for the lookup to succeed.
             byte[] TempArray= new byte[16] {225, 228, 75, 112, 208, 124, 200, 73, 152, 101, 158, 53, 46, 232, 213, 234};
             guidSink= new System.Guid(TempArray);
             m_ConnectionPointContainer.FindConnectionPoint(ref (guidSink),out(pLocConnectionPoint));
-            o=pLocConnectionPoint;
-            m_ConnectionPoint=((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(o));
+            m_ConnectionPoint=pLocConnectionPoint;
             m_aEventSinkHelpers= new System.Collections.ArrayList();
         }
         

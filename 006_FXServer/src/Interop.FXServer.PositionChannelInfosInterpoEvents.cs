@@ -782,7 +782,7 @@ namespace FXServer
             // not expose this source interface. In that case the list stays null and the add that
             // called Init fails.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out ppCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             // A fresh list is created each time, because the last remove nulls it when the
             // connection point is released.
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -952,7 +952,7 @@ namespace FXServer
             // FindConnectionPoint.
             Guid guid = new Guid(new byte[] { 0x35, 2, 0x58, 7, 0x10, 0xc4, 0x51, 0x41, 0xa4, 150, 0xcd, 0x6c, 0xdf, 0xdb, 0x5d, 0x31 });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out ppCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
     }
@@ -1107,7 +1107,7 @@ namespace FXServer
             // FindConnectionPoint.
             Guid guid = new Guid(new byte[] { 0x38, 240, 0xa5, 0x1c, 0x47, 0x99, 0xe9, 0x44, 0xb5, 11, 8, 0x92, 0x99, 0xbf, 0x47, 0x9c });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out ppCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
     }

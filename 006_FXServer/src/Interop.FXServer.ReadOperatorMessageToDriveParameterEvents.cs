@@ -94,7 +94,7 @@ namespace FXServer
 			// The IID passed here picks which outgoing interface the container hands back. The
 			// sink class must implement that same interface.
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPoint = a;
 			// A fresh list goes with each new connection point, so cookies from a released
 			// connection never mix with new ones.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -384,7 +384,7 @@ namespace FXServer
 				153
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPoint = a;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -562,7 +562,7 @@ namespace FXServer
 				50
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPoint = a;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -729,7 +729,7 @@ namespace FXServer
 				181
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPoint = a;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -906,7 +906,7 @@ namespace FXServer
 				33
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPoint = a;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 

@@ -28,7 +28,7 @@ namespace FXServer
             // handler is removed, because remove_ nulls both fields.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
 
-            this.m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            this.m_ConnectionPoint = tmp;
             // The sink list is created together with the connection point. Either both are null
             // (no subscribers) or both are set, and remove_ relies on the list being null to mean
             // "nothing to unadvise".
@@ -268,7 +268,7 @@ namespace FXServer
             // handler has been removed.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
 
-            this.m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            this.m_ConnectionPoint = tmp;
             this.m_aEventSinkHelpers = new global::System.Collections.ArrayList();
 
         }
@@ -501,7 +501,7 @@ namespace FXServer
             // together in one list.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
 
-            this.m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            this.m_ConnectionPoint = tmp;
             this.m_aEventSinkHelpers = new global::System.Collections.ArrayList();
 
         }

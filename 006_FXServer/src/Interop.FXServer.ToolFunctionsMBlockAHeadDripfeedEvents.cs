@@ -145,7 +145,7 @@ namespace FXServer
                 0xc4, 0x95, 0x5c, 0xe3, 0xce, 0, 0x5b, 0x4c, 0xaf, 0x4d, 0xeb, 0x38, 0xdc, 0xac, 0xc7, 0xc0
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out point);
-            this.m_ConnectionPoint = (IConnectionPoint) point;
+            this.m_ConnectionPoint = point;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 
@@ -309,7 +309,7 @@ namespace FXServer
                 0x68, 0x3b, 0xb8, 0x7a, 0x1a, 0x4d, 0xef, 0x48, 0xb3, 0x6d, 0x89, 0x91, 0x7c, 0x91, 0xdf, 0xd8
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out point);
-            this.m_ConnectionPoint = (IConnectionPoint) point;
+            this.m_ConnectionPoint = point;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 
@@ -593,7 +593,7 @@ namespace FXServer
                 0x39, 150, 0xf6, 0xcf, 0x9e, 0x6c, 0x87, 0x4a, 0x8f, 0x4a, 0x89, 0x68, 0x48, 0xe5, 0xef, 0xc1
              });
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out point);
-            this.m_ConnectionPoint = (IConnectionPoint) point;
+            this.m_ConnectionPoint = point;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

@@ -100,7 +100,7 @@ namespace FXServer
             // Throws if the container has no connection point for this id; m_ConnectionPoint then
             // stays null and the list is not created, so the next add runs Init again.
             m_ConnectionPointContainer.FindConnectionPoint(ref tmpGUID, out tmp);
-            m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            m_ConnectionPoint = tmp;
             // A new empty list is made each time, so sinks dropped when the last handler was
             // removed never return.
             m_aEventSinkHelpers = new System.Collections.ArrayList();

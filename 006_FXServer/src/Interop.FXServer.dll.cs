@@ -38,7 +38,7 @@ namespace FXServer
 			// does not support it makes this call throw, so the add_ call that triggered Init
 			// fails.
 			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out val);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)val;
+			m_ConnectionPoint = val;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -1103,7 +1103,7 @@ namespace FXServer
 				49
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out val);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)val;
+			m_ConnectionPoint = val;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
