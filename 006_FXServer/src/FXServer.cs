@@ -41,7 +41,7 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
  /// is advised and kept so its cookie can be unadvised later.
  /// </summary>
  public void add_ValueChanged(IDReadSpindleCompleteEvents_ValueChangedEventHandler handler) {
-  System.Threading.Monitor.Enter((object)this);
+  System.Threading.Monitor.Enter(this);
   try {
    if(m_ConnectionPoint==null){
     Init();
@@ -50,16 +50,16 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
    int cookie=0;
    // Advise comes before the delegate is stored, so an event fired between the two finds the field
    // null and is dropped by the sink.
-   m_ConnectionPoint.Advise((object)sinkHelper,out cookie);
+   m_ConnectionPoint.Advise(sinkHelper,out cookie);
    sinkHelper.m_dwCookie=cookie;
    sinkHelper.m_ValueChangedDelegate=handler;
-   m_aEventSinkHelpers.Add((object)sinkHelper);
+   m_aEventSinkHelpers.Add(sinkHelper);
   } finally {
-   System.Threading.Monitor.Exit((object)this);
+   System.Threading.Monitor.Exit(this);
   }
  }
  public void remove_ValueChanged(IDReadSpindleCompleteEvents_ValueChangedEventHandler handler) {
-  System.Threading.Monitor.Enter((object)this);
+  System.Threading.Monitor.Enter(this);
   try {
    // A null list means Init never ran or the last sink was removed; removing then does nothing,
    // and an unknown handler is ignored likewise.
@@ -71,7 +71,7 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
      IDReadSpindleCompleteEvents_SinkHelper sinkHelper=(IDReadSpindleCompleteEvents_SinkHelper)m_aEventSinkHelpers[index];
      // Delegate equality is by target and method, so the first sink holding an equal handler is
      // removed; adding the same handler twice needs two removals.
-     if(sinkHelper.m_ValueChangedDelegate!=null&&sinkHelper.m_ValueChangedDelegate.Equals((object)handler)){
+     if(sinkHelper.m_ValueChangedDelegate!=null&&sinkHelper.m_ValueChangedDelegate.Equals(handler)){
       m_aEventSinkHelpers.RemoveAt(index);
       // Unadvise follows RemoveAt, so if it throws, the sink is already gone from the list but may
       // still be advised on the server.
@@ -84,7 +84,7 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
       // The last sink is gone: the connection point is released and both fields are nulled, so the
       // next add calls Init again.
       if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-          System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+          System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
       m_ConnectionPoint=null;
       m_aEventSinkHelpers=null;
       break;
@@ -94,7 +94,7 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
     }
    }
   } finally {
-   System.Threading.Monitor.Exit((object)this);
+   System.Threading.Monitor.Exit(this);
   }
  }
  /// <summary>
@@ -102,23 +102,23 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
  /// share one list and one connection point.
  /// </summary>
  public void add_ValueChanged2(IDReadSpindleCompleteEvents_ValueChanged2EventHandler handler) {
-  System.Threading.Monitor.Enter((object)this);
+  System.Threading.Monitor.Enter(this);
   try {
    if(m_ConnectionPoint==null){
     Init();
    }
    IDReadSpindleCompleteEvents_SinkHelper sinkHelper=new IDReadSpindleCompleteEvents_SinkHelper();
    int cookie=0;
-   m_ConnectionPoint.Advise((object)sinkHelper,out cookie);
+   m_ConnectionPoint.Advise(sinkHelper,out cookie);
    sinkHelper.m_dwCookie=cookie;
    sinkHelper.m_ValueChanged2Delegate=handler;
-   m_aEventSinkHelpers.Add((object)sinkHelper);
+   m_aEventSinkHelpers.Add(sinkHelper);
   } finally {
-   System.Threading.Monitor.Exit((object)this);
+   System.Threading.Monitor.Exit(this);
   }
  }
  public void remove_ValueChanged2(IDReadSpindleCompleteEvents_ValueChanged2EventHandler handler) {
-  System.Threading.Monitor.Enter((object)this);
+  System.Threading.Monitor.Enter(this);
   try {
    if(m_aEventSinkHelpers!=null){
     int count=m_aEventSinkHelpers.Count;
@@ -128,14 +128,14 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
      IDReadSpindleCompleteEvents_SinkHelper sinkHelper=(IDReadSpindleCompleteEvents_SinkHelper)m_aEventSinkHelpers[index];
      // Only sinks holding a ValueChanged2 delegate are matched; ValueChanged sinks are skipped,
      // though they still count toward keeping the connection point.
-     if(sinkHelper.m_ValueChanged2Delegate!=null&&sinkHelper.m_ValueChanged2Delegate.Equals((object)handler)){
+     if(sinkHelper.m_ValueChanged2Delegate!=null&&sinkHelper.m_ValueChanged2Delegate.Equals(handler)){
       m_aEventSinkHelpers.RemoveAt(index);
       m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
       if(count>1){
        break;
       }
       if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-          System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+          System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
       m_ConnectionPoint=null;
       m_aEventSinkHelpers=null;
       break;
@@ -145,7 +145,7 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
     }
    }
   } finally {
-   System.Threading.Monitor.Exit((object)this);
+   System.Threading.Monitor.Exit(this);
   }
  }
  /// <summary>
@@ -184,7 +184,7 @@ internal sealed class IDReadSpindleCompleteEvents_EventProvider : IDReadSpindleC
 
  public void Dispose() {
   Cleanup();
-  System.GC.SuppressFinalize((object)this);
+  System.GC.SuppressFinalize(this);
  }
 }
 [System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None),

@@ -144,7 +144,7 @@ namespace FXServer
             // One lock on this object guards every add and remove for all events, because they
             // share the list and the connection point. Changing the lock target in one method
             // would let it race with the others.
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
@@ -155,20 +155,20 @@ namespace FXServer
                 // holds one connection per subscribed handler. The server calls every sink for
                 // every event; a sink whose delegate field for that event is null ignores the
                 // call. Adding one handler to three events therefore produces three connections.
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 // The cookie is stored on the sink because Unadvise needs it to end this
                 // particular connection.
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_DownloadFileFinishedDelegate = handler;
                 // The list is the only record of the active sinks. Remove scans it to find the
                 // cookie to pass to Unadvise.
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
                 // Released in finally, so an exception from Init or Advise does not leave the lock
                 // held.
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -178,7 +178,7 @@ namespace FXServer
         /// </summary>
         public void remove_DownloadFileFinished(IDRunTimeSystemFileEvents_DownloadFileFinishedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 // A null list means no handler has been added since the last release, or ever. A
@@ -196,7 +196,7 @@ namespace FXServer
                             // Delegate Equals compares target and method, so an equal delegate
                             // built separately still matches. Only the first matching sink is
                             // removed. A handler added twice has two sinks and needs two removes.
-                            if (runTimeSystemFileEventsSinkHelper.m_DownloadFileFinishedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DownloadFileFinishedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_DownloadFileFinishedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DownloadFileFinishedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
@@ -207,7 +207,7 @@ namespace FXServer
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     // Stops after the first match, so one remove call undoes
@@ -228,7 +228,7 @@ namespace FXServer
             {
                 // Released in finally, so an exception from Unadvise or ReleaseComObject still
                 // frees the lock.
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -238,21 +238,21 @@ namespace FXServer
         /// </summary>
         public void add_UploadFileFinished(IDRunTimeSystemFileEvents_UploadFileFinishedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_UploadFileFinishedDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -262,7 +262,7 @@ namespace FXServer
         /// </summary>
         public void remove_UploadFileFinished(IDRunTimeSystemFileEvents_UploadFileFinishedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -274,14 +274,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_UploadFileFinishedDelegate != null && runTimeSystemFileEventsSinkHelper.m_UploadFileFinishedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_UploadFileFinishedDelegate != null && runTimeSystemFileEventsSinkHelper.m_UploadFileFinishedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -298,7 +298,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -307,21 +307,21 @@ namespace FXServer
         /// </summary>
         public void add_DirectoryEntry(IDRunTimeSystemFileEvents_DirectoryEntryEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_DirectoryEntryDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -330,7 +330,7 @@ namespace FXServer
         /// </summary>
         public void remove_DirectoryEntry(IDRunTimeSystemFileEvents_DirectoryEntryEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -342,14 +342,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryEntryDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryEntryDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryEntryDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryEntryDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -366,7 +366,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -375,21 +375,21 @@ namespace FXServer
         /// </summary>
         public void add_DirectoryCreated(IDRunTimeSystemFileEvents_DirectoryCreatedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_DirectoryCreatedDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -399,7 +399,7 @@ namespace FXServer
         /// </summary>
         public void remove_DirectoryCreated(IDRunTimeSystemFileEvents_DirectoryCreatedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -411,14 +411,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryCreatedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryCreatedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryCreatedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryCreatedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -435,7 +435,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -444,21 +444,21 @@ namespace FXServer
         /// </summary>
         public void add_DirectoryRenamed(IDRunTimeSystemFileEvents_DirectoryRenamedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_DirectoryRenamedDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -467,7 +467,7 @@ namespace FXServer
         /// </summary>
         public void remove_DirectoryRenamed(IDRunTimeSystemFileEvents_DirectoryRenamedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -479,14 +479,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryRenamedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryRenamedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryRenamedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryRenamedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -503,7 +503,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -512,21 +512,21 @@ namespace FXServer
         /// </summary>
         public void add_DirectoryDeleted(IDRunTimeSystemFileEvents_DirectoryDeletedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_DirectoryDeletedDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -535,7 +535,7 @@ namespace FXServer
         /// </summary>
         public void remove_DirectoryDeleted(IDRunTimeSystemFileEvents_DirectoryDeletedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -547,14 +547,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryDeletedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryDeletedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryDeletedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryDeletedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -571,7 +571,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -580,21 +580,21 @@ namespace FXServer
         /// </summary>
         public void add_FileRenamed(IDRunTimeSystemFileEvents_FileRenamedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_FileRenamedDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -603,7 +603,7 @@ namespace FXServer
         /// </summary>
         public void remove_FileRenamed(IDRunTimeSystemFileEvents_FileRenamedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -615,14 +615,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_FileRenamedDelegate != null && runTimeSystemFileEventsSinkHelper.m_FileRenamedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_FileRenamedDelegate != null && runTimeSystemFileEventsSinkHelper.m_FileRenamedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -639,7 +639,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -648,21 +648,21 @@ namespace FXServer
         /// </summary>
         public void add_FileDeleted(IDRunTimeSystemFileEvents_FileDeletedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_FileDeletedDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -671,7 +671,7 @@ namespace FXServer
         /// </summary>
         public void remove_FileDeleted(IDRunTimeSystemFileEvents_FileDeletedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -683,14 +683,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_FileDeletedDelegate != null && runTimeSystemFileEventsSinkHelper.m_FileDeletedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_FileDeletedDelegate != null && runTimeSystemFileEventsSinkHelper.m_FileDeletedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -707,7 +707,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -716,21 +716,21 @@ namespace FXServer
         /// </summary>
         public void add_DirectoryReaded(IDRunTimeSystemFileEvents_DirectoryReadedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_DirectoryReadedDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -739,7 +739,7 @@ namespace FXServer
         /// </summary>
         public void remove_DirectoryReaded(IDRunTimeSystemFileEvents_DirectoryReadedEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -751,14 +751,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryReadedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryReadedDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_DirectoryReadedDelegate != null && runTimeSystemFileEventsSinkHelper.m_DirectoryReadedDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -775,7 +775,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -784,21 +784,21 @@ namespace FXServer
         /// </summary>
         public void add_SysFileMapEntry(IDRunTimeSystemFileEvents_SysFileMapEntryEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_SysFileMapEntryDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -807,7 +807,7 @@ namespace FXServer
         /// </summary>
         public void remove_SysFileMapEntry(IDRunTimeSystemFileEvents_SysFileMapEntryEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -819,14 +819,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_SysFileMapEntryDelegate != null && runTimeSystemFileEventsSinkHelper.m_SysFileMapEntryDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_SysFileMapEntryDelegate != null && runTimeSystemFileEventsSinkHelper.m_SysFileMapEntryDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -843,7 +843,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -852,21 +852,21 @@ namespace FXServer
         /// </summary>
         public void add_SysFileMapRead(IDRunTimeSystemFileEvents_SysFileMapReadEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_ConnectionPoint == null)
                     this.Init();
                 IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = new IDRunTimeSystemFileEvents_SinkHelper();
                 int pdwCookie = 0;
-                this.m_ConnectionPoint.Advise((object)runTimeSystemFileEventsSinkHelper, out pdwCookie);
+                this.m_ConnectionPoint.Advise(runTimeSystemFileEventsSinkHelper, out pdwCookie);
                 runTimeSystemFileEventsSinkHelper.m_dwCookie = pdwCookie;
                 runTimeSystemFileEventsSinkHelper.m_SysFileMapReadDelegate = handler;
-                this.m_aEventSinkHelpers.Add((object)runTimeSystemFileEventsSinkHelper);
+                this.m_aEventSinkHelpers.Add(runTimeSystemFileEventsSinkHelper);
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -875,7 +875,7 @@ namespace FXServer
         /// </summary>
         public void remove_SysFileMapRead(IDRunTimeSystemFileEvents_SysFileMapReadEventHandler handler)
         {
-            Monitor.Enter((object)this);
+            Monitor.Enter(this);
             try
             {
                 if (this.m_aEventSinkHelpers != null)
@@ -887,14 +887,14 @@ namespace FXServer
                         do
                         {
                             IDRunTimeSystemFileEvents_SinkHelper runTimeSystemFileEventsSinkHelper = (IDRunTimeSystemFileEvents_SinkHelper)this.m_aEventSinkHelpers[index];
-                            if (runTimeSystemFileEventsSinkHelper.m_SysFileMapReadDelegate != null && runTimeSystemFileEventsSinkHelper.m_SysFileMapReadDelegate.Equals((object)handler))
+                            if (runTimeSystemFileEventsSinkHelper.m_SysFileMapReadDelegate != null && runTimeSystemFileEventsSinkHelper.m_SysFileMapReadDelegate.Equals(handler))
                             {
                                 this.m_aEventSinkHelpers.RemoveAt(index);
                                 this.m_ConnectionPoint.Unadvise(runTimeSystemFileEventsSinkHelper.m_dwCookie);
                                 if (count <= 1)
                                 {
                                     if (Marshal.IsComObject(this.m_ConnectionPoint))
-                                        Marshal.ReleaseComObject((object)this.m_ConnectionPoint);
+                                        Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                     this.m_ConnectionPoint = null;
                                     this.m_aEventSinkHelpers = (ArrayList)null;
                                     break;
@@ -911,7 +911,7 @@ namespace FXServer
             }
             finally
             {
-                Monitor.Exit((object)this);
+                Monitor.Exit(this);
             }
         }
 
@@ -1010,7 +1010,7 @@ namespace FXServer
             // Runs this object's Cleanup. The following SuppressFinalize stops
             // the garbage collector from running it a second time.
             this.Cleanup();
-            GC.SuppressFinalize((object)this);
+            GC.SuppressFinalize(this);
         }
     }
 }

@@ -65,12 +65,12 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
             int pdwCookie = 0;
             // Advise runs before the helper is stored. If it throws, the list is unchanged and
             // there is no cookie to undo.
-            m_ConnectionPoint.Advise((object)iDDriveTestpointEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDDriveTestpointEvents_SinkHelper, out pdwCookie);
             iDDriveTestpointEvents_SinkHelper.m_dwCookie = pdwCookie;
             // The delegate is assigned after Advise returns. An event that fires in between
             // reaches a helper whose fields are all null and is ignored.
             iDDriveTestpointEvents_SinkHelper.m_ReadDriveTPSettingChangedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDDriveTestpointEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDDriveTestpointEvents_SinkHelper);
         }
         finally
         {
@@ -153,10 +153,10 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
             }
             IDDriveTestpointEvents_SinkHelper iDDriveTestpointEvents_SinkHelper = new IDDriveTestpointEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDDriveTestpointEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDDriveTestpointEvents_SinkHelper, out pdwCookie);
             iDDriveTestpointEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDDriveTestpointEvents_SinkHelper.m_ReadTestpointValueChangedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDDriveTestpointEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDDriveTestpointEvents_SinkHelper);
         }
         finally
         {
@@ -224,10 +224,10 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
             }
             IDDriveTestpointEvents_SinkHelper iDDriveTestpointEvents_SinkHelper = new IDDriveTestpointEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDDriveTestpointEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDDriveTestpointEvents_SinkHelper, out pdwCookie);
             iDDriveTestpointEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDDriveTestpointEvents_SinkHelper.m_TestpointSettingChangedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDDriveTestpointEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDDriveTestpointEvents_SinkHelper);
         }
         finally
         {
@@ -428,10 +428,10 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
             }
             IDReadAccelerationEvents_SinkHelper iDReadAccelerationEvents_SinkHelper = new IDReadAccelerationEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDReadAccelerationEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDReadAccelerationEvents_SinkHelper, out pdwCookie);
             iDReadAccelerationEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDReadAccelerationEvents_SinkHelper.m_ValueChangedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDReadAccelerationEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDReadAccelerationEvents_SinkHelper);
         }
         finally
         {
@@ -501,10 +501,10 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
             }
             IDReadAccelerationEvents_SinkHelper iDReadAccelerationEvents_SinkHelper = new IDReadAccelerationEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDReadAccelerationEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDReadAccelerationEvents_SinkHelper, out pdwCookie);
             iDReadAccelerationEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDReadAccelerationEvents_SinkHelper.m_ValueChanged2Delegate = value;
-            m_aEventSinkHelpers.Add((object)iDReadAccelerationEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDReadAccelerationEvents_SinkHelper);
         }
         finally
         {
@@ -751,10 +751,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             }
             IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper = new IDToolManagementEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDToolManagementEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDToolManagementEvents_SinkHelper, out pdwCookie);
             iDToolManagementEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDToolManagementEvents_SinkHelper.m_ToolLoadedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDToolManagementEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDToolManagementEvents_SinkHelper);
         }
         finally
         {
@@ -822,10 +822,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             }
             IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper = new IDToolManagementEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDToolManagementEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDToolManagementEvents_SinkHelper, out pdwCookie);
             iDToolManagementEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDToolManagementEvents_SinkHelper.m_ToolUnLoadedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDToolManagementEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDToolManagementEvents_SinkHelper);
         }
         finally
         {
@@ -890,10 +890,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             }
             IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper = new IDToolManagementEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDToolManagementEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDToolManagementEvents_SinkHelper, out pdwCookie);
             iDToolManagementEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDToolManagementEvents_SinkHelper.m_MagazinDataChangedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDToolManagementEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDToolManagementEvents_SinkHelper);
         }
         finally
         {
@@ -959,10 +959,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             }
             IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper = new IDToolManagementEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDToolManagementEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDToolManagementEvents_SinkHelper, out pdwCookie);
             iDToolManagementEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDToolManagementEvents_SinkHelper.m_SpindleCorrectionChangedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDToolManagementEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDToolManagementEvents_SinkHelper);
         }
         finally
         {
@@ -1028,10 +1028,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             }
             IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper = new IDToolManagementEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDToolManagementEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDToolManagementEvents_SinkHelper, out pdwCookie);
             iDToolManagementEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDToolManagementEvents_SinkHelper.m_SpindleCorrectionWrittenDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDToolManagementEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDToolManagementEvents_SinkHelper);
         }
         finally
         {
@@ -1096,10 +1096,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             }
             IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper = new IDToolManagementEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDToolManagementEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDToolManagementEvents_SinkHelper, out pdwCookie);
             iDToolManagementEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDToolManagementEvents_SinkHelper.m_SpindleDynToolCorrWrittenDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDToolManagementEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDToolManagementEvents_SinkHelper);
         }
         finally
         {
@@ -1164,10 +1164,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             }
             IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper = new IDToolManagementEvents_SinkHelper();
             int pdwCookie = 0;
-            m_ConnectionPoint.Advise((object)iDToolManagementEvents_SinkHelper, out pdwCookie);
+            m_ConnectionPoint.Advise(iDToolManagementEvents_SinkHelper, out pdwCookie);
             iDToolManagementEvents_SinkHelper.m_dwCookie = pdwCookie;
             iDToolManagementEvents_SinkHelper.m_ToolStatusChangedDelegate = value;
-            m_aEventSinkHelpers.Add((object)iDToolManagementEvents_SinkHelper);
+            m_aEventSinkHelpers.Add(iDToolManagementEvents_SinkHelper);
         }
         finally
         {

@@ -49,7 +49,7 @@ namespace FXServer
                 // Advise runs before the delegate is stored. An event arriving in that gap reaches
                 // a helper whose delegate is still null, and the sink's null check drops it rather
                 // than failing.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 // The cookie is kept on the helper because Unadvise in the remove method needs
                 // this exact value to drop this one connection.
                 helper.m_dwCookie=cookie;
@@ -94,7 +94,7 @@ namespace FXServer
                             // they are skipped here even when the same delegate object is used for
                             // several kinds.
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 // The entry is taken out of the list before Unadvise. If Unadvise
                                 // throws, the helper is already gone and a retry will not find it.
@@ -111,7 +111,7 @@ namespace FXServer
                                 // point is released and both fields are nulled so that the next
                                 // add runs Init again.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -144,7 +144,7 @@ namespace FXServer
                 int cookie=0;
                 // The delegate is stored after Advise, so an early callback finds null and is
                 // ignored.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ReadVariablesChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -178,7 +178,7 @@ namespace FXServer
                             helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ReadVariablesChangedDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -191,7 +191,7 @@ namespace FXServer
                                 // This was the last helper. Releasing here and nulling both fields
                                 // makes the next add start over through Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -221,7 +221,7 @@ namespace FXServer
                 int cookie=0;
                 // Advise comes before the delegate is stored. The sink's null check covers a
                 // callback that arrives in between.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_AbortReadVariablesDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -254,7 +254,7 @@ namespace FXServer
                             helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_AbortReadVariablesDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -267,7 +267,7 @@ namespace FXServer
                                 // This was the last subscription of any kind, so the connection
                                 // point is released and the state is reset for a later Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -295,7 +295,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_VariablesWrittenDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -328,7 +328,7 @@ namespace FXServer
                             helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_VariablesWrittenDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -340,7 +340,7 @@ namespace FXServer
                                 // The list is now empty, so the point is released and both fields
                                 // are reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -367,7 +367,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_InvalidReadListDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -400,7 +400,7 @@ namespace FXServer
                             helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_InvalidReadListDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -412,7 +412,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the next
                                 // add re-runs Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -440,7 +440,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_VariablesWritten2Delegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -473,7 +473,7 @@ namespace FXServer
                             helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_VariablesWritten2Delegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -485,7 +485,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and both
                                 // fields are reset together.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -512,7 +512,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ReadOnceVariablesChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -544,7 +544,7 @@ namespace FXServer
                             helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ReadOnceVariablesChangedDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -556,7 +556,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -583,7 +583,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ReadOnceInvalidReadListDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -615,7 +615,7 @@ namespace FXServer
                             helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ReadOnceInvalidReadListDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -627,7 +627,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -867,7 +867,7 @@ namespace FXServer
                 int cookie=0;
                 // Advise runs before the delegate is set. Any callback in between hits the null
                 // check and is dropped.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ValueChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -904,7 +904,7 @@ namespace FXServer
                             // Helpers for other events have a null ValueChanged slot and are
                             // passed over.
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 // The entry is removed from the list before Unadvise runs, so a
                                 // failing Unadvise still leaves the entry out of the list.
@@ -919,7 +919,7 @@ namespace FXServer
                                 // The last helper is gone, so the point is released and both
                                 // fields are reset so the next add calls Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -946,7 +946,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterWrittenDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -978,7 +978,7 @@ namespace FXServer
                             helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ParameterWrittenDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -990,7 +990,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1018,7 +1018,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ValueChanged2Delegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1051,7 +1051,7 @@ namespace FXServer
                             helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ValueChanged2Delegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1063,7 +1063,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1090,7 +1090,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterStaticWrittenDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1122,7 +1122,7 @@ namespace FXServer
                             helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ParameterStaticWrittenDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1134,7 +1134,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1161,7 +1161,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterTableValueChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1193,7 +1193,7 @@ namespace FXServer
                             helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ParameterTableValueChangedDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1205,7 +1205,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1232,7 +1232,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterTableCompletedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1264,7 +1264,7 @@ namespace FXServer
                             helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
                             tempObject1=((object)(helper.m_ParameterTableCompletedDelegate));
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1276,7 +1276,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;

@@ -127,7 +127,7 @@ namespace FXServer
 				// The delegate is set only after Advise, so an event that arrives in between finds
 				// it null and is dropped, not thrown.
 				iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadOperatorMessageEvents_SinkHelper);
+				m_aEventSinkHelpers.Add(iDReadOperatorMessageEvents_SinkHelper);
 			}
 			finally
 			{
@@ -163,7 +163,7 @@ namespace FXServer
 					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
 					// Sinks registered for the other event on this interface hold a null here and
 					// are skipped.
-					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
 					{
 						num++;
 						// No sink matched, so an unknown handler leaves every connection in place.
@@ -182,7 +182,7 @@ namespace FXServer
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -213,7 +213,7 @@ namespace FXServer
 				m_ConnectionPoint.Advise(iDReadOperatorMessageEvents_SinkHelper, out pdwCookie);
 				iDReadOperatorMessageEvents_SinkHelper.m_dwCookie = pdwCookie;
 				iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadOperatorMessageEvents_SinkHelper);
+				m_aEventSinkHelpers.Add(iDReadOperatorMessageEvents_SinkHelper);
 			}
 			finally
 			{
@@ -243,7 +243,7 @@ namespace FXServer
 				while (true)
 				{
 					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !((Delegate)iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate).Equals((object)a))
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate.Equals(a))
 					{
 						num++;
 						if (num >= count)
@@ -259,7 +259,7 @@ namespace FXServer
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -406,7 +406,7 @@ namespace FXServer
 				m_ConnectionPoint.Advise(iDReadDriveErrorEvents_SinkHelper, out pdwCookie);
 				iDReadDriveErrorEvents_SinkHelper.m_dwCookie = pdwCookie;
 				iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadDriveErrorEvents_SinkHelper);
+				m_aEventSinkHelpers.Add(iDReadDriveErrorEvents_SinkHelper);
 			}
 			finally
 			{
@@ -435,7 +435,7 @@ namespace FXServer
 				while (true)
 				{
 					IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = (IDReadDriveErrorEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
 					{
 						num++;
 						if (num >= count)
@@ -451,7 +451,7 @@ namespace FXServer
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -584,7 +584,7 @@ namespace FXServer
 				m_ConnectionPoint.Advise(iDDriveSafetyEvents_SinkHelper, out pdwCookie);
 				iDDriveSafetyEvents_SinkHelper.m_dwCookie = pdwCookie;
 				iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDDriveSafetyEvents_SinkHelper);
+				m_aEventSinkHelpers.Add(iDDriveSafetyEvents_SinkHelper);
 			}
 			finally
 			{
@@ -613,7 +613,7 @@ namespace FXServer
 				while (true)
 				{
 					IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = (IDDriveSafetyEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
 					{
 						num++;
 						if (num >= count)
@@ -628,7 +628,7 @@ namespace FXServer
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -751,7 +751,7 @@ namespace FXServer
 				m_ConnectionPoint.Advise(iDMainCncDataEvents_SinkHelper, out pdwCookie);
 				iDMainCncDataEvents_SinkHelper.m_dwCookie = pdwCookie;
 				iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDMainCncDataEvents_SinkHelper);
+				m_aEventSinkHelpers.Add(iDMainCncDataEvents_SinkHelper);
 			}
 			finally
 			{
@@ -780,7 +780,7 @@ namespace FXServer
 				while (true)
 				{
 					IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = (IDMainCncDataEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !((Delegate)iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate).Equals((object)a))
+					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate.Equals(a))
 					{
 						num++;
 						if (num >= count)
@@ -795,7 +795,7 @@ namespace FXServer
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -928,7 +928,7 @@ namespace FXServer
 				m_ConnectionPoint.Advise(iDReadEquivalentAddressEvents_SinkHelper, out pdwCookie);
 				iDReadEquivalentAddressEvents_SinkHelper.m_dwCookie = pdwCookie;
 				iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadEquivalentAddressEvents_SinkHelper);
+				m_aEventSinkHelpers.Add(iDReadEquivalentAddressEvents_SinkHelper);
 			}
 			finally
 			{
@@ -957,7 +957,7 @@ namespace FXServer
 				while (true)
 				{
 					IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = (IDReadEquivalentAddressEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
 					{
 						num++;
 						if (num >= count)
@@ -972,7 +972,7 @@ namespace FXServer
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}

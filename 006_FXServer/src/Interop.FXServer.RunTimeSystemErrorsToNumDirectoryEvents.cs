@@ -101,7 +101,7 @@ namespace FXServer
         public void remove_ValueChanged(IDRunTimeSystemErrorsEvents_ValueChangedEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -167,7 +167,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -324,7 +324,7 @@ namespace FXServer
         public void remove_ValueChanged(IDReadSystemBootMessageEvents_ValueChangedEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -387,7 +387,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -557,7 +557,7 @@ namespace FXServer
         public void remove_ValueChanged(IDServoControlledAxisEvents_ValueChangedEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -620,7 +620,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -669,7 +669,7 @@ namespace FXServer
         public void remove_ReadOnceValue(IDServoControlledAxisEvents_ReadOnceValueEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -729,7 +729,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -778,7 +778,7 @@ namespace FXServer
         public void remove_Written(IDServoControlledAxisEvents_WrittenEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -838,7 +838,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 

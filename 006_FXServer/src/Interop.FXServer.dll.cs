@@ -51,7 +51,7 @@ namespace FXServer
 		{
 			// All add_ and remove_ methods lock on this. Init, the list and the connection point
 			// therefore change under one lock.
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				// Connects lazily. A null connection point means either no handler was ever added
@@ -64,23 +64,23 @@ namespace FXServer
 				int num = default(int);
 				// The sink is advised before its delegate is set. An event that arrives in between
 				// finds a null delegate, and the sink ignores it.
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				// Unadvise needs this cookie, so it is kept on the sink for removal.
 				val.m_dwCookie = num;
 				val.m_SamplingStartedDelegate = eventHandler;
 				// Advise has already succeeded when the sink is added to the list. If Advise
 				// throws, the sink is not added and no cookie is stored.
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
 		public void remove_SamplingStarted(IDDriveOscilloscopeEvents_SamplingStartedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -95,7 +95,7 @@ namespace FXServer
 							// Only sinks created by add_SamplingStarted have this delegate set.
 							// Sinks for other events are skipped here, even if they wrap the same
 							// handler.
-							if (val.m_SamplingStartedDelegate != null && val.m_SamplingStartedDelegate.Equals((object)eventHandler))
+							if (val.m_SamplingStartedDelegate != null && val.m_SamplingStartedDelegate.Equals(eventHandler))
 							{
 								// The sink leaves the list before Unadvise runs. If Unadvise
 								// throws, the sink is already gone from the list and its cookie is
@@ -108,7 +108,7 @@ namespace FXServer
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -131,7 +131,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -141,7 +141,7 @@ namespace FXServer
 		/// </summary>
 		public void add_SamplingStopped(IDDriveOscilloscopeEvents_SamplingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -150,14 +150,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_SamplingStoppedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -166,7 +166,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_SamplingStopped(IDDriveOscilloscopeEvents_SamplingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -178,14 +178,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_SamplingStoppedDelegate != null && val.m_SamplingStoppedDelegate.Equals((object)eventHandler))
+							if (val.m_SamplingStoppedDelegate != null && val.m_SamplingStoppedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -203,7 +203,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -213,7 +213,7 @@ namespace FXServer
 		/// </summary>
 		public void add_ConfigSetupFinished(IDDriveOscilloscopeEvents_ConfigSetupFinishedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -222,14 +222,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_ConfigSetupFinishedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -238,7 +238,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_ConfigSetupFinished(IDDriveOscilloscopeEvents_ConfigSetupFinishedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -250,14 +250,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupFinishedDelegate != null && val.m_ConfigSetupFinishedDelegate.Equals((object)eventHandler))
+							if (val.m_ConfigSetupFinishedDelegate != null && val.m_ConfigSetupFinishedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -275,7 +275,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -285,7 +285,7 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingStarted(IDDriveOscilloscopeEvents_RecordingStartedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -294,14 +294,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_RecordingStartedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -310,7 +310,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingStarted(IDDriveOscilloscopeEvents_RecordingStartedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -322,14 +322,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingStartedDelegate != null && val.m_RecordingStartedDelegate.Equals((object)eventHandler))
+							if (val.m_RecordingStartedDelegate != null && val.m_RecordingStartedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -347,7 +347,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -357,7 +357,7 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingStopped(IDDriveOscilloscopeEvents_RecordingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -366,14 +366,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_RecordingStoppedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -382,7 +382,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingStopped(IDDriveOscilloscopeEvents_RecordingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -394,14 +394,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingStoppedDelegate != null && val.m_RecordingStoppedDelegate.Equals((object)eventHandler))
+							if (val.m_RecordingStoppedDelegate != null && val.m_RecordingStoppedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -419,7 +419,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -429,7 +429,7 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingCompleted(IDDriveOscilloscopeEvents_RecordingCompletedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -438,14 +438,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_RecordingCompletedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -454,7 +454,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingCompleted(IDDriveOscilloscopeEvents_RecordingCompletedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -466,14 +466,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingCompletedDelegate != null && val.m_RecordingCompletedDelegate.Equals((object)eventHandler))
+							if (val.m_RecordingCompletedDelegate != null && val.m_RecordingCompletedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -491,7 +491,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -501,7 +501,7 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingValueChanged(IDDriveOscilloscopeEvents_RecordingValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -510,14 +510,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_RecordingValueChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -526,7 +526,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingValueChanged(IDDriveOscilloscopeEvents_RecordingValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -538,14 +538,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingValueChangedDelegate != null && val.m_RecordingValueChangedDelegate.Equals((object)eventHandler))
+							if (val.m_RecordingValueChangedDelegate != null && val.m_RecordingValueChangedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -563,7 +563,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -573,7 +573,7 @@ namespace FXServer
 		/// </summary>
 		public void add_MeasurePointListChanged(IDDriveOscilloscopeEvents_MeasurePointListChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -582,14 +582,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_MeasurePointListChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -598,7 +598,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_MeasurePointListChanged(IDDriveOscilloscopeEvents_MeasurePointListChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -610,14 +610,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_MeasurePointListChangedDelegate != null && val.m_MeasurePointListChangedDelegate.Equals((object)eventHandler))
+							if (val.m_MeasurePointListChangedDelegate != null && val.m_MeasurePointListChangedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -635,7 +635,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -645,7 +645,7 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingFailed(IDDriveOscilloscopeEvents_RecordingFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -654,14 +654,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_RecordingFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -670,7 +670,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingFailed(IDDriveOscilloscopeEvents_RecordingFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -682,14 +682,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingFailedDelegate != null && val.m_RecordingFailedDelegate.Equals((object)eventHandler))
+							if (val.m_RecordingFailedDelegate != null && val.m_RecordingFailedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -707,7 +707,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -717,7 +717,7 @@ namespace FXServer
 		/// </summary>
 		public void add_MeasurePointListFailed(IDDriveOscilloscopeEvents_MeasurePointListFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -726,14 +726,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_MeasurePointListFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -742,7 +742,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_MeasurePointListFailed(IDDriveOscilloscopeEvents_MeasurePointListFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -754,14 +754,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_MeasurePointListFailedDelegate != null && val.m_MeasurePointListFailedDelegate.Equals((object)eventHandler))
+							if (val.m_MeasurePointListFailedDelegate != null && val.m_MeasurePointListFailedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -779,7 +779,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -789,7 +789,7 @@ namespace FXServer
 		/// </summary>
 		public void add_ConfigSetupChanged(IDDriveOscilloscopeEvents_ConfigSetupChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -798,14 +798,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_ConfigSetupChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -814,7 +814,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_ConfigSetupChanged(IDDriveOscilloscopeEvents_ConfigSetupChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -826,14 +826,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupChangedDelegate != null && val.m_ConfigSetupChangedDelegate.Equals((object)eventHandler))
+							if (val.m_ConfigSetupChangedDelegate != null && val.m_ConfigSetupChangedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -851,7 +851,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -861,7 +861,7 @@ namespace FXServer
 		/// </summary>
 		public void add_ConfigSetupFailed(IDDriveOscilloscopeEvents_ConfigSetupFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -870,14 +870,14 @@ namespace FXServer
 				}
 				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_ConfigSetupFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -886,7 +886,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_ConfigSetupFailed(IDDriveOscilloscopeEvents_ConfigSetupFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -898,14 +898,14 @@ namespace FXServer
 						while (true)
 						{
 							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupFailedDelegate != null && val.m_ConfigSetupFailedDelegate.Equals((object)eventHandler))
+							if (val.m_ConfigSetupFailedDelegate != null && val.m_ConfigSetupFailedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -923,7 +923,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -1031,7 +1031,7 @@ namespace FXServer
 		public void Dispose()
 		{
 			Cleanup();
-			System.GC.SuppressFinalize((object)this);
+			System.GC.SuppressFinalize(this);
 		}
 	}
 }
@@ -1113,7 +1113,7 @@ namespace FXServer
 		/// </summary>
 		public void add_ValueChanged(IDReadNCKSymbolicVariablesEvents_ValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
@@ -1122,14 +1122,14 @@ namespace FXServer
 				}
 				IDReadNCKSymbolicVariablesEvents_SinkHelper val = new IDReadNCKSymbolicVariablesEvents_SinkHelper();
 				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(val, out num);
 				val.m_dwCookie = num;
 				val.m_ValueChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(val);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -1139,7 +1139,7 @@ namespace FXServer
 		/// </summary>
 		public void remove_ValueChanged(IDReadNCKSymbolicVariablesEvents_ValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
@@ -1151,7 +1151,7 @@ namespace FXServer
 						while (true)
 						{
 							IDReadNCKSymbolicVariablesEvents_SinkHelper val = (IDReadNCKSymbolicVariablesEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ValueChangedDelegate != null && val.m_ValueChangedDelegate.Equals((object)eventHandler))
+							if (val.m_ValueChangedDelegate != null && val.m_ValueChangedDelegate.Equals(eventHandler))
 							{
 								m_aEventSinkHelpers.RemoveAt(num);
 								m_ConnectionPoint.Unadvise(val.m_dwCookie);
@@ -1160,7 +1160,7 @@ namespace FXServer
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -1178,7 +1178,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -1211,7 +1211,7 @@ namespace FXServer
 		public void Dispose()
 		{
 			Cleanup();
-			System.GC.SuppressFinalize((object)this);
+			System.GC.SuppressFinalize(this);
 		}
 	}
 }
