@@ -17,8 +17,7 @@ namespace FXServer
             // These 16 bytes form the interface identifier the container is asked for. They must
             // match the sink interface that IDPlcVariablesEvents_SinkHelper implements, or
             // FindConnectionPoint cannot return the right point.
-            byte[] TempArray= new byte[16] {50, 138, 137, 215, 177, 174, 221, 68, 156, 254, 149, 12, 122, 157, 173, 107};
-            guidSink= new System.Guid(TempArray);
+            guidSink= new System.Guid(new byte[16] {50, 138, 137, 215, 177, 174, 221, 68, 156, 254, 149, 12, 122, 157, 173, 107});
             // If the container has no point for this identifier, the COM call fails and surfaces
             // as an exception, so neither field is assigned.
             m_ConnectionPointContainer.FindConnectionPoint(ref (guidSink),out(pLocConnectionPoint));
@@ -69,10 +68,9 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
                 // The list is null before the first add and after the last removal, so removing in
                 // either state does nothing.
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -85,11 +83,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_SymbolsDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_SymbolsDelegate;
                             // Helpers created for other event kinds have a null Symbols slot, so
                             // they are skipped here even when the same delegate object is used for
                             // several kinds.
@@ -159,9 +155,8 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
                 // Does nothing when there was no add or when everything has already been removed.
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -172,11 +167,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ReadVariablesChangedDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ReadVariablesChangedDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -236,8 +229,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -248,11 +240,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_AbortReadVariablesDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_AbortReadVariablesDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -310,8 +300,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -322,11 +311,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_VariablesWrittenDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_VariablesWrittenDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -382,8 +369,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -394,11 +380,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_InvalidReadListDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_InvalidReadListDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -455,8 +439,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -467,11 +450,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_VariablesWritten2Delegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_VariablesWritten2Delegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -526,8 +507,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -538,11 +518,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ReadOnceVariablesChangedDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ReadOnceVariablesChangedDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -597,8 +575,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -609,11 +586,9 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ReadOnceInvalidReadListDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ReadOnceInvalidReadListDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -843,8 +818,7 @@ namespace FXServer
             System.Guid guidSink;
             // These bytes form the identifier of the sink interface implemented by
             // IDNCKParameterEvents_SinkHelper. They must match it for the lookup to succeed.
-            byte[] TempArray= new byte[16] {225, 228, 75, 112, 208, 124, 200, 73, 152, 101, 158, 53, 46, 232, 213, 234};
-            guidSink= new System.Guid(TempArray);
+            guidSink= new System.Guid(new byte[16] {225, 228, 75, 112, 208, 124, 200, 73, 152, 101, 158, 53, 46, 232, 213, 234});
             m_ConnectionPointContainer.FindConnectionPoint(ref (guidSink),out(pLocConnectionPoint));
             m_ConnectionPoint=pLocConnectionPoint;
             m_aEventSinkHelpers= new System.Collections.ArrayList();
@@ -882,10 +856,9 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
                 // The list is null before any add and after the last remove, which makes this a
                 // no-op.
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -896,11 +869,9 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ValueChangedDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ValueChangedDelegate;
                             // Helpers for other events have a null ValueChanged slot and are
                             // passed over.
                             if (((tempObject1!=null)
@@ -960,8 +931,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -972,11 +942,9 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterWrittenDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterWrittenDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -1033,8 +1001,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1045,11 +1012,9 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ValueChanged2Delegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ValueChanged2Delegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -1104,8 +1069,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1116,11 +1080,9 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterStaticWrittenDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterStaticWrittenDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -1175,8 +1137,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1187,11 +1148,9 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterTableValueChangedDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterTableValueChangedDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
@@ -1246,8 +1205,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1258,11 +1216,9 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterTableCompletedDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterTableCompletedDelegate;
                             if (((tempObject1!=null)
                                         && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
