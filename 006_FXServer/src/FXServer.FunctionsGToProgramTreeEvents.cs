@@ -21,9 +21,9 @@ namespace FXServer {
 		/// Events that arrive while the delegate is null are ignored, which covers the short window
 		/// before the add sets it.
 		/// </summary>
-		public void GFunctionsChanged(object a) {
+		public void GFunctionsChanged(object vtArrayValue) {
 			if ((m_GFunctionsChangedDelegate != null)) {
-				m_GFunctionsChangedDelegate(a);
+				m_GFunctionsChangedDelegate(vtArrayValue);
 			}
 		}
 		

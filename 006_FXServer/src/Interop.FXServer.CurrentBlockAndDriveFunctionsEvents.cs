@@ -28,13 +28,13 @@ namespace FXServer
         /// <summary>
         ///ValuesChanged
         ///</summary>
-		public void ValuesChanged(string a, int b, int c, int d)
+		public void ValuesChanged(string sText, int lSequence, int lStatus, int lNumber)
 		{
 			if ((m_ValuesChangedDelegate != null))
 			{
 				// The server calls into this sink. The call is forwarded only when a handler has
 				// been set, and a sink with no handler for this event ignores it.
-				m_ValuesChangedDelegate(a, b, c, d);
+				m_ValuesChangedDelegate(sText, lSequence, lStatus, lNumber);
 				return;
 			}
 		}
@@ -46,12 +46,12 @@ namespace FXServer
         /// <summary>
         ///ValuesChanged2
         ///</summary>
-		public void ValuesChanged2(string a, int b, int c, int d, 
-				int e)
+		public void ValuesChanged2(string sText, int lSequence, int lStatus, int lNumber, 
+				int lLineNumber)
 		{
 			if ((m_ValuesChanged2Delegate != null))
 			{
-				m_ValuesChanged2Delegate(a, b, c, d, e);
+				m_ValuesChanged2Delegate(sText, lSequence, lStatus, lNumber, lLineNumber);
 				return;
 			}
 		}
@@ -63,12 +63,12 @@ namespace FXServer
         /// <summary>
         ///InterruptedBlock
         ///</summary>
-		public void InterruptedBlock(int a, double b, int c, int d, 
-				double e, string f)
+		public void InterruptedBlock(int lHandle, double prgNumber, int lLineNumber, int lBlockCounter, 
+				double percent, string strBlockLength)
 		{
 			if ((m_InterruptedBlockDelegate != null))
 			{
-				m_InterruptedBlockDelegate(a, b, c, d, e, f);
+				m_InterruptedBlockDelegate(lHandle, prgNumber, lLineNumber, lBlockCounter, percent, strBlockLength);
 				return;
 			}
 		}
@@ -384,12 +384,12 @@ namespace FXServer
         /// <summary>
         ///AbsolutePositionWritten
         ///</summary>
-		public void AbsolutePositionWritten(int a, int b)
+		public void AbsolutePositionWritten(int lHandle, int nerrorCode)
 		{
 			// When no handler is set, the server's call returns without doing anything.
 			if ((m_AbsolutePositionWrittenDelegate != null))
 			{
-				m_AbsolutePositionWrittenDelegate(a, b);
+				m_AbsolutePositionWrittenDelegate(lHandle, nerrorCode);
 				return;
 			}
 		}
@@ -401,11 +401,11 @@ namespace FXServer
         /// <summary>
         ///TorqueDisabled
         ///</summary>
-		public void TorqueDisabled(int a, short b, int c)
+		public void TorqueDisabled(int lHandle, short nDrive, int nerrorCode)
 		{
 			if ((m_TorqueDisabledDelegate != null))
 			{
-				m_TorqueDisabledDelegate(a, b, c);
+				m_TorqueDisabledDelegate(lHandle, nDrive, nerrorCode);
 				return;
 			}
 		}
@@ -417,11 +417,11 @@ namespace FXServer
         /// <summary>
         ///ReferenceDisabled
         ///</summary>
-		public void ReferenceDisabled(int a, short b, int c)
+		public void ReferenceDisabled(int lHandle, short nDrive, int nerrorCode)
 		{
 			if ((m_ReferenceDisabledDelegate != null))
 			{
-				m_ReferenceDisabledDelegate(a, b, c);
+				m_ReferenceDisabledDelegate(lHandle, nDrive, nerrorCode);
 				return;
 			}
 		}
@@ -433,11 +433,11 @@ namespace FXServer
         /// <summary>
         ///HaltRunChanged
         ///</summary>
-		public void HaltRunChanged(int a, short b, int c)
+		public void HaltRunChanged(int lHandle, short nDrive, int nerrorCode)
 		{
 			if ((m_HaltRunChangedDelegate != null))
 			{
-				m_HaltRunChangedDelegate(a, b, c);
+				m_HaltRunChangedDelegate(lHandle, nDrive, nerrorCode);
 				return;
 			}
 		}
@@ -449,11 +449,11 @@ namespace FXServer
         /// <summary>
         ///ServoControlledAxisDisabled
         ///</summary>
-		public void ServoControlledAxisDisabled(int a, short b, int c)
+		public void ServoControlledAxisDisabled(int lHandle, short nDrive, int nerrorCode)
 		{
 			if ((m_ServoControlledAxisDisabledDelegate != null))
 			{
-				m_ServoControlledAxisDisabledDelegate(a, b, c);
+				m_ServoControlledAxisDisabledDelegate(lHandle, nDrive, nerrorCode);
 				return;
 			}
 		}
@@ -465,11 +465,11 @@ namespace FXServer
         /// <summary>
         ///ChangeStatusAllAssignedDriveCompleted
         ///</summary>
-		public void ChangeStatusAllAssignedDriveCompleted(int a)
+		public void ChangeStatusAllAssignedDriveCompleted(int lHandle)
 		{
 			if ((m_ChangeStatusAllAssignedDriveCompletedDelegate != null))
 			{
-				m_ChangeStatusAllAssignedDriveCompletedDelegate(a);
+				m_ChangeStatusAllAssignedDriveCompletedDelegate(lHandle);
 				return;
 			}
 		}
@@ -481,13 +481,13 @@ namespace FXServer
         /// <summary>
         ///EPSMTypeRead
         ///</summary>
-		public void EPSMTypeRead(int a, short b, object c, int d)
+		public void EPSMTypeRead(int lHandle, short nDrive, object values, int errorCode)
 		{
 			// The third argument arrives as object, so the handler has to check its runtime type
 			// before using it.
 			if ((m_EPSMTypeReadDelegate != null))
 			{
-				m_EPSMTypeReadDelegate(a, b, c, d);
+				m_EPSMTypeReadDelegate(lHandle, nDrive, values, errorCode);
 				return;
 			}
 		}
@@ -499,11 +499,11 @@ namespace FXServer
         /// <summary>
         ///EPSMCommandCompleted
         ///</summary>
-		public void EPSMCommandCompleted(int a, short b, int c)
+		public void EPSMCommandCompleted(int lHandle, short nDrive, int nerrorCode)
 		{
 			if ((m_EPSMCommandCompletedDelegate != null))
 			{
-				m_EPSMCommandCompletedDelegate(a, b, c);
+				m_EPSMCommandCompletedDelegate(lHandle, nDrive, nerrorCode);
 				return;
 			}
 		}
@@ -515,11 +515,11 @@ namespace FXServer
         /// <summary>
         ///WriteAxisHomeStatusCompleted
         ///</summary>
-		public void WriteAxisHomeStatusCompleted(int a, short b, int c)
+		public void WriteAxisHomeStatusCompleted(int lHandle, short nDrive, int nerrorCode)
 		{
 			if ((m_WriteAxisHomeStatusCompletedDelegate != null))
 			{
-				m_WriteAxisHomeStatusCompletedDelegate(a, b, c);
+				m_WriteAxisHomeStatusCompletedDelegate(lHandle, nDrive, nerrorCode);
 				return;
 			}
 		}
@@ -531,11 +531,11 @@ namespace FXServer
         /// <summary>
         ///WriteSuspendCncControlCompleted
         ///</summary>
-		public void WriteSuspendCncControlCompleted(int a, short b, int c)
+		public void WriteSuspendCncControlCompleted(int lHandle, short nDrive, int nerrorCode)
 		{
 			if ((m_WriteSuspendCncControlCompletedDelegate != null))
 			{
-				m_WriteSuspendCncControlCompletedDelegate(a, b, c);
+				m_WriteSuspendCncControlCompletedDelegate(lHandle, nDrive, nerrorCode);
 				return;
 			}
 		}

@@ -111,11 +111,11 @@ namespace FXServer
         /// The "2" variants add an int argument before the short. Both are passed through as
         /// received, and this class does not check or interpret either one.
         /// </summary>
-        public void OnCncSkip2(int a, short b)
+        public void OnCncSkip2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncSkip2Delegate != null))
             {
-                this.m_OnCncSkip2Delegate(a, b);
+                this.m_OnCncSkip2Delegate(lHandle, errorCode);
             }
         }
         
@@ -124,51 +124,51 @@ namespace FXServer
         /// OnCncSkip2. It is dispatched only to its own field, so a handler on the non-channel
         /// variant does not see these calls.
         /// </summary>
-        public void OnCncSkipIndepChannel2(int a, short b)
+        public void OnCncSkipIndepChannel2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncSkipIndepChannel2Delegate != null))
             {
-                this.m_OnCncSkipIndepChannel2Delegate(a, b);
+                this.m_OnCncSkipIndepChannel2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncM012(int a, short b)
+        public void OnCncM012(int lHandle, short errorCode)
         {
             if ((this.m_OnCncM012Delegate != null))
             {
-                this.m_OnCncM012Delegate(a, b);
+                this.m_OnCncM012Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncM01IndepChannel2(int a, short b)
+        public void OnCncM01IndepChannel2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncM01IndepChannel2Delegate != null))
             {
-                this.m_OnCncM01IndepChannel2Delegate(a, b);
+                this.m_OnCncM01IndepChannel2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncAxisRecall2(int a, short b)
+        public void OnCncAxisRecall2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncAxisRecall2Delegate != null))
             {
-                this.m_OnCncAxisRecall2Delegate(a, b);
+                this.m_OnCncAxisRecall2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncAxisRecallIndepChannel2(int a, short b)
+        public void OnCncAxisRecallIndepChannel2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncAxisRecallIndepChannel2Delegate != null))
             {
-                this.m_OnCncAxisRecallIndepChannel2Delegate(a, b);
+                this.m_OnCncAxisRecallIndepChannel2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncCancelLagError2(int a, short b)
+        public void OnCncCancelLagError2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncCancelLagError2Delegate != null))
             {
-                this.m_OnCncCancelLagError2Delegate(a, b);
+                this.m_OnCncCancelLagError2Delegate(lHandle, errorCode);
             }
         }
         
@@ -176,11 +176,11 @@ namespace FXServer
         /// This method shares the (int, short) shape of the "2" events even though its name has no
         /// suffix. Any handler attached here must match that two-argument signature.
         /// </summary>
-        public void OnSkipLevelWritten(int a, short b)
+        public void OnSkipLevelWritten(int lHandle, short errorCode)
         {
             if ((this.m_OnSkipLevelWrittenDelegate != null))
             {
-                this.m_OnSkipLevelWrittenDelegate(a, b);
+                this.m_OnSkipLevelWrittenDelegate(lHandle, errorCode);
             }
         }
         
@@ -189,19 +189,19 @@ namespace FXServer
         /// its own delegate, so code that needs to know when a reset has finished must subscribe
         /// here and not to the reset events.
         /// </summary>
-        public void OnCncResetCompleted(int a, short b)
+        public void OnCncResetCompleted(int lHandle, short errorCode)
         {
             if ((this.m_OnCncResetCompletedDelegate != null))
             {
-                this.m_OnCncResetCompletedDelegate(a, b);
+                this.m_OnCncResetCompletedDelegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncResetIndepChannelCompleted(int a, short b)
+        public void OnCncResetIndepChannelCompleted(int lHandle, short errorCode)
         {
             if ((this.m_OnCncResetIndepChannelCompletedDelegate != null))
             {
-                this.m_OnCncResetIndepChannelCompletedDelegate(a, b);
+                this.m_OnCncResetIndepChannelCompletedDelegate(lHandle, errorCode);
             }
         }
         
@@ -209,59 +209,59 @@ namespace FXServer
         /// The single-argument events carry only a short. A delegate built for the two-argument "2"
         /// form cannot be stored in this field, because the handler types differ.
         /// </summary>
-        public void JogIncrementWritten(short a)
+        public void JogIncrementWritten(short errorCode)
         {
             if ((this.m_JogIncrementWrittenDelegate != null))
             {
-                this.m_JogIncrementWrittenDelegate(a);
+                this.m_JogIncrementWrittenDelegate(errorCode);
             }
         }
         
-        public void CncModeWritten(short a)
+        public void CncModeWritten(short errorCode)
         {
             if ((this.m_CncModeWrittenDelegate != null))
             {
-                this.m_CncModeWrittenDelegate(a);
+                this.m_CncModeWrittenDelegate(errorCode);
             }
         }
         
-        public void VariableWritten(short a)
+        public void VariableWritten(short errorCode)
         {
             if ((this.m_VariableWrittenDelegate != null))
             {
-                this.m_VariableWrittenDelegate(a);
+                this.m_VariableWrittenDelegate(errorCode);
             }
         }
         
-        public void OnCncStart(short a)
+        public void OnCncStart(short errorCode)
         {
             if ((this.m_OnCncStartDelegate != null))
             {
-                this.m_OnCncStartDelegate(a);
+                this.m_OnCncStartDelegate(errorCode);
             }
         }
         
-        public void OnCncStop(short a)
+        public void OnCncStop(short errorCode)
         {
             if ((this.m_OnCncStopDelegate != null))
             {
-                this.m_OnCncStopDelegate(a);
+                this.m_OnCncStopDelegate(errorCode);
             }
         }
         
-        public void OnCncReset(short a)
+        public void OnCncReset(short errorCode)
         {
             if ((this.m_OnCncResetDelegate != null))
             {
-                this.m_OnCncResetDelegate(a);
+                this.m_OnCncResetDelegate(errorCode);
             }
         }
         
-        public void ProgramActivated(short a)
+        public void ProgramActivated(short nerrorCode)
         {
             if ((this.m_ProgramActivatedDelegate != null))
             {
-                this.m_ProgramActivatedDelegate(a);
+                this.m_ProgramActivatedDelegate(nerrorCode);
             }
         }
         
@@ -270,11 +270,11 @@ namespace FXServer
         /// handler should expect whatever the server sends, including a null reference. The two
         /// shorts follow the string in the same order as received.
         /// </summary>
-        public void GlobalErrorHandler(string a, short b, short c)
+        public void GlobalErrorHandler(string sError, short nTextNumber, short nCncNumber)
         {
             if ((this.m_GlobalErrorHandlerDelegate != null))
             {
-                this.m_GlobalErrorHandlerDelegate(a, b, c);
+                this.m_GlobalErrorHandlerDelegate(sError, nTextNumber, nCncNumber);
             }
         }
         
@@ -282,27 +282,27 @@ namespace FXServer
         /// The IndepChannel events reach their own fields only. They never fall through to the
         /// plain start, stop or reset handlers, even when those are set and these are not.
         /// </summary>
-        public void OnCncStartIndepChannel(short a)
+        public void OnCncStartIndepChannel(short errorCode)
         {
             if ((this.m_OnCncStartIndepChannelDelegate != null))
             {
-                this.m_OnCncStartIndepChannelDelegate(a);
+                this.m_OnCncStartIndepChannelDelegate(errorCode);
             }
         }
         
-        public void OnCncStopIndepChannel(short a)
+        public void OnCncStopIndepChannel(short errorCode)
         {
             if ((this.m_OnCncStopIndepChannelDelegate != null))
             {
-                this.m_OnCncStopIndepChannelDelegate(a);
+                this.m_OnCncStopIndepChannelDelegate(errorCode);
             }
         }
         
-        public void OnCncResetIndepChannel(short a)
+        public void OnCncResetIndepChannel(short errorCode)
         {
             if ((this.m_OnCncResetIndepChannelDelegate != null))
             {
-                this.m_OnCncResetIndepChannelDelegate(a);
+                this.m_OnCncResetIndepChannelDelegate(errorCode);
             }
         }
         
@@ -311,75 +311,75 @@ namespace FXServer
         /// same null check and synchronous call as every other event, so its handler blocks the
         /// callback until it returns.
         /// </summary>
-        public void OnCncEmcyRetract(short a)
+        public void OnCncEmcyRetract(short errorCode)
         {
             if ((this.m_OnCncEmcyRetractDelegate != null))
             {
-                this.m_OnCncEmcyRetractDelegate(a);
+                this.m_OnCncEmcyRetractDelegate(errorCode);
             }
         }
         
-        public void OnCncEmcyRetractIndepChannel(short a)
+        public void OnCncEmcyRetractIndepChannel(short errorCode)
         {
             if ((this.m_OnCncEmcyRetractIndepChannelDelegate != null))
             {
-                this.m_OnCncEmcyRetractIndepChannelDelegate(a);
+                this.m_OnCncEmcyRetractIndepChannelDelegate(errorCode);
             }
         }
         
-        public void OnCncSkip(short a)
+        public void OnCncSkip(short errorCode)
         {
             if ((this.m_OnCncSkipDelegate != null))
             {
-                this.m_OnCncSkipDelegate(a);
+                this.m_OnCncSkipDelegate(errorCode);
             }
         }
         
-        public void OnCncSkipIndepChannel(short a)
+        public void OnCncSkipIndepChannel(short errorCode)
         {
             if ((this.m_OnCncSkipIndepChannelDelegate != null))
             {
-                this.m_OnCncSkipIndepChannelDelegate(a);
+                this.m_OnCncSkipIndepChannelDelegate(errorCode);
             }
         }
         
-        public void OnCncM01(short a)
+        public void OnCncM01(short errorCode)
         {
             if ((this.m_OnCncM01Delegate != null))
             {
-                this.m_OnCncM01Delegate(a);
+                this.m_OnCncM01Delegate(errorCode);
             }
         }
         
-        public void OnCncM01IndepChannel(short a)
+        public void OnCncM01IndepChannel(short errorCode)
         {
             if ((this.m_OnCncM01IndepChannelDelegate != null))
             {
-                this.m_OnCncM01IndepChannelDelegate(a);
+                this.m_OnCncM01IndepChannelDelegate(errorCode);
             }
         }
         
-        public void OnCncAxisRecall(short a)
+        public void OnCncAxisRecall(short errorCode)
         {
             if ((this.m_OnCncAxisRecallDelegate != null))
             {
-                this.m_OnCncAxisRecallDelegate(a);
+                this.m_OnCncAxisRecallDelegate(errorCode);
             }
         }
         
-        public void OnCncAxisRecallIndepChannel(short a)
+        public void OnCncAxisRecallIndepChannel(short errorCode)
         {
             if ((this.m_OnCncAxisRecallIndepChannelDelegate != null))
             {
-                this.m_OnCncAxisRecallIndepChannelDelegate(a);
+                this.m_OnCncAxisRecallIndepChannelDelegate(errorCode);
             }
         }
         
-        public void OnCncCancelLagError(short a)
+        public void OnCncCancelLagError(short errorCode)
         {
             if ((this.m_OnCncCancelLagErrorDelegate != null))
             {
-                this.m_OnCncCancelLagErrorDelegate(a);
+                this.m_OnCncCancelLagErrorDelegate(errorCode);
             }
         }
         
@@ -388,99 +388,99 @@ namespace FXServer
         /// one-argument versions. A client that wants both must set both fields, because neither
         /// one forwards to the other.
         /// </summary>
-        public void JogIncrementWritten2(int a, short b)
+        public void JogIncrementWritten2(int lHandle, short errorCode)
         {
             if ((this.m_JogIncrementWritten2Delegate != null))
             {
-                this.m_JogIncrementWritten2Delegate(a, b);
+                this.m_JogIncrementWritten2Delegate(lHandle, errorCode);
             }
         }
         
-        public void CncModeWritten2(int a, short b)
+        public void CncModeWritten2(int lHandle, short errorCode)
         {
             if ((this.m_CncModeWritten2Delegate != null))
             {
-                this.m_CncModeWritten2Delegate(a, b);
+                this.m_CncModeWritten2Delegate(lHandle, errorCode);
             }
         }
         
-        public void VariableWritten2(int a, short b)
+        public void VariableWritten2(int lHandle, short errorCode)
         {
             if ((this.m_VariableWritten2Delegate != null))
             {
-                this.m_VariableWritten2Delegate(a, b);
+                this.m_VariableWritten2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncStart2(int a, short b)
+        public void OnCncStart2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncStart2Delegate != null))
             {
-                this.m_OnCncStart2Delegate(a, b);
+                this.m_OnCncStart2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncStop2(int a, short b)
+        public void OnCncStop2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncStop2Delegate != null))
             {
-                this.m_OnCncStop2Delegate(a, b);
+                this.m_OnCncStop2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncReset2(int a, short b)
+        public void OnCncReset2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncReset2Delegate != null))
             {
-                this.m_OnCncReset2Delegate(a, b);
+                this.m_OnCncReset2Delegate(lHandle, errorCode);
             }
         }
         
-        public void ProgramActivated2(int a, short b)
+        public void ProgramActivated2(int lHandle, short errorCode)
         {
             if ((this.m_ProgramActivated2Delegate != null))
             {
-                this.m_ProgramActivated2Delegate(a, b);
+                this.m_ProgramActivated2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncStartIndepChannel2(int a, short b)
+        public void OnCncStartIndepChannel2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncStartIndepChannel2Delegate != null))
             {
-                this.m_OnCncStartIndepChannel2Delegate(a, b);
+                this.m_OnCncStartIndepChannel2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncStopIndepChannel2(int a, short b)
+        public void OnCncStopIndepChannel2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncStopIndepChannel2Delegate != null))
             {
-                this.m_OnCncStopIndepChannel2Delegate(a, b);
+                this.m_OnCncStopIndepChannel2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncResetIndepChannel2(int a, short b)
+        public void OnCncResetIndepChannel2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncResetIndepChannel2Delegate != null))
             {
-                this.m_OnCncResetIndepChannel2Delegate(a, b);
+                this.m_OnCncResetIndepChannel2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncEmcyRetract2(int a, short b)
+        public void OnCncEmcyRetract2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncEmcyRetract2Delegate != null))
             {
-                this.m_OnCncEmcyRetract2Delegate(a, b);
+                this.m_OnCncEmcyRetract2Delegate(lHandle, errorCode);
             }
         }
         
-        public void OnCncEmcyRetractIndepChannel2(int a, short b)
+        public void OnCncEmcyRetractIndepChannel2(int lHandle, short errorCode)
         {
             if ((this.m_OnCncEmcyRetractIndepChannel2Delegate != null))
             {
-                this.m_OnCncEmcyRetractIndepChannel2Delegate(a, b);
+                this.m_OnCncEmcyRetractIndepChannel2Delegate(lHandle, errorCode);
             }
         }
         

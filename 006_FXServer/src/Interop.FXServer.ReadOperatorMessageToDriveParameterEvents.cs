@@ -85,7 +85,7 @@ namespace FXServer
 		{
 			// The connection point is looked up only when it is first needed, not in the
 			// constructor.
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				43, 143, 54, 110, 118, 224, 72, 74, 179, 252,
@@ -93,8 +93,8 @@ namespace FXServer
 			});
 			// The IID passed here picks which outgoing interface the container hands back. The
 			// sink class must implement that same interface.
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			// A fresh list goes with each new connection point, so cookies from a released
 			// connection never mix with new ones.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -104,7 +104,7 @@ namespace FXServer
 		/// Each call advises a fresh sink with its own cookie, so one handler added twice gets two
 		/// separate connections and needs two removes.
 		/// </summary>
-		public void add_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler handler)
 		{
 			// All add and remove paths lock this same instance, so the list, the connection point
 			// and the cookies change together.
@@ -126,7 +126,7 @@ namespace FXServer
 				iDReadOperatorMessageEvents_SinkHelper.m_dwCookie = pdwCookie;
 				// The delegate is set only after Advise, so an event that arrives in between finds
 				// it null and is dropped, not thrown.
-				iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate = a;
+				iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate = handler;
 				m_aEventSinkHelpers.Add(iDReadOperatorMessageEvents_SinkHelper);
 			}
 			finally
@@ -139,7 +139,7 @@ namespace FXServer
 		/// Delegate.Equals compares target and method, so a new delegate built from the same method
 		/// and object also matches. Only the first matching sink is removed.
 		/// </summary>
-		public void remove_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -163,7 +163,7 @@ namespace FXServer
 					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
 					// Sinks registered for the other event on this interface hold a null here and
 					// are skipped.
-					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
 						num++;
 						// No sink matched, so an unknown handler leaves every connection in place.
@@ -199,7 +199,7 @@ namespace FXServer
 		/// Works the same way as add_ValueChanged. The sink gets only the ValueChanged2 delegate,
 		/// so this handler and ValueChanged handlers never share a cookie.
 		/// </summary>
-		public void add_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler a)
+		public void add_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -212,7 +212,7 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDReadOperatorMessageEvents_SinkHelper, out pdwCookie);
 				iDReadOperatorMessageEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate = a;
+				iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate = handler;
 				m_aEventSinkHelpers.Add(iDReadOperatorMessageEvents_SinkHelper);
 			}
 			finally
@@ -225,7 +225,7 @@ namespace FXServer
 		/// Works the same way as remove_ValueChanged, but matches on the ValueChanged2 delegate.
 		/// Only the first equal sink is dropped.
 		/// </summary>
-		public void remove_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler a)
+		public void remove_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -243,7 +243,7 @@ namespace FXServer
 				while (true)
 				{
 					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate.Equals(a))
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate.Equals(handler))
 					{
 						num++;
 						if (num >= count)
@@ -276,9 +276,9 @@ namespace FXServer
 		/// The cast throws InvalidCastException at once if the source does not implement
 		/// IConnectionPointContainer, so Init never sees a bad container.
 		/// </summary>
-		public IDReadOperatorMessageEvents_EventProvider(object a)
+		public IDReadOperatorMessageEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDReadOperatorMessageEvents_ValueChangedEventHandler IDReadOperatorMessageEvents_Event.ValueChanged
@@ -363,7 +363,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				0,
@@ -383,8 +383,8 @@ namespace FXServer
 				222,
 				153
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -392,7 +392,7 @@ namespace FXServer
 		/// This follows the same pattern as the operator message provider: one sink and one cookie
 		/// per handler, with the connection point built on demand.
 		/// </summary>
-		public void add_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -405,7 +405,7 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDReadDriveErrorEvents_SinkHelper, out pdwCookie);
 				iDReadDriveErrorEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate = a;
+				iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate = handler;
 				m_aEventSinkHelpers.Add(iDReadDriveErrorEvents_SinkHelper);
 			}
 			finally
@@ -417,7 +417,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -435,7 +435,7 @@ namespace FXServer
 				while (true)
 				{
 					IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = (IDReadDriveErrorEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
+					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
 						num++;
 						if (num >= count)
@@ -464,9 +464,9 @@ namespace FXServer
 			}
 		}
 
-		public IDReadDriveErrorEvents_EventProvider(object a)
+		public IDReadDriveErrorEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDReadDriveErrorEvents_ValueChangedEventHandler IDReadDriveErrorEvents_Event.ValueChanged
@@ -541,7 +541,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				21,
@@ -561,8 +561,8 @@ namespace FXServer
 				185,
 				50
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -570,7 +570,7 @@ namespace FXServer
 		/// This follows the same pattern: one sink and one cookie per handler, with the connection
 		/// point built on demand.
 		/// </summary>
-		public void add_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -583,7 +583,7 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDDriveSafetyEvents_SinkHelper, out pdwCookie);
 				iDDriveSafetyEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate = a;
+				iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate = handler;
 				m_aEventSinkHelpers.Add(iDDriveSafetyEvents_SinkHelper);
 			}
 			finally
@@ -595,7 +595,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -613,7 +613,7 @@ namespace FXServer
 				while (true)
 				{
 					IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = (IDDriveSafetyEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
+					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
 						num++;
 						if (num >= count)
@@ -641,9 +641,9 @@ namespace FXServer
 			}
 		}
 
-		public IDDriveSafetyEvents_EventProvider(object a)
+		public IDDriveSafetyEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDDriveSafetyEvents_ValueChangedEventHandler IDDriveSafetyEvents_Event.ValueChanged
@@ -708,7 +708,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				37,
@@ -728,8 +728,8 @@ namespace FXServer
 				211,
 				181
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -737,7 +737,7 @@ namespace FXServer
 		/// Updated carries no arguments, so handlers only learn that data changed and must read it
 		/// back themselves.
 		/// </summary>
-		public void add_Updated(IDMainCncDataEvents_UpdatedEventHandler a)
+		public void add_Updated(IDMainCncDataEvents_UpdatedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -750,7 +750,7 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDMainCncDataEvents_SinkHelper, out pdwCookie);
 				iDMainCncDataEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate = a;
+				iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate = handler;
 				m_aEventSinkHelpers.Add(iDMainCncDataEvents_SinkHelper);
 			}
 			finally
@@ -762,7 +762,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_Updated(IDMainCncDataEvents_UpdatedEventHandler a)
+		public void remove_Updated(IDMainCncDataEvents_UpdatedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -780,7 +780,7 @@ namespace FXServer
 				while (true)
 				{
 					IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = (IDMainCncDataEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate.Equals(a))
+					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate.Equals(handler))
 					{
 						num++;
 						if (num >= count)
@@ -808,9 +808,9 @@ namespace FXServer
 			}
 		}
 
-		public IDMainCncDataEvents_EventProvider(object a)
+		public IDMainCncDataEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDMainCncDataEvents_UpdatedEventHandler IDMainCncDataEvents_Event.Updated
@@ -885,7 +885,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				147,
@@ -905,8 +905,8 @@ namespace FXServer
 				56,
 				33
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -914,7 +914,7 @@ namespace FXServer
 		/// This follows the same pattern: one sink and one cookie per handler, with the connection
 		/// point built on demand.
 		/// </summary>
-		public void add_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -927,7 +927,7 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDReadEquivalentAddressEvents_SinkHelper, out pdwCookie);
 				iDReadEquivalentAddressEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate = a;
+				iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate = handler;
 				m_aEventSinkHelpers.Add(iDReadEquivalentAddressEvents_SinkHelper);
 			}
 			finally
@@ -939,7 +939,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -957,7 +957,7 @@ namespace FXServer
 				while (true)
 				{
 					IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = (IDReadEquivalentAddressEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate.Equals(a))
+					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
 						num++;
 						if (num >= count)
@@ -985,9 +985,9 @@ namespace FXServer
 			}
 		}
 
-		public IDReadEquivalentAddressEvents_EventProvider(object a)
+		public IDReadEquivalentAddressEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDReadEquivalentAddressEvents_ValueChangedEventHandler IDReadEquivalentAddressEvents_Event.ValueChanged
@@ -1018,11 +1018,11 @@ namespace FXServer
 		}
 	}
 
-	public delegate void IDDriveParameterEvents_ValueChangedEventHandler(object a, object b);
+	public delegate void IDDriveParameterEvents_ValueChangedEventHandler(object vtArrayIndex, object vtArrayValues);
 
-	public delegate void IDDriveParameterEvents_DriveParameterTableChangedEventHandler(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j);
+	public delegate void IDDriveParameterEvents_DriveParameterTableChangedEventHandler(int lHandle, short drive, object parameter, object value, object Destription, object Unit, object minValue, object maxValue, object Flag, object Resolution);
 
-	public delegate void IDDriveParameterEvents_ChangedParameterValueEventHandler(int a, int b, object c, object d, object e);
+	public delegate void IDDriveParameterEvents_ChangedParameterValueEventHandler(int lHandle, int parameter, object value, object minValue, object maxValue);
 
 	/// <summary>
 	/// One sink implements all eleven callbacks. Any callback whose delegate was never set is
@@ -1060,91 +1060,91 @@ namespace FXServer
 		/// Each callback below checks for null because a sink usually has only one of its eleven
 		/// delegates set.
 		/// </summary>
-		public void ValueChanged(object a, object b)
+		public void ValueChanged(object vtArrayIndex, object vtArrayValues)
 		{
 			if (m_ValueChangedDelegate != null)
 			{
-				m_ValueChangedDelegate(a, b);
+				m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
 			}
 		}
 
-		public void ParameterWritten(short a)
+		public void ParameterWritten(short errorCode)
 		{
 			if (m_ParameterWrittenDelegate != null)
 			{
-				m_ParameterWrittenDelegate(a);
+				m_ParameterWrittenDelegate(errorCode);
 			}
 		}
 
-		public void ParameterToMemWritten(short a)
+		public void ParameterToMemWritten(short errorCode)
 		{
 			if (m_ParameterToMemWrittenDelegate != null)
 			{
-				m_ParameterToMemWrittenDelegate(a);
+				m_ParameterToMemWrittenDelegate(errorCode);
 			}
 		}
 
-		public void ChangeStateWritten(short a)
+		public void ChangeStateWritten(short errorstatus)
 		{
 			if (m_ChangeStateWrittenDelegate != null)
 			{
-				m_ChangeStateWrittenDelegate(a);
+				m_ChangeStateWrittenDelegate(errorstatus);
 			}
 		}
 
-		public void DriveParameterTableChanged(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j)
+		public void DriveParameterTableChanged(int lHandle, short drive, object parameter, object value, object Destription, object Unit, object minValue, object maxValue, object Flag, object Resolution)
 		{
 			if (m_DriveParameterTableChangedDelegate != null)
 			{
-				m_DriveParameterTableChangedDelegate(a, b, c, d, e, f, g, h, i, j);
+				m_DriveParameterTableChangedDelegate(lHandle, drive, parameter, value, Destription, Unit, minValue, maxValue, Flag, Resolution);
 			}
 		}
 
-		public void DriveParameterTableMatch(int a, int b)
+		public void DriveParameterTableMatch(int lHandle, int state)
 		{
 			if (m_DriveParameterTableMatchDelegate != null)
 			{
-				m_DriveParameterTableMatchDelegate(a, b);
+				m_DriveParameterTableMatchDelegate(lHandle, state);
 			}
 		}
 
-		public void DriveParameterTableCompleted(int a, int b)
+		public void DriveParameterTableCompleted(int lHandle, int errorCode)
 		{
 			if (m_DriveParameterTableCompletedDelegate != null)
 			{
-				m_DriveParameterTableCompletedDelegate(a, b);
+				m_DriveParameterTableCompletedDelegate(lHandle, errorCode);
 			}
 		}
 
-		public void ParameterWritten2(int a, int b)
+		public void ParameterWritten2(int lHandle, int errorCode)
 		{
 			if (m_ParameterWritten2Delegate != null)
 			{
-				m_ParameterWritten2Delegate(a, b);
+				m_ParameterWritten2Delegate(lHandle, errorCode);
 			}
 		}
 
-		public void ChangedParameterStored(int a, int b)
+		public void ChangedParameterStored(int lHandle, int errorCode)
 		{
 			if (m_ChangedParameterStoredDelegate != null)
 			{
-				m_ChangedParameterStoredDelegate(a, b);
+				m_ChangedParameterStoredDelegate(lHandle, errorCode);
 			}
 		}
 
-		public void ChangedParameterValue(int a, int b, object c, object d, object e)
+		public void ChangedParameterValue(int lHandle, int parameter, object value, object minValue, object maxValue)
 		{
 			if (m_ChangedParameterValueDelegate != null)
 			{
-				m_ChangedParameterValueDelegate(a, b, c, d, e);
+				m_ChangedParameterValueDelegate(lHandle, parameter, value, minValue, maxValue);
 			}
 		}
 
-		public void ParameterPercentCompleted(int a, int b)
+		public void ParameterPercentCompleted(int lHandle, int percent)
 		{
 			if (m_ParameterPercentCompletedDelegate != null)
 			{
-				m_ParameterPercentCompletedDelegate(a, b);
+				m_ParameterPercentCompletedDelegate(lHandle, percent);
 			}
 		}
 
