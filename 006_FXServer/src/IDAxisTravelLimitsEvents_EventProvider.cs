@@ -34,15 +34,15 @@ namespace FXServer
         private void Init()
         {
             // Finding a connection point for IDAxisTravelLimitsEvents.
-            IConnectionPoint tmp = null;
+            IConnectionPoint connectionPoint = null;
 
             // Interface identifier of the event interface whose connection point is looked up; it
             // has to match the server's outgoing interface or no connection point is found.
-            Guid tmpGuid = new Guid(new byte[] { 0xb8, 0x36, 0x7e, 0x7b, 0x2d, 0x77, 0x90, 0x4c, 0xa5, 0x6d, 0x66, 0xf6, 0xb5, 0x8f, 0x3b, 0x80 });
-            m_ConnectionPointContainer.FindConnectionPoint(ref tmpGuid, out tmp);
+            Guid eventsGuid = new Guid(new byte[] { 0xb8, 0x36, 0x7e, 0x7b, 0x2d, 0x77, 0x90, 0x4c, 0xa5, 0x6d, 0x66, 0xf6, 0xb5, 0x8f, 0x3b, 0x80 });
+            m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out connectionPoint);
 
             // Set our private IConnectionPoint now that we have successfully found the interface.
-            m_ConnectionPoint = tmp;
+            m_ConnectionPoint = connectionPoint;
 
             // Intialize our internal array list to hold the references to all the generated sink helpers.
             m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -63,22 +63,22 @@ namespace FXServer
                     Init();
 
                 // Creation of the helper class that implements the actual sink interface.
-                FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
+                FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
                 int cookie = 0;
 
                 // Advise happens before the helper is added to the list. If it throws, nothing is
                 // recorded and the lock is still released by the finally block.
-                m_ConnectionPoint.Advise(tmp, out cookie);
+                m_ConnectionPoint.Advise(helper, out cookie);
                 // The cookie is what Unadvise needs later; without it the connection can't be torn
                 // down.
-                tmp.m_dwCookie = cookie;
+                helper.m_dwCookie = cookie;
 
                 // Set the callback.
-                tmp.m_DynValueChangedDelegate = eventSink;
+                helper.m_DynValueChangedDelegate = eventSink;
 
                 // Keep track of all the sinks that need to be released when releasing
                 // ourselves as an event provider.
-                m_aEventSinkHelpers.Add(tmp);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -104,17 +104,17 @@ namespace FXServer
 
                     for (int index = 0; index < numHelpers; index++)
                     {
-                        FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
+                        FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
 
                         // Helpers that carry a different event's delegate have this field null and
                         // are skipped, since all events share one list.
-                        if (tmp.m_DynValueChangedDelegate != null && tmp.m_DynValueChangedDelegate.Equals(eventSink))
+                        if (helper.m_DynValueChangedDelegate != null && helper.m_DynValueChangedDelegate.Equals(eventSink))
                         {
                             // Remove the helper to the collection of active helpers.
                             m_aEventSinkHelpers.RemoveAt(index);
 
                             // Unadvise the connection.
-                            m_ConnectionPoint.Unadvise(tmp.m_dwCookie);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 
                             // if the collection is empty then we should release the connectionpoint.
                             if (numHelpers == 1)
@@ -154,18 +154,18 @@ namespace FXServer
                     Init();
 
                 // Creation of the helper class that implements the actual sink interface.
-                FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
+                FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
                 int cookie = 0;
 
-                m_ConnectionPoint.Advise(tmp, out cookie);
-                tmp.m_dwCookie = cookie;
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
 
                 // Set the callback.
-                tmp.m_StaticValueChangedDelegate = eventSink;
+                helper.m_StaticValueChangedDelegate = eventSink;
 
                 // Keep track of all the sinks that need to be released when releasing
                 // ourselves as an event provider.
-                m_aEventSinkHelpers.Add(tmp);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -188,15 +188,15 @@ namespace FXServer
 
                     for (int index = 0; index < numHelpers; index++)
                     {
-                        FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
+                        FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
 
-                        if (tmp.m_StaticValueChangedDelegate != null && tmp.m_StaticValueChangedDelegate.Equals(eventSink))
+                        if (helper.m_StaticValueChangedDelegate != null && helper.m_StaticValueChangedDelegate.Equals(eventSink))
                         {
                             // Remove the helper to the collection of active helpers.
                             m_aEventSinkHelpers.RemoveAt(index);
 
                             // Unadvise the connection.
-                            m_ConnectionPoint.Unadvise(tmp.m_dwCookie);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 
                             // if the collection is empty then we should release the connectionpoint.
                             if (numHelpers == 1)
@@ -231,18 +231,18 @@ namespace FXServer
                     Init();
 
                 // Creation of the helper class that implements the actual sink interface.
-                FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
+                FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
                 int cookie = 0;
 
-                m_ConnectionPoint.Advise(tmp, out cookie);
-                tmp.m_dwCookie = cookie;
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
 
                 // Set the callback.
-                tmp.m_StaticValueChanged2Delegate = eventSink;
+                helper.m_StaticValueChanged2Delegate = eventSink;
 
                 // Keep track of all the sinks that need to be released when releasing
                 // ourselves as an event provider.
-                m_aEventSinkHelpers.Add(tmp);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -265,15 +265,15 @@ namespace FXServer
 
                     for (int index = 0; index < numHelpers; index++)
                     {
-                        FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
+                        FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
 
-                        if (tmp.m_StaticValueChanged2Delegate != null && tmp.m_StaticValueChanged2Delegate.Equals(eventSink))
+                        if (helper.m_StaticValueChanged2Delegate != null && helper.m_StaticValueChanged2Delegate.Equals(eventSink))
                         {
                             // Remove the helper to the collection of active helpers.
                             m_aEventSinkHelpers.RemoveAt(index);
 
                             // Unadvise the connection.
-                            m_ConnectionPoint.Unadvise(tmp.m_dwCookie);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 
                             // if the collection is empty then we should release the connectionpoint.
                             if (numHelpers == 1)
@@ -308,18 +308,18 @@ namespace FXServer
                     Init();
 
                 // Creation of the helper class that implements the actual sink interface.
-                FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
+                FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = new FXServer.IDAxisTravelLimitsEvents_SinkHelper();
                 int cookie = 0;
 
-                m_ConnectionPoint.Advise(tmp, out cookie);
-                tmp.m_dwCookie = cookie;
+                m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
 
                 // Set the callback.
-                tmp.m_ReadOnceDynValueDelegate = eventSink;
+                helper.m_ReadOnceDynValueDelegate = eventSink;
 
                 // Keep track of all the sinks that need to be released when releasing
                 // ourselves as an event provider.
-                m_aEventSinkHelpers.Add(tmp);
+                m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -342,15 +342,15 @@ namespace FXServer
 
                     for (int index = 0; index < numHelpers; index++)
                     {
-                        FXServer.IDAxisTravelLimitsEvents_SinkHelper tmp = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
+                        FXServer.IDAxisTravelLimitsEvents_SinkHelper helper = (FXServer.IDAxisTravelLimitsEvents_SinkHelper)m_aEventSinkHelpers[index];
 
-                        if (tmp.m_ReadOnceDynValueDelegate != null && tmp.m_ReadOnceDynValueDelegate.Equals(eventSink))
+                        if (helper.m_ReadOnceDynValueDelegate != null && helper.m_ReadOnceDynValueDelegate.Equals(eventSink))
                         {
                             // Remove the helper to the collection of active helpers.
                             m_aEventSinkHelpers.RemoveAt(index);
 
                             // Unadvise the connection.
-                            m_ConnectionPoint.Unadvise(tmp.m_dwCookie);
+                            m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 
                             // if the collection is empty then we should release the connectionpoint.
                             if (numHelpers == 1)

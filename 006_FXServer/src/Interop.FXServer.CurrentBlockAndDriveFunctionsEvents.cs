@@ -105,10 +105,10 @@ namespace FXServer
 		private void Init()
 		{
 			System.Runtime.InteropServices.ComTypes.IConnectionPoint pCP = null;
-			System.Guid tmp = new System.Guid(0xBA1947AA, 0x1640, 0x4AE5, 0x87, 0x21, 0x68, 0x39, 0x20, 0x23, 0x96, 0xB3);
+			System.Guid eventsGuid = new System.Guid(0xBA1947AA, 0x1640, 0x4AE5, 0x87, 0x21, 0x68, 0x39, 0x20, 0x23, 0x96, 0xB3);
 			// The connection point for this event interface is looked up on the server object by
 			// its interface id. Init runs only under the event lock.
-			m_ConnectionPointContainer.FindConnectionPoint(ref tmp, out pCP);
+			m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out pCP);
 			m_ConnectionPoint = pCP;
 			// Each Init starts a new list, replacing any earlier one. A remove that emptied the
 			// list has already set it to null.
@@ -136,17 +136,17 @@ namespace FXServer
 					{
 						Init();
 					}
-					FXServer.IDCurrentBlockEvents_SinkHelper tmp = new FXServer.IDCurrentBlockEvents_SinkHelper();
+					FXServer.IDCurrentBlockEvents_SinkHelper helper = new FXServer.IDCurrentBlockEvents_SinkHelper();
 					int dwCookie = 0;
 					// Each subscription gets its own sink helper and its own Advise call, so the
 					// server holds one connection per handler. The cookie it returns is kept on
 					// the helper because Unadvise needs it.
-					m_ConnectionPoint.Advise(tmp, out dwCookie);
-					tmp.m_dwCookie = dwCookie;
+					m_ConnectionPoint.Advise(helper, out dwCookie);
+					helper.m_dwCookie = dwCookie;
 					// The delegate is set after Advise returns. If the server raises the event
 					// before that, the helper sees null and drops the call.
-					tmp.m_ValuesChangedDelegate = value;
-					m_aEventSinkHelpers.Add(tmp);
+					helper.m_ValuesChangedDelegate = value;
+					m_aEventSinkHelpers.Add(helper);
 				}
 			}
 			remove
@@ -212,12 +212,12 @@ namespace FXServer
 					{
 						Init();
 					}
-					FXServer.IDCurrentBlockEvents_SinkHelper tmp = new FXServer.IDCurrentBlockEvents_SinkHelper();
+					FXServer.IDCurrentBlockEvents_SinkHelper helper = new FXServer.IDCurrentBlockEvents_SinkHelper();
 					int dwCookie = 0;
-					m_ConnectionPoint.Advise(tmp, out dwCookie);
-					tmp.m_dwCookie = dwCookie;
-					tmp.m_ValuesChanged2Delegate = value;
-					m_aEventSinkHelpers.Add(tmp);
+					m_ConnectionPoint.Advise(helper, out dwCookie);
+					helper.m_dwCookie = dwCookie;
+					helper.m_ValuesChanged2Delegate = value;
+					m_aEventSinkHelpers.Add(helper);
 				}
 			}
 			remove
@@ -270,12 +270,12 @@ namespace FXServer
 					{
 						Init();
 					}
-					FXServer.IDCurrentBlockEvents_SinkHelper tmp = new FXServer.IDCurrentBlockEvents_SinkHelper();
+					FXServer.IDCurrentBlockEvents_SinkHelper helper = new FXServer.IDCurrentBlockEvents_SinkHelper();
 					int dwCookie = 0;
-					m_ConnectionPoint.Advise(tmp, out dwCookie);
-					tmp.m_dwCookie = dwCookie;
-					tmp.m_InterruptedBlockDelegate = value;
-					m_aEventSinkHelpers.Add(tmp);
+					m_ConnectionPoint.Advise(helper, out dwCookie);
+					helper.m_dwCookie = dwCookie;
+					helper.m_InterruptedBlockDelegate = value;
+					m_aEventSinkHelpers.Add(helper);
 				}
 			}
 			remove

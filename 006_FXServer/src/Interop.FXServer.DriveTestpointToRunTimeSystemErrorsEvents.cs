@@ -35,13 +35,13 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
     /// </summary>
     private void Init()
     {
-        IConnectionPoint tmp = null;
-        Guid tmp2 = new Guid(new byte[] { 101, 33, 77, 5, 26, 164, 189, 65, 158, 50, 216, 196, 38, 244, 214, 219 });
-        // If the container has no such connection point, tmp is not assigned a usable value. In
-        // that case the following Advise call fails inside add_, and nothing has been added to the
-        // list.
-        m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-        m_ConnectionPoint = tmp;
+        IConnectionPoint connectionPoint = null;
+        Guid eventsGuid = new Guid(new byte[] { 101, 33, 77, 5, 26, 164, 189, 65, 158, 50, 216, 196, 38, 244, 214, 219 });
+        // If the container has no such connection point, connectionPoint is not assigned a usable
+        // value. In that case the following Advise call fails inside add_, and nothing has been added
+        // to the list.
+        m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out connectionPoint);
+        m_ConnectionPoint = connectionPoint;
         m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -95,13 +95,13 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                 // The count is taken before RemoveAt. The check further down compares this
                 // pre-removal size, so count 1 means the list has just become empty.
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDDriveTestpointEvents_SinkHelper iDDriveTestpointEvents_SinkHelper;
                     do
                     {
-                        iDDriveTestpointEvents_SinkHelper = (IDDriveTestpointEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDDriveTestpointEvents_SinkHelper = (IDDriveTestpointEvents_SinkHelper)m_aEventSinkHelpers[index];
                         // A helper made for a different event of this interface has this field
                         // null and is skipped, even when that other event got the same delegate
                         // instance.
@@ -110,7 +110,7 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                             // The helper leaves the list before Unadvise is called. If Unadvise
                             // throws, the helper is already gone from the list and its cookie is
                             // no longer reachable here.
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDDriveTestpointEvents_SinkHelper.m_dwCookie);
                             // This removal emptied the list. The connection point is released and
                             // both fields are nulled, so the next add_ calls Init again and asks
@@ -126,9 +126,9 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                             // remove each.
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -176,16 +176,16 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDDriveTestpointEvents_SinkHelper iDDriveTestpointEvents_SinkHelper;
                     do
                     {
-                        iDDriveTestpointEvents_SinkHelper = (IDDriveTestpointEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDDriveTestpointEvents_SinkHelper = (IDDriveTestpointEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDDriveTestpointEvents_SinkHelper.m_ReadTestpointValueChangedDelegate != null && ((global::System.Delegate)iDDriveTestpointEvents_SinkHelper.m_ReadTestpointValueChangedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDDriveTestpointEvents_SinkHelper.m_dwCookie);
                             // The count was read before RemoveAt, so this branch runs only when
                             // the removed helper was the last one.
@@ -198,9 +198,9 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -247,16 +247,16 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDDriveTestpointEvents_SinkHelper iDDriveTestpointEvents_SinkHelper;
                     do
                     {
-                        iDDriveTestpointEvents_SinkHelper = (IDDriveTestpointEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDDriveTestpointEvents_SinkHelper = (IDDriveTestpointEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDDriveTestpointEvents_SinkHelper.m_TestpointSettingChangedDelegate != null && ((global::System.Delegate)iDDriveTestpointEvents_SinkHelper.m_TestpointSettingChangedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDDriveTestpointEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -267,9 +267,9 @@ internal sealed partial class IDDriveTestpointEvents_EventProvider : IDDriveTest
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -406,10 +406,10 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
     /// </summary>
     private void Init()
     {
-        IConnectionPoint tmp = null;
-        Guid tmp2 = new Guid(new byte[] { 237, 87, 125, 76, 182, 94, 122, 70, 140, 224, 207, 137, 255, 66, 37, 7 });
-        m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-        m_ConnectionPoint = tmp;
+        IConnectionPoint connectionPoint = null;
+        Guid eventsGuid = new Guid(new byte[] { 237, 87, 125, 76, 182, 94, 122, 70, 140, 224, 207, 137, 255, 66, 37, 7 });
+        m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out connectionPoint);
+        m_ConnectionPoint = connectionPoint;
         m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -451,16 +451,16 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDReadAccelerationEvents_SinkHelper iDReadAccelerationEvents_SinkHelper;
                     do
                     {
-                        iDReadAccelerationEvents_SinkHelper = (IDReadAccelerationEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDReadAccelerationEvents_SinkHelper = (IDReadAccelerationEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDReadAccelerationEvents_SinkHelper.m_ValueChangedDelegate != null && ((global::System.Delegate)iDReadAccelerationEvents_SinkHelper.m_ValueChangedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDReadAccelerationEvents_SinkHelper.m_dwCookie);
                             // Only a pre-removal count of 1 gets here. In the example above, the
                             // third and final removal releases the connection point, whichever
@@ -474,9 +474,9 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -524,16 +524,16 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDReadAccelerationEvents_SinkHelper iDReadAccelerationEvents_SinkHelper;
                     do
                     {
-                        iDReadAccelerationEvents_SinkHelper = (IDReadAccelerationEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDReadAccelerationEvents_SinkHelper = (IDReadAccelerationEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDReadAccelerationEvents_SinkHelper.m_ValueChanged2Delegate != null && ((global::System.Delegate)iDReadAccelerationEvents_SinkHelper.m_ValueChanged2Delegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDReadAccelerationEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -544,9 +544,9 @@ internal sealed partial class IDReadAccelerationEvents_EventProvider : IDReadAcc
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -729,10 +729,10 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
     /// </summary>
     private void Init()
     {
-        IConnectionPoint tmp = null;
-        Guid tmp2 = new Guid(new byte[] { 110, 116, 100, 42, 97, 139, 84, 67, 133, 21, 204, 116, 192, 0, 189, 110 });
-        m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-        m_ConnectionPoint = tmp;
+        IConnectionPoint connectionPoint = null;
+        Guid eventsGuid = new Guid(new byte[] { 110, 116, 100, 42, 97, 139, 84, 67, 133, 21, 204, 116, 192, 0, 189, 110 });
+        m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out connectionPoint);
+        m_ConnectionPoint = connectionPoint;
         m_aEventSinkHelpers = new ArrayList();
     }
 
@@ -774,16 +774,16 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper;
                     do
                     {
-                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDToolManagementEvents_SinkHelper.m_ToolLoadedDelegate != null && ((global::System.Delegate)iDToolManagementEvents_SinkHelper.m_ToolLoadedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             // Count is the size before RemoveAt. A value of 1 means no
                             // subscription of any tool management event remains.
@@ -796,9 +796,9 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -844,16 +844,16 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper;
                     do
                     {
-                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDToolManagementEvents_SinkHelper.m_ToolUnLoadedDelegate != null && ((global::System.Delegate)iDToolManagementEvents_SinkHelper.m_ToolUnLoadedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -864,9 +864,9 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -913,16 +913,16 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper;
                     do
                     {
-                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDToolManagementEvents_SinkHelper.m_MagazinDataChangedDelegate != null && ((global::System.Delegate)iDToolManagementEvents_SinkHelper.m_MagazinDataChangedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -933,9 +933,9 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -982,16 +982,16 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper;
                     do
                     {
-                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDToolManagementEvents_SinkHelper.m_SpindleCorrectionChangedDelegate != null && ((global::System.Delegate)iDToolManagementEvents_SinkHelper.m_SpindleCorrectionChangedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -1002,9 +1002,9 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -1050,16 +1050,16 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper;
                     do
                     {
-                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDToolManagementEvents_SinkHelper.m_SpindleCorrectionWrittenDelegate != null && ((global::System.Delegate)iDToolManagementEvents_SinkHelper.m_SpindleCorrectionWrittenDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -1070,9 +1070,9 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -1118,16 +1118,16 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper;
                     do
                     {
-                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDToolManagementEvents_SinkHelper.m_SpindleDynToolCorrWrittenDelegate != null && ((global::System.Delegate)iDToolManagementEvents_SinkHelper.m_SpindleDynToolCorrWrittenDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -1138,9 +1138,9 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }
@@ -1187,16 +1187,16 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
             if (m_aEventSinkHelpers != null)
             {
                 int count = m_aEventSinkHelpers.Count;
-                int num = 0;
+                int index = 0;
                 if (0 < count)
                 {
                     IDToolManagementEvents_SinkHelper iDToolManagementEvents_SinkHelper;
                     do
                     {
-                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[num];
+                        iDToolManagementEvents_SinkHelper = (IDToolManagementEvents_SinkHelper)m_aEventSinkHelpers[index];
                         if (iDToolManagementEvents_SinkHelper.m_ToolStatusChangedDelegate != null && ((global::System.Delegate)iDToolManagementEvents_SinkHelper.m_ToolStatusChangedDelegate).Equals(value))
                         {
-                            m_aEventSinkHelpers.RemoveAt(num);
+                            m_aEventSinkHelpers.RemoveAt(index);
                             m_ConnectionPoint.Unadvise(iDToolManagementEvents_SinkHelper.m_dwCookie);
                             if (count <= 1)
                             {
@@ -1207,9 +1207,9 @@ internal sealed partial class IDToolManagementEvents_EventProvider : IDToolManag
                             }
                             break;
                         }
-                        num++;
+                        index++;
                     }
-                    while (num < count);
+                    while (index < count);
                 }
             }
         }

@@ -153,21 +153,21 @@ namespace FXServer
 				// The count is taken before RemoveAt, so a count of 1 below means the list is now
 				// empty.
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
+					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[index];
 					// Sinks registered for the other event on this interface hold a null here and
 					// are skipped.
 					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
+						index++;
 						// No sink matched, so an unknown handler leaves every connection in place.
-						if (num >= count)
+						if (index >= count)
 						{
 							break;
 						}
@@ -175,7 +175,7 @@ namespace FXServer
 					}
 					// The entry leaves the list before Unadvise, so if Unadvise throws, the sink
 					// is already forgotten.
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadOperatorMessageEvents_SinkHelper.m_dwCookie);
 					// After the last sink goes, the connection point is released and both fields
 					// are nulled. A later add then runs Init and asks the container again.
@@ -235,24 +235,24 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
+					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[index];
 					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadOperatorMessageEvents_SinkHelper.m_dwCookie);
 					// This is the last sink across both events on this interface. The connection
 					// point is shared, so it is released only here.
@@ -427,24 +427,24 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = (IDReadDriveErrorEvents_SinkHelper)m_aEventSinkHelpers[num];
+					IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = (IDReadDriveErrorEvents_SinkHelper)m_aEventSinkHelpers[index];
 					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadDriveErrorEvents_SinkHelper.m_dwCookie);
 					// The count was taken before removal, so 1 means this was the only sink. The
 					// connection point is released and Init will rebuild it on the next add.
@@ -605,24 +605,24 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = (IDDriveSafetyEvents_SinkHelper)m_aEventSinkHelpers[num];
+					IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = (IDDriveSafetyEvents_SinkHelper)m_aEventSinkHelpers[index];
 					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDDriveSafetyEvents_SinkHelper.m_dwCookie);
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
@@ -772,24 +772,24 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = (IDMainCncDataEvents_SinkHelper)m_aEventSinkHelpers[num];
+					IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = (IDMainCncDataEvents_SinkHelper)m_aEventSinkHelpers[index];
 					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDMainCncDataEvents_SinkHelper.m_dwCookie);
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
@@ -949,24 +949,24 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = (IDReadEquivalentAddressEvents_SinkHelper)m_aEventSinkHelpers[num];
+					IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = (IDReadEquivalentAddressEvents_SinkHelper)m_aEventSinkHelpers[index];
 					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadEquivalentAddressEvents_SinkHelper.m_dwCookie);
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)

@@ -14,7 +14,7 @@ namespace FXServer
 		/// </summary>
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint val = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
 			System.Guid guid = new System.Guid(new byte[]
 			{
 				152,
@@ -37,8 +37,8 @@ namespace FXServer
 			// The container looks up the connection point by this interface id. A container that
 			// does not support it makes this call throw, so the add_ call that triggered Init
 			// fails.
-			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out val);
-			m_ConnectionPoint = val;
+			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -60,17 +60,17 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
 				// The sink is advised before its delegate is set. An event that arrives in between
 				// finds a null delegate, and the sink ignores it.
-				m_ConnectionPoint.Advise(val, out num);
+				m_ConnectionPoint.Advise(helper, out cookie);
 				// Unadvise needs this cookie, so it is kept on the sink for removal.
-				val.m_dwCookie = num;
-				val.m_SamplingStartedDelegate = eventHandler;
+				helper.m_dwCookie = cookie;
+				helper.m_SamplingStartedDelegate = eventHandler;
 				// Advise has already succeeded when the sink is added to the list. If Advise
 				// throws, the sink is not added and no cookie is stored.
-				m_aEventSinkHelpers.Add(val);
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -86,22 +86,22 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
 							// Only sinks created by add_SamplingStarted have this delegate set.
 							// Sinks for other events are skipped here, even if they wrap the same
 							// handler.
-							if (val.m_SamplingStartedDelegate != null && val.m_SamplingStartedDelegate.Equals(eventHandler))
+							if (helper.m_SamplingStartedDelegate != null && helper.m_SamplingStartedDelegate.Equals(eventHandler))
 							{
 								// The sink leaves the list before Unadvise runs. If Unadvise
 								// throws, the sink is already gone from the list and its cookie is
 								// lost.
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								// count was read before RemoveAt, so a value of 1 means the list
 								// is now empty. The connection point is then released and both
 								// fields are nulled, so the next add_ call runs Init again.
@@ -120,8 +120,8 @@ namespace FXServer
 							// If no sink matches, the loop runs past the last index and the call
 							// changes nothing. A null list, for example before any add_ or after
 							// the last remove, is skipped as well.
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -148,12 +148,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_SamplingStoppedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_SamplingStoppedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -172,16 +172,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_SamplingStoppedDelegate != null && val.m_SamplingStoppedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_SamplingStoppedDelegate != null && helper.m_SamplingStoppedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -192,8 +192,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -220,12 +220,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_ConfigSetupFinishedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ConfigSetupFinishedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -244,16 +244,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupFinishedDelegate != null && val.m_ConfigSetupFinishedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ConfigSetupFinishedDelegate != null && helper.m_ConfigSetupFinishedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -264,8 +264,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -292,12 +292,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingStartedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingStartedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -316,16 +316,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingStartedDelegate != null && val.m_RecordingStartedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingStartedDelegate != null && helper.m_RecordingStartedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -336,8 +336,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -364,12 +364,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingStoppedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingStoppedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -388,16 +388,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingStoppedDelegate != null && val.m_RecordingStoppedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingStoppedDelegate != null && helper.m_RecordingStoppedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -408,8 +408,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -436,12 +436,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingCompletedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingCompletedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -460,16 +460,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingCompletedDelegate != null && val.m_RecordingCompletedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingCompletedDelegate != null && helper.m_RecordingCompletedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -480,8 +480,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -508,12 +508,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingValueChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingValueChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -532,16 +532,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingValueChangedDelegate != null && val.m_RecordingValueChangedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingValueChangedDelegate != null && helper.m_RecordingValueChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -552,8 +552,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -580,12 +580,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_MeasurePointListChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_MeasurePointListChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -604,16 +604,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_MeasurePointListChangedDelegate != null && val.m_MeasurePointListChangedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_MeasurePointListChangedDelegate != null && helper.m_MeasurePointListChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -624,8 +624,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -652,12 +652,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingFailedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -676,16 +676,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingFailedDelegate != null && val.m_RecordingFailedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingFailedDelegate != null && helper.m_RecordingFailedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -696,8 +696,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -724,12 +724,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_MeasurePointListFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_MeasurePointListFailedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -748,16 +748,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_MeasurePointListFailedDelegate != null && val.m_MeasurePointListFailedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_MeasurePointListFailedDelegate != null && helper.m_MeasurePointListFailedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -768,8 +768,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -796,12 +796,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_ConfigSetupChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ConfigSetupChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -820,16 +820,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupChangedDelegate != null && val.m_ConfigSetupChangedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ConfigSetupChangedDelegate != null && helper.m_ConfigSetupChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -840,8 +840,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -868,12 +868,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_ConfigSetupFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ConfigSetupFailedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -892,16 +892,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupFailedDelegate != null && val.m_ConfigSetupFailedDelegate.Equals(eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ConfigSetupFailedDelegate != null && helper.m_ConfigSetupFailedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
@@ -912,8 +912,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -1082,7 +1082,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint val = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
 			System.Guid guid = new System.Guid(new byte[]
 			{
 				221,
@@ -1102,8 +1102,8 @@ namespace FXServer
 				118,
 				49
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out val);
-			m_ConnectionPoint = val;
+			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -1120,12 +1120,12 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDReadNCKSymbolicVariablesEvents_SinkHelper val = new IDReadNCKSymbolicVariablesEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise(val, out num);
-				val.m_dwCookie = num;
-				val.m_ValueChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add(val);
+				IDReadNCKSymbolicVariablesEvents_SinkHelper helper = new IDReadNCKSymbolicVariablesEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ValueChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
@@ -1145,16 +1145,16 @@ namespace FXServer
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDReadNCKSymbolicVariablesEvents_SinkHelper val = (IDReadNCKSymbolicVariablesEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ValueChangedDelegate != null && val.m_ValueChangedDelegate.Equals(eventHandler))
+							IDReadNCKSymbolicVariablesEvents_SinkHelper helper = (IDReadNCKSymbolicVariablesEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ValueChangedDelegate != null && helper.m_ValueChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								// count is the size before RemoveAt, so 1 here means no sinks
 								// remain.
 								if (count <= 1)
@@ -1167,8 +1167,8 @@ namespace FXServer
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
