@@ -49,8 +49,8 @@ namespace FXServer
                 // Null list: nothing subscribed, so the remove does nothing.
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDReadLoopCountEvents_SinkHelper helper = (IDReadLoopCountEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         // Only helpers created by add_ValueChanged have this slot set.
@@ -60,7 +60,7 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             // Count taken before RemoveAt; 1 means the list is now empty, so the
                             // connection point is released.
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -103,15 +103,15 @@ namespace FXServer
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDReadLoopCountEvents_SinkHelper helper = (IDReadLoopCountEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         if ((helper.m_ValueChanged2Delegate != null) && helper.m_ValueChanged2Delegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);

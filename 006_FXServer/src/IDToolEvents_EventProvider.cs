@@ -74,8 +74,8 @@ namespace FXServer
                 {
                     // Count is read before RemoveAt; the loop returns right after removing, so the
                     // stale bound is never used to index.
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDToolEvents_SinkHelper helper = (IDToolEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         // Helpers for other events in this provider have this field null and are
@@ -84,9 +84,9 @@ namespace FXServer
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            // num2 is the count before removal, so 1 means the list is now empty;
+                            // count is read before removal, so 1 means the list is now empty;
                             // the connection point is released and the next add runs Init again.
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -130,15 +130,15 @@ namespace FXServer
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDToolEvents_SinkHelper helper = (IDToolEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         if ((helper.m_ToolDataWrittenDelegate != null) && helper.m_ToolDataWrittenDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -181,15 +181,15 @@ namespace FXServer
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDToolEvents_SinkHelper helper = (IDToolEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         if ((helper.m_DynamicToolDataWrittenDelegate != null) && helper.m_DynamicToolDataWrittenDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -232,15 +232,15 @@ namespace FXServer
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDToolEvents_SinkHelper helper = (IDToolEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         if ((helper.m_ToolManagerDataChangedDelegate != null) && helper.m_ToolManagerDataChangedDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -283,15 +283,15 @@ namespace FXServer
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDToolEvents_SinkHelper helper = (IDToolEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         if ((helper.m_ToolManagerToolWrittenDelegate != null) && helper.m_ToolManagerToolWrittenDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);

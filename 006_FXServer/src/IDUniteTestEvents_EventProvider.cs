@@ -46,8 +46,8 @@ namespace FXServer
                 // Nothing subscribed yet or after the last remove: no-op.
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDUniteTestEvents_SinkHelper helper = (IDUniteTestEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         // Helpers for FileTransferStatus leave this slot null and are skipped.
@@ -57,7 +57,7 @@ namespace FXServer
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             // Pre-removal count of 1 means the last helper left; release and reset
                             // so the next add calls Init.
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -100,15 +100,15 @@ namespace FXServer
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num2 = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num2; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
                         IDUniteTestEvents_SinkHelper helper = (IDUniteTestEvents_SinkHelper) this.m_aEventSinkHelpers[i];
                         if ((helper.m_FileTransferStatusDelegate != null) && helper.m_FileTransferStatusDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
                             this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                            if (num2 <= 1)
+                            if (count <= 1)
                             {
                                 if (Marshal.IsComObject(this.m_ConnectionPoint))
                                     Marshal.ReleaseComObject(this.m_ConnectionPoint);

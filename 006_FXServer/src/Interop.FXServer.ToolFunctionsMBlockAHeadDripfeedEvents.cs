@@ -187,10 +187,10 @@ namespace FXServer
                     // Null list means nothing is subscribed; remove is then a no-op.
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        // Last index taken before removal; num2 <= 0 means this was the only sink.
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        // Last index taken before removal; lastIndex <= 0 means this was the only sink.
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -203,7 +203,7 @@ namespace FXServer
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     // With the list now empty the connection point is released and
                                     // the fields nulled so the next add starts over with Init.
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -212,7 +212,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
@@ -355,11 +355,11 @@ namespace FXServer
                     // removing then does nothing.
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        // num2 is the last index, read before any removal, so num2 <= 0 means the
+                        // lastIndex is read before any removal, so lastIndex <= 0 means the
                         // list held only the sink being removed.
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -377,7 +377,7 @@ namespace FXServer
                                     // Once the last sink is gone, the connection point is released
                                     // and both fields are nulled, so the next add runs Init again
                                     // and gets a fresh connection point.
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -386,7 +386,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
@@ -436,9 +436,9 @@ namespace FXServer
                 {
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -447,7 +447,7 @@ namespace FXServer
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -456,7 +456,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
@@ -504,9 +504,9 @@ namespace FXServer
                 {
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -515,7 +515,7 @@ namespace FXServer
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -524,7 +524,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
@@ -631,11 +631,11 @@ namespace FXServer
                 {
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        // Last index read before removal; num2 <= 0 means this sink was the only
+                        // Last index read before removal; lastIndex <= 0 means this sink was the only
                         // one.
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -648,7 +648,7 @@ namespace FXServer
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                                     // Releasing here empties the provider, so the next add of any
                                     // of the four events calls Init again.
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -657,7 +657,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
@@ -705,9 +705,9 @@ namespace FXServer
                 {
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -716,7 +716,7 @@ namespace FXServer
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -725,7 +725,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
@@ -773,9 +773,9 @@ namespace FXServer
                 {
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -784,7 +784,7 @@ namespace FXServer
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -793,7 +793,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
@@ -841,9 +841,9 @@ namespace FXServer
                 {
                     if (this.m_aEventSinkHelpers != null)
                     {
-                        int num2 = this.m_aEventSinkHelpers.Count - 1;
+                        int lastIndex = this.m_aEventSinkHelpers.Count - 1;
                         int index = 0;
-                        if (index <= num2)
+                        if (index <= lastIndex)
                         {
                             while (true)
                             {
@@ -852,7 +852,7 @@ namespace FXServer
                                 {
                                     this.m_aEventSinkHelpers.RemoveAt(index);
                                     this.m_ConnectionPoint.Unadvise(helper.m_dwCookie);
-                                    if (num2 <= 0)
+                                    if (lastIndex <= 0)
                                     {
                                         if (Marshal.IsComObject(this.m_ConnectionPoint))
                                             Marshal.ReleaseComObject(this.m_ConnectionPoint);
@@ -861,7 +861,7 @@ namespace FXServer
                                     }
                                     break;
                                 }
-                                if (index == num2)
+                                if (index == lastIndex)
                                 {
                                     break;
                                 }
