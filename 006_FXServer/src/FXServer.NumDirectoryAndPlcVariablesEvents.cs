@@ -32,8 +32,6 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
       // The result is not checked for null; if the container has no connection point for this
       // interface, the first Advise call in an add method fails.
       m_ConnectionPointContainer.FindConnectionPoint(ref _g1, out tmp);
-      // This cast cannot fail, because FindConnectionPoint already returns the same ComTypes
-      // interface.
       m_ConnectionPoint = tmp;
       // The helper list is created together with the connection point, so the two fields are
       // either both set or both null.

@@ -52,9 +52,8 @@ namespace FXServer
             // the constructor. If the server does not expose that interface, the COM call throws,
             // and the add that called Init fails before any sink is advised.
             m_ConnectionPointContainer.FindConnectionPoint(ref aEventsIID, out aConnectionPoint);
-            // The cast is a no-op on an IConnectionPoint. The field is only assigned after
-            // FindConnectionPoint returns, so a failed lookup leaves it null and the next add
-            // retries Init.
+            // The field is only assigned after FindConnectionPoint returns, so a failed lookup
+            // leaves it null and the next add retries Init.
             m_ConnectionPoint = aConnectionPoint;
 
             // A new list is created on every Init. The list is only ever null or set together with
