@@ -25,14 +25,14 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
    /// </summary>
    private void Init()
    {
-      System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+      System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
       // The identifier of the outgoing event interface that this provider subscribes to;
       // FindConnectionPoint looks up the server's connection point for this interface.
-      System.Guid _g1 = new System.Guid(new byte[] { 0x1f,0x35,0x5b,0x3b,0x39,0x8e,0xe5,0x4b,0xbc,0xf9,0x97,0x58,0xbb,0xba,0x07,0x0a });
+      System.Guid eventsGuid = new System.Guid(new byte[] { 0x1f,0x35,0x5b,0x3b,0x39,0x8e,0xe5,0x4b,0xbc,0xf9,0x97,0x58,0xbb,0xba,0x07,0x0a });
       // The result is not checked for null; if the container has no connection point for this
       // interface, the first Advise call in an add method fails.
-      m_ConnectionPointContainer.FindConnectionPoint(ref _g1, out tmp);
-      m_ConnectionPoint = tmp;
+      m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out connectionPoint);
+      m_ConnectionPoint = connectionPoint;
       // The helper list is created together with the connection point, so the two fields are
       // either both set or both null.
       m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -55,11 +55,11 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             // Every subscription gets its own sink object and its own Advise call, so the server
             // calls each handler through a separate connection rather than one shared sink.
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i2 = 0;
+             int  cookie = 0;
             // Advise comes before the delegate is set and before the helper is stored; if Advise
             // throws, the helper is never added and the list stays as it was.
-            m_ConnectionPoint.Advise(helper,out _i2);
-            helper.m_dwCookie = _i2;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_CompletedDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -108,7 +108,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                     // The returned reference count is stored but not otherwise used; the
 	                     // field is cleared right after, so this provider never calls the released
 	                     // object again.
-	                     int  _i3 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -134,9 +134,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i4 = 0;
-            m_ConnectionPoint.Advise(helper,out _i4);
-            helper.m_dwCookie = _i4;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_FailedDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -163,7 +163,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i5 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -189,9 +189,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i6 = 0;
-            m_ConnectionPoint.Advise(helper,out _i6);
-            helper.m_dwCookie = _i6;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_ReadedFileDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -218,7 +218,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i7 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -244,9 +244,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i8 = 0;
-            m_ConnectionPoint.Advise(helper,out _i8);
-            helper.m_dwCookie = _i8;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_DeletedPrgDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -273,7 +273,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i9 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -299,9 +299,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i10 = 0;
-            m_ConnectionPoint.Advise(helper,out _i10);
-            helper.m_dwCookie = _i10;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_DeleteFailedDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -328,7 +328,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i11 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -354,9 +354,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i12 = 0;
-            m_ConnectionPoint.Advise(helper,out _i12);
-            helper.m_dwCookie = _i12;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_MemorySizeDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -383,7 +383,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i13 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -409,9 +409,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i14 = 0;
-            m_ConnectionPoint.Advise(helper,out _i14);
-            helper.m_dwCookie = _i14;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_DirectoryChangedDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -438,7 +438,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i15 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -464,9 +464,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i16 = 0;
-            m_ConnectionPoint.Advise(helper,out _i16);
-            helper.m_dwCookie = _i16;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_FileExistReadDelegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -493,7 +493,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i17 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }
@@ -519,9 +519,9 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
             }
 
             IDNumDirectoryEvents_SinkHelper helper = new IDNumDirectoryEvents_SinkHelper();
-             int  _i18 = 0;
-            m_ConnectionPoint.Advise(helper,out _i18);
-            helper.m_dwCookie = _i18;
+             int  cookie = 0;
+            m_ConnectionPoint.Advise(helper,out cookie);
+            helper.m_dwCookie = cookie;
             helper.m_ReadedFile2Delegate = handler;
             m_aEventSinkHelpers.Add(helper);
       }
@@ -548,7 +548,7 @@ sealed partial class IDNumDirectoryEvents_EventProvider: IDNumDirectoryEvents_Ev
 	                  m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 	                  if (helperCount == 1)
 	                  {
-	                     int  _i19 = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
+	                     int  refCount = Marshal.IsComObject(m_ConnectionPoint) ? Marshal.ReleaseComObject(m_ConnectionPoint) : 0;
 	                     m_ConnectionPoint = null;
 	                     m_aEventSinkHelpers = null;
 	                  }

@@ -72,16 +72,16 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDHomeStatusEvents_SinkHelper h = new IDHomeStatusEvents_SinkHelper();
+                IDHomeStatusEvents_SinkHelper helper = new IDHomeStatusEvents_SinkHelper();
                 int cookie = 0;
                 // Every add advises its own sink and gets its own cookie, even for a handler
                 // already present, so the component calls back once per add.
-                this.m_ConnectionPoint.Advise(h, out cookie);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
                 // The cookie is stored on the sink because Unadvise needs it later to detach
                 // exactly this sink.
-                h.m_dwCookie = cookie;
-                h.m_ValueChangedDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                helper.m_dwCookie = cookie;
+                helper.m_ValueChangedDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -153,12 +153,12 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDHomeStatusEvents_SinkHelper h = new IDHomeStatusEvents_SinkHelper();
+                IDHomeStatusEvents_SinkHelper helper = new IDHomeStatusEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(h, out cookie);
-                h.m_dwCookie = cookie;
-                h.m_ReadOnceValueDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ReadOnceValueDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -222,12 +222,12 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDHomeStatusEvents_SinkHelper h = new IDHomeStatusEvents_SinkHelper();
+                IDHomeStatusEvents_SinkHelper helper = new IDHomeStatusEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(h, out cookie);
-                h.m_dwCookie = cookie;
-                h.m_WrittenDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_WrittenDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -423,14 +423,14 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDReadDriveAvailableEvents_SinkHelper h = new IDReadDriveAvailableEvents_SinkHelper();
+                IDReadDriveAvailableEvents_SinkHelper helper = new IDReadDriveAvailableEvents_SinkHelper();
                 int cookie = 0;
                 // Each add gets a separate sink and cookie, so adding the same handler twice makes
                 // it fire twice.
-                this.m_ConnectionPoint.Advise(h, out cookie);
-                h.m_dwCookie = cookie;
-                h.m_ValueChangedDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ValueChangedDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -617,14 +617,14 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDDat3AffectedAxisEvents_SinkHelper h = new IDDat3AffectedAxisEvents_SinkHelper();
+                IDDat3AffectedAxisEvents_SinkHelper helper = new IDDat3AffectedAxisEvents_SinkHelper();
                 int cookie = 0;
                 // The sink is advised before its delegate is set; a callback in between finds a
                 // null delegate and is skipped.
-                this.m_ConnectionPoint.Advise(h, out cookie);
-                h.m_dwCookie = cookie;
-                h.m_ValueChangedDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ValueChangedDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -680,12 +680,12 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDDat3AffectedAxisEvents_SinkHelper h = new IDDat3AffectedAxisEvents_SinkHelper();
+                IDDat3AffectedAxisEvents_SinkHelper helper = new IDDat3AffectedAxisEvents_SinkHelper();
                 int cookie = 0;
-                this.m_ConnectionPoint.Advise(h, out cookie);
-                h.m_dwCookie = cookie;
-                h.m_WrittenDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_WrittenDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -853,13 +853,13 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDFeedOverrideEvents_SinkHelper h = new IDFeedOverrideEvents_SinkHelper();
+                IDFeedOverrideEvents_SinkHelper helper = new IDFeedOverrideEvents_SinkHelper();
                 int cookie = 0;
                 // One Advise per add; the cookie is stored so remove can detach this sink alone.
-                this.m_ConnectionPoint.Advise(h, out cookie);
-                h.m_dwCookie = cookie;
-                h.m_ValueChangedDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ValueChangedDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {
@@ -1015,14 +1015,14 @@ namespace FXServer {
                 {
                     this.Init();
                 }
-                IDReadDATEvents_SinkHelper h = new IDReadDATEvents_SinkHelper();
+                IDReadDATEvents_SinkHelper helper = new IDReadDATEvents_SinkHelper();
                 int cookie = 0;
                 // Each add advises a separate sink, so duplicate handlers each get their own
                 // callback.
-                this.m_ConnectionPoint.Advise(h, out cookie);
-                h.m_dwCookie = cookie;
-                h.m_ValueChangedDelegate = _handler;
-                this.m_aEventSinkHelpers.Add(h);
+                this.m_ConnectionPoint.Advise(helper, out cookie);
+                helper.m_dwCookie = cookie;
+                helper.m_ValueChangedDelegate = _handler;
+                this.m_aEventSinkHelpers.Add(helper);
             }
             finally
             {

@@ -40,11 +40,11 @@ namespace FXServer
                 // calls every helper for each event, and each helper forwards only to the delegate
                 // it holds.
                 FXServer.IDReadSolicitedInputEvents_SinkHelper tempSinkHelper = new FXServer.IDReadSolicitedInputEvents_SinkHelper();
-                int tempInt = 0;
+                int cookie = 0;
                 // If Advise throws, the helper is never added to the list, and no cookie is kept
                 // for it.
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_ValueChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -61,21 +61,21 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDReadSolicitedInputEvents_SinkHelper tempSink = (FXServer.IDReadSolicitedInputEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDReadSolicitedInputEvents_SinkHelper tempSink = (FXServer.IDReadSolicitedInputEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only this event's delegate field is compared, so helpers created for
                             // other events are skipped. The first match ends the search, so a
                             // handler added twice must be removed twice.
                             if (tempSink.m_ValueChangedDelegate != null && tempSink.m_ValueChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -83,7 +83,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -93,9 +93,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -234,9 +234,9 @@ namespace FXServer
                 // receives both memory events, and each helper forwards only the one event whose
                 // delegate it holds.
                 FXServer.IDDriveMemoryEvents_SinkHelper tempSinkHelper = new FXServer.IDDriveMemoryEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_MemoryReadDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -253,21 +253,21 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDDriveMemoryEvents_SinkHelper tempSink = (FXServer.IDDriveMemoryEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDDriveMemoryEvents_SinkHelper tempSink = (FXServer.IDDriveMemoryEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the MemoryRead field is compared, so helpers added for
                             // MemoryValueChanged are skipped. The first match ends the search, so
                             // a handler added twice must be removed twice.
                             if (tempSink.m_MemoryReadDelegate != null && tempSink.m_MemoryReadDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -275,7 +275,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -285,9 +285,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -307,9 +307,9 @@ namespace FXServer
                 // Each handler gets its own helper and connection. This helper leaves MemoryRead
                 // null, so it forwards only value changes.
                 FXServer.IDDriveMemoryEvents_SinkHelper tempSinkHelper = new FXServer.IDDriveMemoryEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_MemoryValueChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -326,21 +326,21 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDDriveMemoryEvents_SinkHelper tempSink = (FXServer.IDDriveMemoryEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDDriveMemoryEvents_SinkHelper tempSink = (FXServer.IDDriveMemoryEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the MemoryValueChanged field is compared, so helpers added for
                             // MemoryRead are skipped. The first match ends the search, so a
                             // handler added twice must be removed twice.
                             if (tempSink.m_MemoryValueChangedDelegate != null && tempSink.m_MemoryValueChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -348,7 +348,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -358,9 +358,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -528,9 +528,9 @@ namespace FXServer
                 // Each handler gets its own helper and connection. The other three delegate fields
                 // stay null, so those events reach this helper and stop there.
                 FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSinkHelper = new FXServer.IDReadDuplicateAxisEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_ValidChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -547,20 +547,20 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the ValidChanged field is compared, so helpers for the other
                             // three events are skipped. Only the first match is removed.
                             if (tempSink.m_ValidChangedDelegate != null && tempSink.m_ValidChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -568,7 +568,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -578,9 +578,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -600,9 +600,9 @@ namespace FXServer
                 // Each handler gets its own helper and connection. The other three delegate fields
                 // stay null, so those events reach this helper and stop there.
                 FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSinkHelper = new FXServer.IDReadDuplicateAxisEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_PositionChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -619,20 +619,20 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the PositionChanged field is compared, so helpers for the other
                             // events are skipped. Only the first match is removed.
                             if (tempSink.m_PositionChangedDelegate != null && tempSink.m_PositionChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -640,7 +640,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -650,9 +650,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -672,9 +672,9 @@ namespace FXServer
                 // Each handler gets its own helper and connection. The other three delegate fields
                 // stay null, so those events reach this helper and stop there.
                 FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSinkHelper = new FXServer.IDReadDuplicateAxisEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_DeltaChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -691,20 +691,20 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the DeltaChanged field is compared, so helpers for the other
                             // events are skipped. Only the first match is removed.
                             if (tempSink.m_DeltaChangedDelegate != null && tempSink.m_DeltaChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -712,7 +712,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -722,9 +722,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -744,9 +744,9 @@ namespace FXServer
                 // Each handler gets its own helper and connection. The other three delegate fields
                 // stay null, so those events reach this helper and stop there.
                 FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSinkHelper = new FXServer.IDReadDuplicateAxisEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_OffsetChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -763,22 +763,22 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDReadDuplicateAxisEvents_SinkHelper tempSink = (FXServer.IDReadDuplicateAxisEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the OffsetChanged field is compared, so helpers for the other
                             // events are skipped. Only the first match is removed.
                             if (tempSink.m_OffsetChangedDelegate != null && tempSink.m_OffsetChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -788,9 +788,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -944,9 +944,9 @@ namespace FXServer
                 // Each handler gets its own helper and connection. Only the ValuesChanged delegate
                 // is set, so ReadOnceValuesChanged calls stop at this helper.
                 FXServer.IDProgStatusEvents_SinkHelper tempSinkHelper = new FXServer.IDProgStatusEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_ValuesChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -963,20 +963,20 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDProgStatusEvents_SinkHelper tempSink = (FXServer.IDProgStatusEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDProgStatusEvents_SinkHelper tempSink = (FXServer.IDProgStatusEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the ValuesChanged field is compared, so helpers added for
                             // ReadOnceValuesChanged are skipped. Only the first match is removed.
                             if (tempSink.m_ValuesChangedDelegate != null && tempSink.m_ValuesChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -984,7 +984,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -994,9 +994,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -1016,9 +1016,9 @@ namespace FXServer
                 // Each handler gets its own helper and connection. Only the ReadOnceValuesChanged
                 // delegate is set, so ValuesChanged calls stop at this helper.
                 FXServer.IDProgStatusEvents_SinkHelper tempSinkHelper = new FXServer.IDProgStatusEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_ReadOnceValuesChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -1035,20 +1035,20 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDProgStatusEvents_SinkHelper tempSink = (FXServer.IDProgStatusEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDProgStatusEvents_SinkHelper tempSink = (FXServer.IDProgStatusEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the ReadOnceValuesChanged field is compared, so helpers added
                             // for ValuesChanged are skipped. Only the first match is removed.
                             if (tempSink.m_ReadOnceValuesChangedDelegate != null && tempSink.m_ReadOnceValuesChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -1056,7 +1056,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -1066,9 +1066,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }
@@ -1197,9 +1197,9 @@ namespace FXServer
                 // Each handler gets its own helper and its own Advise call. The cookie is needed
                 // later to Unadvise exactly this connection.
                 FXServer.IDReadTestExectimeEvents_SinkHelper tempSinkHelper = new FXServer.IDReadTestExectimeEvents_SinkHelper();
-                int tempInt = 0;
-                m_ConnectionPoint.Advise(tempSinkHelper, out tempInt);
-                tempSinkHelper.m_dwCookie = tempInt;
+                int cookie = 0;
+                m_ConnectionPoint.Advise(tempSinkHelper, out cookie);
+                tempSinkHelper.m_dwCookie = cookie;
                 tempSinkHelper.m_ValueChangedDelegate = value;
                 m_aEventSinkHelpers.Add(tempSinkHelper);
 
@@ -1216,20 +1216,20 @@ namespace FXServer
                 // either state does nothing.
                 if (m_aEventSinkHelpers != null)
                 {
-                    int tempInt = m_aEventSinkHelpers.Count;
-                    int tempInt2 = 0;
+                    int count = m_aEventSinkHelpers.Count;
+                    int index = 0;
 
-                    if (0 < tempInt)
+                    if (0 < count)
                     {
                         do 
                         {
-                            FXServer.IDReadTestExectimeEvents_SinkHelper tempSink = (FXServer.IDReadTestExectimeEvents_SinkHelper) m_aEventSinkHelpers[tempInt2];
+                            FXServer.IDReadTestExectimeEvents_SinkHelper tempSink = (FXServer.IDReadTestExectimeEvents_SinkHelper) m_aEventSinkHelpers[index];
                             // Only the first helper holding an equal delegate is removed. A
                             // handler that was never added leaves everything unchanged.
                             if (tempSink.m_ValueChangedDelegate != null && tempSink.m_ValueChangedDelegate.Equals(value))
                             {
 
-                                m_aEventSinkHelpers.RemoveAt(tempInt2);
+                                m_aEventSinkHelpers.RemoveAt(index);
                                 // The cookie saved at Advise time identifies this helper's own
                                 // connection, so only this subscription is cut.
                                 m_ConnectionPoint.Unadvise(tempSink.m_dwCookie);
@@ -1237,7 +1237,7 @@ namespace FXServer
                                 // helper just removed was the last one. The connection point is
                                 // then released and both fields are nulled, so the next add starts
                                 // over through Init.
-                                if (tempInt <= 1)
+                                if (count <= 1)
                                 {
                                     if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
                                         System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
@@ -1247,9 +1247,9 @@ namespace FXServer
                                 }
                                 break;
                             }
-                            tempInt2 += 1;
+                            index += 1;
                         }
-                        while (tempInt2 < tempInt);
+                        while (index < count);
 
                     }
                 }

@@ -11,7 +11,7 @@ namespace FXServer
 
         void Init()
         {
-            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             global::System.Guid guid;
 
             unchecked
@@ -26,9 +26,9 @@ namespace FXServer
             // Init runs lazily from the first add_ call, not from the constructor, so no COM
             // connection point is looked up until someone subscribes. It runs again after the last
             // handler is removed, because remove_ nulls both fields.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
 
-            this.m_ConnectionPoint = tmp;
+            this.m_ConnectionPoint = connectionPoint;
             // The sink list is created together with the connection point. Either both are null
             // (no subscribers) or both are set, and remove_ relies on the list being null to mean
             // "nothing to unadvise".
@@ -253,7 +253,7 @@ namespace FXServer
 
         void Init()
         {
-            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             global::System.Guid guid;
 
             unchecked
@@ -266,9 +266,9 @@ namespace FXServer
 
             // The connection point is looked up on first subscription and again after the last
             // handler has been removed.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
 
-            this.m_ConnectionPoint = tmp;
+            this.m_ConnectionPoint = connectionPoint;
             this.m_aEventSinkHelpers = new global::System.Collections.ArrayList();
 
         }
@@ -486,7 +486,7 @@ namespace FXServer
 
         void Init()
         {
-            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             global::System.Guid guid;
 
             unchecked
@@ -499,9 +499,9 @@ namespace FXServer
 
             // All three servo events share this single connection point, so their sinks sit
             // together in one list.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
 
-            this.m_ConnectionPoint = tmp;
+            this.m_ConnectionPoint = connectionPoint;
             this.m_aEventSinkHelpers = new global::System.Collections.ArrayList();
 
         }
