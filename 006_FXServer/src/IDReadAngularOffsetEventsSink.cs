@@ -111,7 +111,7 @@ namespace FXServer
                     m_ConnectionPoint.Advise(tmpSink, out tmpCookie);
 
                     tmpSink.m_dwCookie = tmpCookie;
-                    tmpSink.m_ValueChangedDelegate = ((FXServer.IDReadAngularOffsetEvents_ValueChangedEventHandler)(System.Delegate.Combine(((System.Delegate)(tmpSink.m_ValueChangedDelegate)), ((System.Delegate)(value)))));
+                    tmpSink.m_ValueChangedDelegate = ((FXServer.IDReadAngularOffsetEvents_ValueChangedEventHandler)(System.Delegate.Combine(tmpSink.m_ValueChangedDelegate, value)));
 
                     m_aEventSinkHelpers.Add(tmpSink);
                 }
@@ -130,7 +130,7 @@ namespace FXServer
                         {
                             FXServer.IDReadAngularOffsetEvents_SinkHelper tmpSink = ((FXServer.IDReadAngularOffsetEvents_SinkHelper)(m_aEventSinkHelpers[tmpIndex]));
                             if (((tmpSink.m_ValueChangedDelegate != null)
-                                        && tmpSink.m_ValueChangedDelegate.Equals(((System.Delegate)(value)))))
+                                        && tmpSink.m_ValueChangedDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(tmpIndex);
                                 m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -169,7 +169,7 @@ namespace FXServer
                     m_ConnectionPoint.Advise(tmpSink, out tmpCookie);
 
                     tmpSink.m_dwCookie = tmpCookie;
-                    tmpSink.m_ValueChanged2Delegate = ((FXServer.IDReadAngularOffsetEvents_ValueChanged2EventHandler)(System.Delegate.Combine(((System.Delegate)(tmpSink.m_ValueChanged2Delegate)), ((System.Delegate)(value)))));
+                    tmpSink.m_ValueChanged2Delegate = ((FXServer.IDReadAngularOffsetEvents_ValueChanged2EventHandler)(System.Delegate.Combine(tmpSink.m_ValueChanged2Delegate, value)));
 
                     m_aEventSinkHelpers.Add(tmpSink);
                 }
@@ -186,7 +186,7 @@ namespace FXServer
                         {
                             FXServer.IDReadAngularOffsetEvents_SinkHelper tmpSink = ((FXServer.IDReadAngularOffsetEvents_SinkHelper)(m_aEventSinkHelpers[tmpIndex]));
                             if (((tmpSink.m_ValueChanged2Delegate != null)
-                                        && tmpSink.m_ValueChanged2Delegate.Equals(((System.Delegate)(value)))))
+                                        && tmpSink.m_ValueChanged2Delegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(tmpIndex);
                                 m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);

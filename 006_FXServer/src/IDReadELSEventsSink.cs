@@ -141,7 +141,7 @@ namespace FXServer
                     m_ConnectionPoint.Advise(tmpSink, out tmpCookie);
 
                     tmpSink.m_dwCookie = tmpCookie;
-                    tmpSink.m_ValueChangedDelegate = ((FXServer.IDReadELSEvents_ValueChangedEventHandler)(System.Delegate.Combine(((System.Delegate)(tmpSink.m_ValueChangedDelegate)), ((System.Delegate)(value)))));
+                    tmpSink.m_ValueChangedDelegate = ((FXServer.IDReadELSEvents_ValueChangedEventHandler)(System.Delegate.Combine(tmpSink.m_ValueChangedDelegate, value)));
 
                     // If Advise throws, the sink is never added, so the list only holds sinks the
                     // server actually knows about.
@@ -164,7 +164,7 @@ namespace FXServer
                             // Delegate equality means adding the same handler twice creates two
                             // sinks, and each remove detaches only the first match.
                             if (((tmpSink.m_ValueChangedDelegate != null)
-                                        && tmpSink.m_ValueChangedDelegate.Equals(((System.Delegate)(value)))))
+                                        && tmpSink.m_ValueChangedDelegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(tmpIndex);
                                 m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -204,7 +204,7 @@ namespace FXServer
                     m_ConnectionPoint.Advise(tmpSink, out tmpCookie);
 
                     tmpSink.m_dwCookie = tmpCookie;
-                    tmpSink.m_ValueChanged2Delegate = ((FXServer.IDReadELSEvents_ValueChanged2EventHandler)(System.Delegate.Combine(((System.Delegate)(tmpSink.m_ValueChanged2Delegate)), ((System.Delegate)(value)))));
+                    tmpSink.m_ValueChanged2Delegate = ((FXServer.IDReadELSEvents_ValueChanged2EventHandler)(System.Delegate.Combine(tmpSink.m_ValueChanged2Delegate, value)));
 
                     m_aEventSinkHelpers.Add(tmpSink);
                 }
@@ -221,7 +221,7 @@ namespace FXServer
                         {
                             FXServer.IDReadELSEvents_SinkHelper tmpSink = ((FXServer.IDReadELSEvents_SinkHelper)(m_aEventSinkHelpers[tmpIndex]));
                             if (((tmpSink.m_ValueChanged2Delegate != null)
-                                        && tmpSink.m_ValueChanged2Delegate.Equals(((System.Delegate)(value)))))
+                                        && tmpSink.m_ValueChanged2Delegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(tmpIndex);
                                 m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
@@ -256,7 +256,7 @@ namespace FXServer
                     m_ConnectionPoint.Advise(tmpSink, out tmpCookie);
 
                     tmpSink.m_dwCookie = tmpCookie;
-                    tmpSink.m_ValueChanged3Delegate = ((FXServer.IDReadELSEvents_ValueChanged3EventHandler)(System.Delegate.Combine(((System.Delegate)(tmpSink.m_ValueChanged3Delegate)), ((System.Delegate)(value)))));
+                    tmpSink.m_ValueChanged3Delegate = ((FXServer.IDReadELSEvents_ValueChanged3EventHandler)(System.Delegate.Combine(tmpSink.m_ValueChanged3Delegate, value)));
 
                     m_aEventSinkHelpers.Add(tmpSink);
                 }
@@ -273,7 +273,7 @@ namespace FXServer
                         {
                             FXServer.IDReadELSEvents_SinkHelper tmpSink = ((FXServer.IDReadELSEvents_SinkHelper)(m_aEventSinkHelpers[tmpIndex]));
                             if (((tmpSink.m_ValueChanged3Delegate != null)
-                                        && tmpSink.m_ValueChanged3Delegate.Equals(((System.Delegate)(value)))))
+                                        && tmpSink.m_ValueChanged3Delegate.Equals(value)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(tmpIndex);
                                 m_ConnectionPoint.Unadvise(tmpSink.m_dwCookie);
