@@ -11,7 +11,7 @@ namespace FXServer
 
         void Init()
         {
-            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             global::System.Guid guid;
 
             unchecked
@@ -26,9 +26,9 @@ namespace FXServer
             // Init runs lazily from the first add_ call, not from the constructor, so no COM
             // connection point is looked up until someone subscribes. It runs again after the last
             // handler is removed, because remove_ nulls both fields.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
 
-            this.m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            this.m_ConnectionPoint = connectionPoint;
             // The sink list is created together with the connection point. Either both are null
             // (no subscribers) or both are set, and remove_ relies on the list being null to mean
             // "nothing to unadvise".
@@ -101,7 +101,7 @@ namespace FXServer
         public void remove_ValueChanged(IDRunTimeSystemErrorsEvents_ValueChangedEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -167,7 +167,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -253,7 +253,7 @@ namespace FXServer
 
         void Init()
         {
-            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             global::System.Guid guid;
 
             unchecked
@@ -266,9 +266,9 @@ namespace FXServer
 
             // The connection point is looked up on first subscription and again after the last
             // handler has been removed.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
 
-            this.m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            this.m_ConnectionPoint = connectionPoint;
             this.m_aEventSinkHelpers = new global::System.Collections.ArrayList();
 
         }
@@ -324,7 +324,7 @@ namespace FXServer
         public void remove_ValueChanged(IDReadSystemBootMessageEvents_ValueChangedEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -387,7 +387,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -486,7 +486,7 @@ namespace FXServer
 
         void Init()
         {
-            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
+            global::System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
             global::System.Guid guid;
 
             unchecked
@@ -499,9 +499,9 @@ namespace FXServer
 
             // All three servo events share this single connection point, so their sinks sit
             // together in one list.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out tmp);
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
 
-            this.m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            this.m_ConnectionPoint = connectionPoint;
             this.m_aEventSinkHelpers = new global::System.Collections.ArrayList();
 
         }
@@ -557,7 +557,7 @@ namespace FXServer
         public void remove_ValueChanged(IDServoControlledAxisEvents_ValueChangedEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -620,7 +620,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -669,7 +669,7 @@ namespace FXServer
         public void remove_ReadOnceValue(IDServoControlledAxisEvents_ReadOnceValueEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -729,7 +729,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 
@@ -778,7 +778,7 @@ namespace FXServer
         public void remove_Written(IDServoControlledAxisEvents_WrittenEventHandler handler)
         {
 
-            global::System.Threading.Monitor.Enter((object)this);
+            global::System.Threading.Monitor.Enter(this);
 
             try
             {
@@ -838,7 +838,7 @@ namespace FXServer
             finally
             {
 
-                global::System.Threading.Monitor.Exit((object)this);
+                global::System.Threading.Monitor.Exit(this);
 
             }
 

@@ -85,7 +85,7 @@ namespace FXServer
 		{
 			// The connection point is looked up only when it is first needed, not in the
 			// constructor.
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				43, 143, 54, 110, 118, 224, 72, 74, 179, 252,
@@ -93,8 +93,8 @@ namespace FXServer
 			});
 			// The IID passed here picks which outgoing interface the container hands back. The
 			// sink class must implement that same interface.
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			// A fresh list goes with each new connection point, so cookies from a released
 			// connection never mix with new ones.
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
@@ -104,7 +104,7 @@ namespace FXServer
 		/// Each call advises a fresh sink with its own cookie, so one handler added twice gets two
 		/// separate connections and needs two removes.
 		/// </summary>
-		public void add_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler handler)
 		{
 			// All add and remove paths lock this same instance, so the list, the connection point
 			// and the cookies change together.
@@ -126,8 +126,8 @@ namespace FXServer
 				iDReadOperatorMessageEvents_SinkHelper.m_dwCookie = pdwCookie;
 				// The delegate is set only after Advise, so an event that arrives in between finds
 				// it null and is dropped, not thrown.
-				iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadOperatorMessageEvents_SinkHelper);
+				iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate = handler;
+				m_aEventSinkHelpers.Add(iDReadOperatorMessageEvents_SinkHelper);
 			}
 			finally
 			{
@@ -139,7 +139,7 @@ namespace FXServer
 		/// Delegate.Equals compares target and method, so a new delegate built from the same method
 		/// and object also matches. Only the first matching sink is removed.
 		/// </summary>
-		public void remove_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDReadOperatorMessageEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -153,21 +153,21 @@ namespace FXServer
 				// The count is taken before RemoveAt, so a count of 1 below means the list is now
 				// empty.
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
+					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[index];
 					// Sinks registered for the other event on this interface hold a null here and
 					// are skipped.
-					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
+						index++;
 						// No sink matched, so an unknown handler leaves every connection in place.
-						if (num >= count)
+						if (index >= count)
 						{
 							break;
 						}
@@ -175,14 +175,14 @@ namespace FXServer
 					}
 					// The entry leaves the list before Unadvise, so if Unadvise throws, the sink
 					// is already forgotten.
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadOperatorMessageEvents_SinkHelper.m_dwCookie);
 					// After the last sink goes, the connection point is released and both fields
 					// are nulled. A later add then runs Init and asks the container again.
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -199,7 +199,7 @@ namespace FXServer
 		/// Works the same way as add_ValueChanged. The sink gets only the ValueChanged2 delegate,
 		/// so this handler and ValueChanged handlers never share a cookie.
 		/// </summary>
-		public void add_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler a)
+		public void add_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -212,8 +212,8 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDReadOperatorMessageEvents_SinkHelper, out pdwCookie);
 				iDReadOperatorMessageEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadOperatorMessageEvents_SinkHelper);
+				iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate = handler;
+				m_aEventSinkHelpers.Add(iDReadOperatorMessageEvents_SinkHelper);
 			}
 			finally
 			{
@@ -225,7 +225,7 @@ namespace FXServer
 		/// Works the same way as remove_ValueChanged, but matches on the ValueChanged2 delegate.
 		/// Only the first equal sink is dropped.
 		/// </summary>
-		public void remove_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler a)
+		public void remove_ValueChanged2(IDReadOperatorMessageEvents_ValueChanged2EventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -235,31 +235,31 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !((Delegate)iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate).Equals((object)a))
+					IDReadOperatorMessageEvents_SinkHelper iDReadOperatorMessageEvents_SinkHelper = (IDReadOperatorMessageEvents_SinkHelper)m_aEventSinkHelpers[index];
+					if (iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate == null || !iDReadOperatorMessageEvents_SinkHelper.m_ValueChanged2Delegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadOperatorMessageEvents_SinkHelper.m_dwCookie);
 					// This is the last sink across both events on this interface. The connection
 					// point is shared, so it is released only here.
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -276,9 +276,9 @@ namespace FXServer
 		/// The cast throws InvalidCastException at once if the source does not implement
 		/// IConnectionPointContainer, so Init never sees a bad container.
 		/// </summary>
-		public IDReadOperatorMessageEvents_EventProvider(object a)
+		public IDReadOperatorMessageEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDReadOperatorMessageEvents_ValueChangedEventHandler IDReadOperatorMessageEvents_Event.ValueChanged
@@ -363,7 +363,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				0,
@@ -383,8 +383,8 @@ namespace FXServer
 				222,
 				153
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -392,7 +392,7 @@ namespace FXServer
 		/// This follows the same pattern as the operator message provider: one sink and one cookie
 		/// per handler, with the connection point built on demand.
 		/// </summary>
-		public void add_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -405,8 +405,8 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDReadDriveErrorEvents_SinkHelper, out pdwCookie);
 				iDReadDriveErrorEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadDriveErrorEvents_SinkHelper);
+				iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate = handler;
+				m_aEventSinkHelpers.Add(iDReadDriveErrorEvents_SinkHelper);
 			}
 			finally
 			{
@@ -417,7 +417,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDReadDriveErrorEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -427,31 +427,31 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = (IDReadDriveErrorEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					IDReadDriveErrorEvents_SinkHelper iDReadDriveErrorEvents_SinkHelper = (IDReadDriveErrorEvents_SinkHelper)m_aEventSinkHelpers[index];
+					if (iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadDriveErrorEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadDriveErrorEvents_SinkHelper.m_dwCookie);
 					// The count was taken before removal, so 1 means this was the only sink. The
 					// connection point is released and Init will rebuild it on the next add.
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -464,9 +464,9 @@ namespace FXServer
 			}
 		}
 
-		public IDReadDriveErrorEvents_EventProvider(object a)
+		public IDReadDriveErrorEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDReadDriveErrorEvents_ValueChangedEventHandler IDReadDriveErrorEvents_Event.ValueChanged
@@ -541,7 +541,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				21,
@@ -561,8 +561,8 @@ namespace FXServer
 				185,
 				50
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -570,7 +570,7 @@ namespace FXServer
 		/// This follows the same pattern: one sink and one cookie per handler, with the connection
 		/// point built on demand.
 		/// </summary>
-		public void add_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -583,8 +583,8 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDDriveSafetyEvents_SinkHelper, out pdwCookie);
 				iDDriveSafetyEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDDriveSafetyEvents_SinkHelper);
+				iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate = handler;
+				m_aEventSinkHelpers.Add(iDDriveSafetyEvents_SinkHelper);
 			}
 			finally
 			{
@@ -595,7 +595,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDDriveSafetyEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -605,30 +605,30 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = (IDDriveSafetyEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					IDDriveSafetyEvents_SinkHelper iDDriveSafetyEvents_SinkHelper = (IDDriveSafetyEvents_SinkHelper)m_aEventSinkHelpers[index];
+					if (iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate == null || !iDDriveSafetyEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDDriveSafetyEvents_SinkHelper.m_dwCookie);
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -641,9 +641,9 @@ namespace FXServer
 			}
 		}
 
-		public IDDriveSafetyEvents_EventProvider(object a)
+		public IDDriveSafetyEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDDriveSafetyEvents_ValueChangedEventHandler IDDriveSafetyEvents_Event.ValueChanged
@@ -708,7 +708,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				37,
@@ -728,8 +728,8 @@ namespace FXServer
 				211,
 				181
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -737,7 +737,7 @@ namespace FXServer
 		/// Updated carries no arguments, so handlers only learn that data changed and must read it
 		/// back themselves.
 		/// </summary>
-		public void add_Updated(IDMainCncDataEvents_UpdatedEventHandler a)
+		public void add_Updated(IDMainCncDataEvents_UpdatedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -750,8 +750,8 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDMainCncDataEvents_SinkHelper, out pdwCookie);
 				iDMainCncDataEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDMainCncDataEvents_SinkHelper);
+				iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate = handler;
+				m_aEventSinkHelpers.Add(iDMainCncDataEvents_SinkHelper);
 			}
 			finally
 			{
@@ -762,7 +762,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_Updated(IDMainCncDataEvents_UpdatedEventHandler a)
+		public void remove_Updated(IDMainCncDataEvents_UpdatedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -772,30 +772,30 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = (IDMainCncDataEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !((Delegate)iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate).Equals((object)a))
+					IDMainCncDataEvents_SinkHelper iDMainCncDataEvents_SinkHelper = (IDMainCncDataEvents_SinkHelper)m_aEventSinkHelpers[index];
+					if (iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate == null || !iDMainCncDataEvents_SinkHelper.m_UpdatedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDMainCncDataEvents_SinkHelper.m_dwCookie);
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -808,9 +808,9 @@ namespace FXServer
 			}
 		}
 
-		public IDMainCncDataEvents_EventProvider(object a)
+		public IDMainCncDataEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDMainCncDataEvents_UpdatedEventHandler IDMainCncDataEvents_Event.Updated
@@ -885,7 +885,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint a = null;
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
 				147,
@@ -905,8 +905,8 @@ namespace FXServer
 				56,
 				33
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out a);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)a;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -914,7 +914,7 @@ namespace FXServer
 		/// This follows the same pattern: one sink and one cookie per handler, with the connection
 		/// point built on demand.
 		/// </summary>
-		public void add_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler a)
+		public void add_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -927,8 +927,8 @@ namespace FXServer
 				int pdwCookie = 0;
 				m_ConnectionPoint.Advise(iDReadEquivalentAddressEvents_SinkHelper, out pdwCookie);
 				iDReadEquivalentAddressEvents_SinkHelper.m_dwCookie = pdwCookie;
-				iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate = a;
-				m_aEventSinkHelpers.Add((object)iDReadEquivalentAddressEvents_SinkHelper);
+				iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate = handler;
+				m_aEventSinkHelpers.Add(iDReadEquivalentAddressEvents_SinkHelper);
 			}
 			finally
 			{
@@ -939,7 +939,7 @@ namespace FXServer
 		/// <summary>
 		/// Only the first sink whose delegate equals the argument is unadvised.
 		/// </summary>
-		public void remove_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler a)
+		public void remove_ValueChanged(IDReadEquivalentAddressEvents_ValueChangedEventHandler handler)
 		{
 			Monitor.Enter(this);
 			try
@@ -949,30 +949,30 @@ namespace FXServer
 					return;
 				}
 				int count = m_aEventSinkHelpers.Count;
-				int num = 0;
+				int index = 0;
 				if (0 >= count)
 				{
 					return;
 				}
 				while (true)
 				{
-					IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = (IDReadEquivalentAddressEvents_SinkHelper)m_aEventSinkHelpers[num];
-					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !((Delegate)iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate).Equals((object)a))
+					IDReadEquivalentAddressEvents_SinkHelper iDReadEquivalentAddressEvents_SinkHelper = (IDReadEquivalentAddressEvents_SinkHelper)m_aEventSinkHelpers[index];
+					if (iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate == null || !iDReadEquivalentAddressEvents_SinkHelper.m_ValueChangedDelegate.Equals(handler))
 					{
-						num++;
-						if (num >= count)
+						index++;
+						if (index >= count)
 						{
 							break;
 						}
 						continue;
 					}
-					m_aEventSinkHelpers.RemoveAt(num);
+					m_aEventSinkHelpers.RemoveAt(index);
 					m_ConnectionPoint.Unadvise(iDReadEquivalentAddressEvents_SinkHelper.m_dwCookie);
 					// Removing the only sink releases the connection point and nulls the list.
 					if (count <= 1)
 					{
 						if (Marshal.IsComObject(m_ConnectionPoint))
-							Marshal.ReleaseComObject((object)m_ConnectionPoint);
+							Marshal.ReleaseComObject(m_ConnectionPoint);
 						m_ConnectionPoint = null;
 						m_aEventSinkHelpers = null;
 					}
@@ -985,9 +985,9 @@ namespace FXServer
 			}
 		}
 
-		public IDReadEquivalentAddressEvents_EventProvider(object a)
+		public IDReadEquivalentAddressEvents_EventProvider(object container)
 		{
-			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)a;
+			m_ConnectionPointContainer = (System.Runtime.InteropServices.ComTypes.IConnectionPointContainer)container;
 		}
 
 		event IDReadEquivalentAddressEvents_ValueChangedEventHandler IDReadEquivalentAddressEvents_Event.ValueChanged
@@ -1018,11 +1018,11 @@ namespace FXServer
 		}
 	}
 
-	public delegate void IDDriveParameterEvents_ValueChangedEventHandler(object a, object b);
+	public delegate void IDDriveParameterEvents_ValueChangedEventHandler(object vtArrayIndex, object vtArrayValues);
 
-	public delegate void IDDriveParameterEvents_DriveParameterTableChangedEventHandler(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j);
+	public delegate void IDDriveParameterEvents_DriveParameterTableChangedEventHandler(int lHandle, short drive, object parameter, object value, object Destription, object Unit, object minValue, object maxValue, object Flag, object Resolution);
 
-	public delegate void IDDriveParameterEvents_ChangedParameterValueEventHandler(int a, int b, object c, object d, object e);
+	public delegate void IDDriveParameterEvents_ChangedParameterValueEventHandler(int lHandle, int parameter, object value, object minValue, object maxValue);
 
 	/// <summary>
 	/// One sink implements all eleven callbacks. Any callback whose delegate was never set is
@@ -1060,91 +1060,91 @@ namespace FXServer
 		/// Each callback below checks for null because a sink usually has only one of its eleven
 		/// delegates set.
 		/// </summary>
-		public void ValueChanged(object a, object b)
+		public void ValueChanged(object vtArrayIndex, object vtArrayValues)
 		{
 			if (m_ValueChangedDelegate != null)
 			{
-				m_ValueChangedDelegate(a, b);
+				m_ValueChangedDelegate(vtArrayIndex, vtArrayValues);
 			}
 		}
 
-		public void ParameterWritten(short a)
+		public void ParameterWritten(short errorCode)
 		{
 			if (m_ParameterWrittenDelegate != null)
 			{
-				m_ParameterWrittenDelegate(a);
+				m_ParameterWrittenDelegate(errorCode);
 			}
 		}
 
-		public void ParameterToMemWritten(short a)
+		public void ParameterToMemWritten(short errorCode)
 		{
 			if (m_ParameterToMemWrittenDelegate != null)
 			{
-				m_ParameterToMemWrittenDelegate(a);
+				m_ParameterToMemWrittenDelegate(errorCode);
 			}
 		}
 
-		public void ChangeStateWritten(short a)
+		public void ChangeStateWritten(short errorstatus)
 		{
 			if (m_ChangeStateWrittenDelegate != null)
 			{
-				m_ChangeStateWrittenDelegate(a);
+				m_ChangeStateWrittenDelegate(errorstatus);
 			}
 		}
 
-		public void DriveParameterTableChanged(int a, short b, object c, object d, object e, object f, object g, object h, object i, object j)
+		public void DriveParameterTableChanged(int lHandle, short drive, object parameter, object value, object Destription, object Unit, object minValue, object maxValue, object Flag, object Resolution)
 		{
 			if (m_DriveParameterTableChangedDelegate != null)
 			{
-				m_DriveParameterTableChangedDelegate(a, b, c, d, e, f, g, h, i, j);
+				m_DriveParameterTableChangedDelegate(lHandle, drive, parameter, value, Destription, Unit, minValue, maxValue, Flag, Resolution);
 			}
 		}
 
-		public void DriveParameterTableMatch(int a, int b)
+		public void DriveParameterTableMatch(int lHandle, int state)
 		{
 			if (m_DriveParameterTableMatchDelegate != null)
 			{
-				m_DriveParameterTableMatchDelegate(a, b);
+				m_DriveParameterTableMatchDelegate(lHandle, state);
 			}
 		}
 
-		public void DriveParameterTableCompleted(int a, int b)
+		public void DriveParameterTableCompleted(int lHandle, int errorCode)
 		{
 			if (m_DriveParameterTableCompletedDelegate != null)
 			{
-				m_DriveParameterTableCompletedDelegate(a, b);
+				m_DriveParameterTableCompletedDelegate(lHandle, errorCode);
 			}
 		}
 
-		public void ParameterWritten2(int a, int b)
+		public void ParameterWritten2(int lHandle, int errorCode)
 		{
 			if (m_ParameterWritten2Delegate != null)
 			{
-				m_ParameterWritten2Delegate(a, b);
+				m_ParameterWritten2Delegate(lHandle, errorCode);
 			}
 		}
 
-		public void ChangedParameterStored(int a, int b)
+		public void ChangedParameterStored(int lHandle, int errorCode)
 		{
 			if (m_ChangedParameterStoredDelegate != null)
 			{
-				m_ChangedParameterStoredDelegate(a, b);
+				m_ChangedParameterStoredDelegate(lHandle, errorCode);
 			}
 		}
 
-		public void ChangedParameterValue(int a, int b, object c, object d, object e)
+		public void ChangedParameterValue(int lHandle, int parameter, object value, object minValue, object maxValue)
 		{
 			if (m_ChangedParameterValueDelegate != null)
 			{
-				m_ChangedParameterValueDelegate(a, b, c, d, e);
+				m_ChangedParameterValueDelegate(lHandle, parameter, value, minValue, maxValue);
 			}
 		}
 
-		public void ParameterPercentCompleted(int a, int b)
+		public void ParameterPercentCompleted(int lHandle, int percent)
 		{
 			if (m_ParameterPercentCompletedDelegate != null)
 			{
-				m_ParameterPercentCompletedDelegate(a, b);
+				m_ParameterPercentCompletedDelegate(lHandle, percent);
 			}
 		}
 

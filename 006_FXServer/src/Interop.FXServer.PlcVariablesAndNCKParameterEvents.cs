@@ -13,18 +13,15 @@ namespace FXServer
         private void Init()
         {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pLocConnectionPoint;
-            object o;
             System.Guid guidSink;
             // These 16 bytes form the interface identifier the container is asked for. They must
             // match the sink interface that IDPlcVariablesEvents_SinkHelper implements, or
             // FindConnectionPoint cannot return the right point.
-            byte[] TempArray= new byte[16] {50, 138, 137, 215, 177, 174, 221, 68, 156, 254, 149, 12, 122, 157, 173, 107};
-            guidSink= new System.Guid(TempArray);
+            guidSink= new System.Guid(new byte[16] {50, 138, 137, 215, 177, 174, 221, 68, 156, 254, 149, 12, 122, 157, 173, 107});
             // If the container has no point for this identifier, the COM call fails and surfaces
             // as an exception, so neither field is assigned.
             m_ConnectionPointContainer.FindConnectionPoint(ref (guidSink),out(pLocConnectionPoint));
-            o=pLocConnectionPoint;
-            m_ConnectionPoint=((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(o));
+            m_ConnectionPoint=pLocConnectionPoint;
             // A fresh list replaces any earlier one. This is only reached after the previous list
             // was set to null by the last removal, so no live helpers are dropped here.
             m_aEventSinkHelpers= new System.Collections.ArrayList();
@@ -51,7 +48,7 @@ namespace FXServer
                 // Advise runs before the delegate is stored. An event arriving in that gap reaches
                 // a helper whose delegate is still null, and the sink's null check drops it rather
                 // than failing.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 // The cookie is kept on the helper because Unadvise in the remove method needs
                 // this exact value to drop this one connection.
                 helper.m_dwCookie=cookie;
@@ -71,10 +68,9 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
                 // The list is null before the first add and after the last removal, so removing in
                 // either state does nothing.
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -87,16 +83,14 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_SymbolsDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_SymbolsDelegate;
                             // Helpers created for other event kinds have a null Symbols slot, so
                             // they are skipped here even when the same delegate object is used for
                             // several kinds.
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 // The entry is taken out of the list before Unadvise. If Unadvise
                                 // throws, the helper is already gone and a retry will not find it.
@@ -113,7 +107,7 @@ namespace FXServer
                                 // point is released and both fields are nulled so that the next
                                 // add runs Init again.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -146,7 +140,7 @@ namespace FXServer
                 int cookie=0;
                 // The delegate is stored after Advise, so an early callback finds null and is
                 // ignored.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ReadVariablesChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -161,9 +155,8 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
                 // Does nothing when there was no add or when everything has already been removed.
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -174,13 +167,11 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ReadVariablesChangedDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ReadVariablesChangedDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -193,7 +184,7 @@ namespace FXServer
                                 // This was the last helper. Releasing here and nulling both fields
                                 // makes the next add start over through Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -223,7 +214,7 @@ namespace FXServer
                 int cookie=0;
                 // Advise comes before the delegate is stored. The sink's null check covers a
                 // callback that arrives in between.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_AbortReadVariablesDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -238,8 +229,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -250,13 +240,11 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_AbortReadVariablesDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_AbortReadVariablesDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -269,7 +257,7 @@ namespace FXServer
                                 // This was the last subscription of any kind, so the connection
                                 // point is released and the state is reset for a later Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -297,7 +285,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_VariablesWrittenDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -312,8 +300,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -324,13 +311,11 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_VariablesWrittenDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_VariablesWrittenDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -342,7 +327,7 @@ namespace FXServer
                                 // The list is now empty, so the point is released and both fields
                                 // are reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -369,7 +354,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_InvalidReadListDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -384,8 +369,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -396,13 +380,11 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_InvalidReadListDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_InvalidReadListDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -414,7 +396,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the next
                                 // add re-runs Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -442,7 +424,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_VariablesWritten2Delegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -457,8 +439,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -469,13 +450,11 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_VariablesWritten2Delegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_VariablesWritten2Delegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -487,7 +466,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and both
                                 // fields are reset together.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -514,7 +493,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ReadOnceVariablesChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -528,8 +507,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -540,13 +518,11 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ReadOnceVariablesChangedDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ReadOnceVariablesChangedDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -558,7 +534,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -585,7 +561,7 @@ namespace FXServer
                 IDPlcVariablesEvents_SinkHelper helper;
                 helper= new IDPlcVariablesEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ReadOnceInvalidReadListDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -599,8 +575,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -611,13 +586,11 @@ namespace FXServer
                         do
                         {
                             IDPlcVariablesEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDPlcVariablesEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ReadOnceInvalidReadListDelegate));
+                            helper=((IDPlcVariablesEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ReadOnceInvalidReadListDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -629,7 +602,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -842,15 +815,12 @@ namespace FXServer
         private void Init()
         {
             System.Runtime.InteropServices.ComTypes.IConnectionPoint pLocConnectionPoint;
-            object o;
             System.Guid guidSink;
             // These bytes form the identifier of the sink interface implemented by
             // IDNCKParameterEvents_SinkHelper. They must match it for the lookup to succeed.
-            byte[] TempArray= new byte[16] {225, 228, 75, 112, 208, 124, 200, 73, 152, 101, 158, 53, 46, 232, 213, 234};
-            guidSink= new System.Guid(TempArray);
+            guidSink= new System.Guid(new byte[16] {225, 228, 75, 112, 208, 124, 200, 73, 152, 101, 158, 53, 46, 232, 213, 234});
             m_ConnectionPointContainer.FindConnectionPoint(ref (guidSink),out(pLocConnectionPoint));
-            o=pLocConnectionPoint;
-            m_ConnectionPoint=((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(o));
+            m_ConnectionPoint=pLocConnectionPoint;
             m_aEventSinkHelpers= new System.Collections.ArrayList();
         }
         
@@ -871,7 +841,7 @@ namespace FXServer
                 int cookie=0;
                 // Advise runs before the delegate is set. Any callback in between hits the null
                 // check and is dropped.
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ValueChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -886,10 +856,9 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
                 // The list is null before any add and after the last remove, which makes this a
                 // no-op.
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -900,15 +869,13 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ValueChangedDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ValueChangedDelegate;
                             // Helpers for other events have a null ValueChanged slot and are
                             // passed over.
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 // The entry is removed from the list before Unadvise runs, so a
                                 // failing Unadvise still leaves the entry out of the list.
@@ -923,7 +890,7 @@ namespace FXServer
                                 // The last helper is gone, so the point is released and both
                                 // fields are reset so the next add calls Init.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -950,7 +917,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterWrittenDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -964,8 +931,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -976,13 +942,11 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterWrittenDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterWrittenDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -994,7 +958,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1022,7 +986,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ValueChanged2Delegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1037,8 +1001,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1049,13 +1012,11 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ValueChanged2Delegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ValueChanged2Delegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1067,7 +1028,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1094,7 +1055,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterStaticWrittenDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1108,8 +1069,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1120,13 +1080,11 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterStaticWrittenDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterStaticWrittenDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1138,7 +1096,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1165,7 +1123,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterTableValueChangedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1179,8 +1137,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1191,13 +1148,11 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterTableValueChangedDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterTableValueChangedDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1209,7 +1164,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;
@@ -1236,7 +1191,7 @@ namespace FXServer
                 IDNCKParameterEvents_SinkHelper helper;
                 helper= new IDNCKParameterEvents_SinkHelper();
                 int cookie=0;
-                m_ConnectionPoint.Advise(((object)(helper)),out(cookie));
+                m_ConnectionPoint.Advise(helper,out(cookie));
                 helper.m_dwCookie=cookie;
                 helper.m_ParameterTableCompletedDelegate=NewDelegate;
                 m_aEventSinkHelpers.Add(helper);
@@ -1250,8 +1205,7 @@ namespace FXServer
         {
             lock(this)
             {
-                object tempObject=((object)(m_aEventSinkHelpers));
-                if ((tempObject!=null))
+                if ((m_aEventSinkHelpers!=null))
                 {
                     int n;
                     int i;
@@ -1262,13 +1216,11 @@ namespace FXServer
                         do
                         {
                             IDNCKParameterEvents_SinkHelper helper;
-                            object tempCastObj;
                             object tempObject1;
-                            tempCastObj=m_aEventSinkHelpers[i];
-                            helper=((IDNCKParameterEvents_SinkHelper)(tempCastObj));
-                            tempObject1=((object)(helper.m_ParameterTableCompletedDelegate));
+                            helper=((IDNCKParameterEvents_SinkHelper)(m_aEventSinkHelpers[i]));
+                            tempObject1=helper.m_ParameterTableCompletedDelegate;
                             if (((tempObject1!=null)
-                                        && ((((System.Delegate)(tempObject1)).Equals(((object)(OldDelegate))))!=false)))
+                                        && ((((System.Delegate)(tempObject1)).Equals(OldDelegate))!=false)))
                             {
                                 m_aEventSinkHelpers.RemoveAt(i);
                                 m_ConnectionPoint.Unadvise(helper.m_dwCookie);
@@ -1280,7 +1232,7 @@ namespace FXServer
                                 // This was the last helper, so the point is released and the state
                                 // is reset.
                                 if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(((object)(m_ConnectionPoint)));
+                                    System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint= null;
                                 m_aEventSinkHelpers= null;
                                 break;

@@ -14,7 +14,7 @@ namespace FXServer
 		/// </summary>
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint val = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
 			System.Guid guid = new System.Guid(new byte[]
 			{
 				152,
@@ -37,8 +37,8 @@ namespace FXServer
 			// The container looks up the connection point by this interface id. A container that
 			// does not support it makes this call throw, so the add_ call that triggered Init
 			// fails.
-			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out val);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)val;
+			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -51,7 +51,7 @@ namespace FXServer
 		{
 			// All add_ and remove_ methods lock on this. Init, the list and the connection point
 			// therefore change under one lock.
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				// Connects lazily. A null connection point means either no handler was ever added
@@ -60,55 +60,55 @@ namespace FXServer
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
 				// The sink is advised before its delegate is set. An event that arrives in between
 				// finds a null delegate, and the sink ignores it.
-				m_ConnectionPoint.Advise((object)val, out num);
+				m_ConnectionPoint.Advise(helper, out cookie);
 				// Unadvise needs this cookie, so it is kept on the sink for removal.
-				val.m_dwCookie = num;
-				val.m_SamplingStartedDelegate = eventHandler;
+				helper.m_dwCookie = cookie;
+				helper.m_SamplingStartedDelegate = eventHandler;
 				// Advise has already succeeded when the sink is added to the list. If Advise
 				// throws, the sink is not added and no cookie is stored.
-				m_aEventSinkHelpers.Add((object)val);
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
 		public void remove_SamplingStarted(IDDriveOscilloscopeEvents_SamplingStartedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
 							// Only sinks created by add_SamplingStarted have this delegate set.
 							// Sinks for other events are skipped here, even if they wrap the same
 							// handler.
-							if (val.m_SamplingStartedDelegate != null && val.m_SamplingStartedDelegate.Equals((object)eventHandler))
+							if (helper.m_SamplingStartedDelegate != null && helper.m_SamplingStartedDelegate.Equals(eventHandler))
 							{
 								// The sink leaves the list before Unadvise runs. If Unadvise
 								// throws, the sink is already gone from the list and its cookie is
 								// lost.
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								// count was read before RemoveAt, so a value of 1 means the list
 								// is now empty. The connection point is then released and both
 								// fields are nulled, so the next add_ call runs Init again.
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
@@ -120,8 +120,8 @@ namespace FXServer
 							// If no sink matches, the loop runs past the last index and the call
 							// changes nothing. A null list, for example before any add_ or after
 							// the last remove, is skipped as well.
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -131,7 +131,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -141,23 +141,23 @@ namespace FXServer
 		/// </summary>
 		public void add_SamplingStopped(IDDriveOscilloscopeEvents_SamplingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_SamplingStoppedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_SamplingStoppedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -166,34 +166,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_SamplingStopped(IDDriveOscilloscopeEvents_SamplingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_SamplingStoppedDelegate != null && val.m_SamplingStoppedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_SamplingStoppedDelegate != null && helper.m_SamplingStoppedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -203,7 +203,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -213,23 +213,23 @@ namespace FXServer
 		/// </summary>
 		public void add_ConfigSetupFinished(IDDriveOscilloscopeEvents_ConfigSetupFinishedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_ConfigSetupFinishedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ConfigSetupFinishedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -238,34 +238,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_ConfigSetupFinished(IDDriveOscilloscopeEvents_ConfigSetupFinishedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupFinishedDelegate != null && val.m_ConfigSetupFinishedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ConfigSetupFinishedDelegate != null && helper.m_ConfigSetupFinishedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -275,7 +275,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -285,23 +285,23 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingStarted(IDDriveOscilloscopeEvents_RecordingStartedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingStartedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingStartedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -310,34 +310,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingStarted(IDDriveOscilloscopeEvents_RecordingStartedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingStartedDelegate != null && val.m_RecordingStartedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingStartedDelegate != null && helper.m_RecordingStartedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -347,7 +347,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -357,23 +357,23 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingStopped(IDDriveOscilloscopeEvents_RecordingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingStoppedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingStoppedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -382,34 +382,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingStopped(IDDriveOscilloscopeEvents_RecordingStoppedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingStoppedDelegate != null && val.m_RecordingStoppedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingStoppedDelegate != null && helper.m_RecordingStoppedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -419,7 +419,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -429,23 +429,23 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingCompleted(IDDriveOscilloscopeEvents_RecordingCompletedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingCompletedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingCompletedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -454,34 +454,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingCompleted(IDDriveOscilloscopeEvents_RecordingCompletedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingCompletedDelegate != null && val.m_RecordingCompletedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingCompletedDelegate != null && helper.m_RecordingCompletedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -491,7 +491,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -501,23 +501,23 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingValueChanged(IDDriveOscilloscopeEvents_RecordingValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingValueChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingValueChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -526,34 +526,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingValueChanged(IDDriveOscilloscopeEvents_RecordingValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingValueChangedDelegate != null && val.m_RecordingValueChangedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingValueChangedDelegate != null && helper.m_RecordingValueChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -563,7 +563,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -573,23 +573,23 @@ namespace FXServer
 		/// </summary>
 		public void add_MeasurePointListChanged(IDDriveOscilloscopeEvents_MeasurePointListChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_MeasurePointListChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_MeasurePointListChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -598,34 +598,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_MeasurePointListChanged(IDDriveOscilloscopeEvents_MeasurePointListChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_MeasurePointListChangedDelegate != null && val.m_MeasurePointListChangedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_MeasurePointListChangedDelegate != null && helper.m_MeasurePointListChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -635,7 +635,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -645,23 +645,23 @@ namespace FXServer
 		/// </summary>
 		public void add_RecordingFailed(IDDriveOscilloscopeEvents_RecordingFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_RecordingFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_RecordingFailedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -670,34 +670,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_RecordingFailed(IDDriveOscilloscopeEvents_RecordingFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_RecordingFailedDelegate != null && val.m_RecordingFailedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_RecordingFailedDelegate != null && helper.m_RecordingFailedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -707,7 +707,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -717,23 +717,23 @@ namespace FXServer
 		/// </summary>
 		public void add_MeasurePointListFailed(IDDriveOscilloscopeEvents_MeasurePointListFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_MeasurePointListFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_MeasurePointListFailedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -742,34 +742,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_MeasurePointListFailed(IDDriveOscilloscopeEvents_MeasurePointListFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_MeasurePointListFailedDelegate != null && val.m_MeasurePointListFailedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_MeasurePointListFailedDelegate != null && helper.m_MeasurePointListFailedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -779,7 +779,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -789,23 +789,23 @@ namespace FXServer
 		/// </summary>
 		public void add_ConfigSetupChanged(IDDriveOscilloscopeEvents_ConfigSetupChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_ConfigSetupChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ConfigSetupChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -814,34 +814,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_ConfigSetupChanged(IDDriveOscilloscopeEvents_ConfigSetupChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupChangedDelegate != null && val.m_ConfigSetupChangedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ConfigSetupChangedDelegate != null && helper.m_ConfigSetupChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -851,7 +851,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -861,23 +861,23 @@ namespace FXServer
 		/// </summary>
 		public void add_ConfigSetupFailed(IDDriveOscilloscopeEvents_ConfigSetupFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDDriveOscilloscopeEvents_SinkHelper val = new IDDriveOscilloscopeEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_ConfigSetupFailedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDDriveOscilloscopeEvents_SinkHelper helper = new IDDriveOscilloscopeEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ConfigSetupFailedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -886,34 +886,34 @@ namespace FXServer
 		/// </summary>
 		public void remove_ConfigSetupFailed(IDDriveOscilloscopeEvents_ConfigSetupFailedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDDriveOscilloscopeEvents_SinkHelper val = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ConfigSetupFailedDelegate != null && val.m_ConfigSetupFailedDelegate.Equals((object)eventHandler))
+							IDDriveOscilloscopeEvents_SinkHelper helper = (IDDriveOscilloscopeEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ConfigSetupFailedDelegate != null && helper.m_ConfigSetupFailedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -923,7 +923,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -1031,7 +1031,7 @@ namespace FXServer
 		public void Dispose()
 		{
 			Cleanup();
-			System.GC.SuppressFinalize((object)this);
+			System.GC.SuppressFinalize(this);
 		}
 	}
 }
@@ -1082,7 +1082,7 @@ namespace FXServer
 
 		private void Init()
 		{
-			System.Runtime.InteropServices.ComTypes.IConnectionPoint val = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
+			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = default(System.Runtime.InteropServices.ComTypes.IConnectionPoint);
 			System.Guid guid = new System.Guid(new byte[]
 			{
 				221,
@@ -1102,8 +1102,8 @@ namespace FXServer
 				118,
 				49
 			});
-			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out val);
-			m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)(object)val;
+			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out connectionPoint);
+			m_ConnectionPoint = connectionPoint;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 
@@ -1113,23 +1113,23 @@ namespace FXServer
 		/// </summary>
 		public void add_ValueChanged(IDReadNCKSymbolicVariablesEvents_ValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_ConnectionPoint == null)
 				{
 					Init();
 				}
-				IDReadNCKSymbolicVariablesEvents_SinkHelper val = new IDReadNCKSymbolicVariablesEvents_SinkHelper();
-				int num = default(int);
-				m_ConnectionPoint.Advise((object)val, out num);
-				val.m_dwCookie = num;
-				val.m_ValueChangedDelegate = eventHandler;
-				m_aEventSinkHelpers.Add((object)val);
+				IDReadNCKSymbolicVariablesEvents_SinkHelper helper = new IDReadNCKSymbolicVariablesEvents_SinkHelper();
+				int cookie = default(int);
+				m_ConnectionPoint.Advise(helper, out cookie);
+				helper.m_dwCookie = cookie;
+				helper.m_ValueChangedDelegate = eventHandler;
+				m_aEventSinkHelpers.Add(helper);
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -1139,36 +1139,36 @@ namespace FXServer
 		/// </summary>
 		public void remove_ValueChanged(IDReadNCKSymbolicVariablesEvents_ValueChangedEventHandler eventHandler)
 		{
-			System.Threading.Monitor.Enter((object)this);
+			System.Threading.Monitor.Enter(this);
 			try
 			{
 				if (m_aEventSinkHelpers != null)
 				{
 					int count = m_aEventSinkHelpers.Count;
-					int num = 0;
+					int index = 0;
 					if (0 < count)
 					{
 						while (true)
 						{
-							IDReadNCKSymbolicVariablesEvents_SinkHelper val = (IDReadNCKSymbolicVariablesEvents_SinkHelper)m_aEventSinkHelpers[num];
-							if (val.m_ValueChangedDelegate != null && val.m_ValueChangedDelegate.Equals((object)eventHandler))
+							IDReadNCKSymbolicVariablesEvents_SinkHelper helper = (IDReadNCKSymbolicVariablesEvents_SinkHelper)m_aEventSinkHelpers[index];
+							if (helper.m_ValueChangedDelegate != null && helper.m_ValueChangedDelegate.Equals(eventHandler))
 							{
-								m_aEventSinkHelpers.RemoveAt(num);
-								m_ConnectionPoint.Unadvise(val.m_dwCookie);
+								m_aEventSinkHelpers.RemoveAt(index);
+								m_ConnectionPoint.Unadvise(helper.m_dwCookie);
 								// count is the size before RemoveAt, so 1 here means no sinks
 								// remain.
 								if (count <= 1)
 								{
 									if (System.Runtime.InteropServices.Marshal.IsComObject(m_ConnectionPoint))
-										System.Runtime.InteropServices.Marshal.ReleaseComObject((object)m_ConnectionPoint);
+										System.Runtime.InteropServices.Marshal.ReleaseComObject(m_ConnectionPoint);
 									m_ConnectionPoint = null;
 									m_aEventSinkHelpers = null;
 									break;
 								}
 								break;
 							}
-							num++;
-							if (num >= count)
+							index++;
+							if (index >= count)
 							{
 								break;
 							}
@@ -1178,7 +1178,7 @@ namespace FXServer
 			}
 			finally
 			{
-				System.Threading.Monitor.Exit((object)this);
+				System.Threading.Monitor.Exit(this);
 			}
 		}
 
@@ -1211,7 +1211,7 @@ namespace FXServer
 		public void Dispose()
 		{
 			Cleanup();
-			System.GC.SuppressFinalize((object)this);
+			System.GC.SuppressFinalize(this);
 		}
 	}
 }
