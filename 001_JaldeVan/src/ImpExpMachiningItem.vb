@@ -47,13 +47,13 @@ Public Class ImpExpMachiningItem
                     Select Case MessageBox.Show(OblanorUILib.OblanorInterface.OblanorMsg(31453), "", MessageBoxButton.YesNoCancel)
                         ' SI
                         Case MessageBoxResult.Yes
-                            m_ChangeName = False
+                            ChangeName = False
                             m_Active = True
 
                             ' NO
                         Case MessageBoxResult.No
                             MessageBox.Show(OblanorUILib.OblanorInterface.OblanorMsg(31454), "", MessageBoxButton.OK)
-                            m_ChangeName = True
+                            ChangeName = True
                             m_Active = True
 
                             ' ESCI
@@ -68,7 +68,7 @@ Public Class ImpExpMachiningItem
                 End If
             Else
                 ' Deactivating always clears the rename.
-                m_ChangeName = False
+                ChangeName = False
                 m_Active = False
             End If
 
