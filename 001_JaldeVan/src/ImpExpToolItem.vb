@@ -56,6 +56,7 @@ Public Class ImpExpToolItem
                 m_ChangeName = False
                 m_Active = False
             End If
+            NotifyPropertyChanged("Name")
             ' Runs on every assignment, even when the value did not change, so the OK button state
             ' is recomputed each time.
             If Not IsNothing(m_delEnableOkBtn) Then m_delEnableOkBtn.Invoke()
