@@ -98,7 +98,7 @@ Public Class MachineAxis
     ''' </summary>
     Friend Sub SetValue(ByVal value As String)
         m_Value = value
-        NotifyPropertyChanged("value")
+        NotifyPropertyChanged("Value")
     End Sub
 
     '----------------------------------
