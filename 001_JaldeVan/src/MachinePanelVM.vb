@@ -30,9 +30,10 @@ Public Class MachinePanelVM : Inherits VMBase
             ' Reselecting the same instance returns early, so OblanorSetCurrMachine is not called
             ' again.
             If value Is m_SelectedMachine Then Return
-            ' The selection changes only when OblanorSetCurrMachine returns True. On False the
-            ' field keeps the previous machine and no notification is raised.
-            If OblanorUILib.OblanorInterface.OblanorSetCurrMachine(value.Name) = False Then Return
+            ' A machine is selected only when OblanorSetCurrMachine returns True; clearing the selection
+            ' to nothing is always accepted. On False the field keeps the previous machine and no
+            ' notification is raised.
+            If value IsNot Nothing AndAlso OblanorUILib.OblanorInterface.OblanorSetCurrMachine(value.Name) = False Then Return
             m_SelectedMachine = value
             ' Notification comes only after the switch has been accepted.
             NotifyPropertyChanged("SelectedMachine")
