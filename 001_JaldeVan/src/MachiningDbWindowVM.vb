@@ -1296,7 +1296,7 @@ Public Class MachiningDbWindowVM
         MachiningTreeViewItem.m_delRemoveMachining = AddressOf RemoveMachining
         ' Tree items call back into this instance through these Shared delegates. Removal,
         ' read-only marking, button state, page refresh and selected-item lookup all run here.
-        ' CloseMachiningsDb clears the first four.
+        ' CloseMachiningsDb clears them all.
         MachiningTreeViewItem.m_delErrorOnMachining = AddressOf ErrorOnMachining
         MachiningTreeViewItem.m_delIsEnabledBtns = AddressOf IsEnabledBtns
         FamilyMachiningTreeViewItem.m_delIsEnabledBtns = AddressOf IsEnabledBtns
@@ -1421,8 +1421,8 @@ Public Class MachiningDbWindowVM
         For Each MachiningFamily In MachiningFamilies
             ' Ricerca della macrotecnologia nell'albero utensili. Se non esiste viene creata.
             Dim MachFamily = New FamilyMachiningTreeViewItem(MachiningFamily.Name, MachiningFamily.Id, Nothing)
-            ' A family is matched by MachiningType. When one exists, MachFamily is not added, yet
-            ' it is still passed below as the parent of the new items.
+            ' A family is matched by MachiningType. When one exists, MachFamily is not added, and
+            ' the family already in the tree is passed below as the parent of the new items.
             If IsNothing(MachiningsList.FirstOrDefault(Function(MachiningFamilyToFind) MachiningFamilyToFind.MachiningType = MachFamily.MachiningType)) Then
                 MachiningsList.Insert(FamilyPos, MachFamily)
             End If
@@ -1458,7 +1458,7 @@ Public Class MachiningDbWindowVM
                     ' first because the read applies to it.
                     OblanorMdbGetCurrMachiningParam(MachiningParamToolId, DefaultTool)
                     ' Inserimento della tecnologia nell'albero
-                    MachiningsList(FamilyPos).Items.Insert(MachiningPos, New MachiningTreeViewItem(MachiningName, MachiningFamily.Id, ToolDbUtility.IsToolInDb(DefaultTool), MachFamily))
+                    MachiningsList(FamilyPos).Items.Insert(MachiningPos, New MachiningTreeViewItem(MachiningName, MachiningFamily.Id, ToolDbUtility.IsToolInDb(DefaultTool), MachiningsList(FamilyPos)))
                 End If
                 ' Tecnologia successiva
                 MachiningPos += 1
@@ -1935,6 +1935,7 @@ Public Class MachiningDbWindowVM
                 ' Returns without raising OnCloseWindow, so the dialog stays open and the
                 ' delegates stay wired.
                 MessageBox.Show(OblanorMsg(31410), OblanorMsg(31126))
+                m_bActive = True
                 Return
             End If
         End If
@@ -1958,6 +1959,9 @@ Public Class MachiningDbWindowVM
         MachiningTreeViewItem.m_delErrorOnMachining = Nothing
         MachiningTreeViewItem.m_delIsEnabledBtns = Nothing
         FamilyMachiningTreeViewItem.m_delIsEnabledBtns = Nothing
+        MachiningTreeViewItem.m_delNotifyPropertyChanged = Nothing
+        FamilyMachiningTreeViewItem.m_delNotifyPropertyChanged = Nothing
+        MachiningTreeViewItem.m_delGetSelectedMachining = Nothing
         ' Always True, including when Control skipped every save.
         RaiseEvent OnCloseWindow(True)
     End Sub
