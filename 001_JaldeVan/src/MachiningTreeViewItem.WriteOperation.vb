@@ -744,11 +744,10 @@ Partial Public Class MachiningTreeViewItem
                         m_NotesList.Add(New NoteListBoxItem(iLine, fields(0), fields(1), TempCombo))
 
                         For Each cItem As ComboParameter In TempCombo
-                            ' The stored value is matched by substring against each option's
-                            ' Index text, and a later match replaces an earlier one. With a
-                            ' value of "12", the options indexed 1, 2 and 12 all match, and
-                            ' the last of them in the list is selected.
-                            If liInputs_notesVal(j).Contains(cItem.Index.ToString()) Then
+                            ' The stored value must equal an option's Index text, ignoring
+                            ' surrounding spaces. With a value of "12", only the option
+                            ' indexed 12 is selected.
+                            If liInputs_notesVal(j).Trim() = cItem.Index.ToString().Trim() Then
                                 m_NotesList(m_NotesList.Count - 1).SelKeyValue = cItem
                             End If
                         Next
