@@ -352,10 +352,10 @@ Partial Public Class MachiningTreeViewItem
 					OblanorMdbGetCurrMachiningParam(MachiningParamTabDist, dPrevTabDist)
 					StringConversion.StringToLen(value, dCurrTabDist)
 					m_IsModifiedTabDist = Math.Abs(dCurrTabDist - dPrevTabDist) > 0.01
-					' The forced error here needs m_LeaveTab and none of these:
-					' GetValidationError("TabDist") True, GetValidationError("TabLen") False, or
+					' The forced error here needs m_LeaveTab and any of these:
+					' GetValidationError("TabDist") False, GetValidationError("TabLen") False, or
 					' non-numeric text. This result depends on TabLen as well as TabDist.
-					If m_LeaveTab AndAlso Not (GetValidationError("TabDist") Or Not GetValidationError("TabLen") Or GetNonNumericTextBox(m_TabDist)) Then
+					If m_LeaveTab AndAlso (Not GetValidationError("TabDist") Or Not GetValidationError("TabLen") Or GetNonNumericTextBox(m_TabDist)) Then
 						m_delErrorOnMachining(True)
 						m_delIsEnabledBtns(False, False, True)
 					Else
@@ -369,7 +369,7 @@ Partial Public Class MachiningTreeViewItem
 					OblanorGetMachiningParam(ParamEC.TabDist, dTabDist)
 					StringConversion.StringToLen(value, dCurrTabDist1)
 					m_IsModifiedTabDist = Math.Abs(dCurrTabDist1 - dTabDist) > 0.01
-					If m_LeaveTab AndAlso Not (GetValidationError("TabDist") Or Not GetValidationError("TabLen") Or GetNonNumericTextBox(m_TabDist)) Then
+					If m_LeaveTab AndAlso (Not GetValidationError("TabDist") Or Not GetValidationError("TabLen") Or GetNonNumericTextBox(m_TabDist)) Then
 						' Outside EDIT_LEAD_OUT the same combined TabDist and TabLen rule decides
 						' m_ErrorOnOperation.
 						RaiseEvent m_ErrorOnOperation(True)
@@ -451,7 +451,7 @@ Partial Public Class MachiningTreeViewItem
 					Dim dTabAngle As Double = 0
 					Dim dCurrTabAngle1 As Double = 0
 					OblanorGetMachiningParam(ParamEC.TabAngle, dTabAngle)
-					StringConversion.StringToLen(value, dCurrTabAngle1)
+					StringConversion.StringToDouble(value, dCurrTabAngle1)
 					m_IsModifiedTabAngle = Math.Abs(dCurrTabAngle1 - dTabAngle) > 0.01
 					If m_LeaveTab AndAlso (Not GetValidationError("TabAngle") Or GetNonNumericTextBox(m_TabAngle)) Then
 						RaiseEvent m_ErrorOnOperation(True)
