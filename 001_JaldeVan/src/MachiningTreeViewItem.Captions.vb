@@ -303,10 +303,16 @@ Partial Public Class MachiningTreeViewItem
 					' With an empty NotesList the duplicate check is skipped and the note is
 					' always added.
 					If m_NotesList.Count > 0 Then
-						' Only the first note's Description is compared. A match leaves
+						' Every note's Description is compared. A match leaves
 						' NotesList unchanged, but the entry is still removed from the combo
 						' below.
-						If m_NotesList(nIndex).Description = m_SelNoteItemCombo.Description Then
+						Dim bDuplicate As Boolean = False
+						For nNote As Integer = 0 To m_NotesList.Count - 1
+							If m_NotesList(nNote).Description = m_SelNoteItemCombo.Description Then
+								bDuplicate = True
+							End If
+						Next
+						If bDuplicate Then
 							Exit For
 						End If
 					End If
