@@ -315,6 +315,8 @@ Partial Public Class MachiningTreeViewItem
                 ' same entry is tried against the next material.
                 For Each mat In m_MaterialList
 
+                    If iSystemIndex >= splitSystemNotes.Length Then Exit For
+
                     Dim currentItemValue As String = splitSystemNotes(iSystemIndex)
 
                     Dim splitCurrentItemValue As String() = currentItemValue.Split(",".ToCharArray)
@@ -361,6 +363,8 @@ Partial Public Class MachiningTreeViewItem
                 ' Same ordered matching as the water-jet branch, but the first field is only the
                 ' material id, for example "3,2.00,40.00".
                 For Each mat In m_MaterialList
+
+                    If iSystemIndex >= splitSystemNotes.Length Then Exit For
 
                     Dim currentItemValue As String = splitSystemNotes(iSystemIndex)
 
