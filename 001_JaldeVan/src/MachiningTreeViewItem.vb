@@ -341,7 +341,10 @@ Partial Public Class MachiningTreeViewItem
 				' the change is applied.
 				If m_MatType = MaterialType.WOOD AndAlso Not IsNothing(OscEnable) AndAlso OscEnable Then
 					Dim oscMess As MessageBoxResult = MessageBox.Show(String.Format(OblanorMsg(31419), OblanorMsg(31252), OblanorMsg(31382)), OblanorMsg(31614), MessageBoxButton.YesNo, MessageBoxImage.Question)
-					If Not oscMess = MessageBoxResult.Yes Then Return
+					If Not oscMess = MessageBoxResult.Yes Then
+						NotifyPropertyChanged("LeaveTab")
+						Return
+					End If
 					OscEnable = Not OscEnable
 				End If
 				m_LeaveTab = value
