@@ -144,13 +144,16 @@ Public Class MapiMailMessage
             _manualResetEvent.Set()
 
             ' Send the mail with the Simple Mail API call.
-            Dim errorCode As Integer = MAPIHelperInterop.MAPISendMail(IntPtr.Zero, IntPtr.Zero, message, 8, 0)
-
-            If _files.Count > 0 Then
-                ' Uses message.FileCount, so it frees exactly the descriptors
-                ' _AllocAttachments wrote.
-                _DeallocFiles(message)
-            End If
+            Dim errorCode As Integer
+            Try
+                errorCode = MAPIHelperInterop.MAPISendMail(IntPtr.Zero, IntPtr.Zero, message, 8, 0)
+            Finally
+                If _files.Count > 0 Then
+                    ' Uses message.FileCount, so it frees exactly the descriptors
+                    ' _AllocAttachments wrote.
+                    _DeallocFiles(message)
+                End If
+            End Try
 
             m_ErrorCode = errorCode
 
