@@ -224,6 +224,7 @@ Partial Public Class OblanorColorPickerVM
             Dim SelColor = ColorConverter.ConvertFromString(m_Hexadecimal)
             Dim newColor = CType(SelColor, Color)
 
+            m_Fill = New SolidColorBrush(newColor)
             SetCurrColorFill(newColor)
             NotifyPropertyChanged("Fill")
             NotifyPropertyChanged("Hexadecimal")
@@ -246,7 +247,9 @@ Partial Public Class OblanorColorPickerVM
         Set(ByVal value As String)
             ' The 0 to 255 check keeps CByte below from overflowing. A fractional value such as
             ' 12.5 is rounded by CByte.
-            If StringConversion.StringToDouble(value, m_Red) = True And m_Red >= 0 And m_Red <= 255 Then
+            Dim dRed As Double
+            If StringConversion.StringToDouble(value, dRed) = True And dRed >= 0 And dRed <= 255 Then
+                m_Red = dRed
                 UpdateColor(CType(m_Red, Double))
                 m_Fill = New SolidColorBrush(Color.FromRgb(CByte(m_Red), CByte(m_Green), CByte(m_Blue)))
                 SetCurrColorFill(m_Fill.Color)
@@ -276,7 +279,8 @@ Partial Public Class OblanorColorPickerVM
 
         Set(ByVal value As String)
 
-            If StringConversion.StringToDouble(value, m_Green) = True And m_Green >= 0 And m_Green <= 255 Then
+            Dim dGreen As Double
+            If StringConversion.StringToDouble(value, dGreen) = True And dGreen >= 0 And dGreen <= 255 Then
                 UpdateColor(CType(value, Double))
                 m_Green = CType(value, Double)
                 m_Fill = New SolidColorBrush(Color.FromRgb(CByte(m_Red), CByte(m_Green), CByte(m_Blue)))
@@ -302,7 +306,8 @@ Partial Public Class OblanorColorPickerVM
 
         Set(ByVal value As String)
 
-            If StringConversion.StringToDouble(value, m_Blue) = True And m_Blue >= 0 And m_Blue <= 255 Then
+            Dim dBlue As Double
+            If StringConversion.StringToDouble(value, dBlue) = True And dBlue >= 0 And dBlue <= 255 Then
                 UpdateColor(CType(value, Double))
                 m_Blue = CType(value, Double)
                 m_Fill = New SolidColorBrush(Color.FromRgb(CByte(m_Red), CByte(m_Green), CByte(m_Blue)))
