@@ -229,7 +229,7 @@ Public Class OblanorFloatingPanel
         Dim i As Integer = 0
         While i <= Items.Count - 1
             Dim item As FrameworkElement = TryCast(Items(i), FrameworkElement)
-            If DirectCast(item.GetValue(IsInPopUpProperty), Boolean) Then
+            If item IsNot Nothing AndAlso m_PopUpStackPanel IsNot Nothing AndAlso DirectCast(item.GetValue(IsInPopUpProperty), Boolean) Then
                 ' The item leaves Items before it is added to Children, since an element can have
                 ' only one logical parent.
                 Items.Remove(item)
@@ -239,7 +239,7 @@ Public Class OblanorFloatingPanel
             End If
         End While
         ' With no popup items, the extender button is hidden.
-        If m_PopUpStackPanel.Children.Count = 0 Then
+        If m_btn_Extender IsNot Nothing AndAlso (m_PopUpStackPanel Is Nothing OrElse m_PopUpStackPanel.Children.Count = 0) Then
             m_btn_Extender.Visibility = Windows.Visibility.Collapsed
         End If
     End Sub
