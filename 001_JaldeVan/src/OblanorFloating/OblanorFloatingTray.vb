@@ -15,6 +15,8 @@ Public Class OblanorFloatingTray
 
     Private m_TrayWindow As Window
 
+    Private m_SizeSource As Window
+
     Public ReadOnly Property TrayWindow() As Window
         Get
             Return m_TrayWindow
@@ -36,6 +38,7 @@ Public Class OblanorFloatingTray
         ' Owner comes from the manager's ParentWindow, which the manager assigns in its own Loaded
         ' handler.
         Me.m_FloatingManager = Utility.FindAncestor(Of OblanorFloatingManager)(Me)
+        If Me.m_TrayWindow IsNot Nothing Then Me.m_TrayWindow.Close()
         Me.m_TrayWindow = New Window With {.ResizeMode = ResizeMode.NoResize,
                                            .ShowInTaskbar = False,
                                            .WindowStyle = WindowStyle.None,
@@ -53,8 +56,20 @@ Public Class OblanorFloatingTray
         Me.m_TrayWindow.Show()
         ' Only the parent window's SizeChanged is wired here. Moving the tray window relies on
         ' callers invoking Me_LocationChanged.
-        AddHandler Me.m_FloatingManager.ParentWindow.SizeChanged, AddressOf Me_DimensionChanged
+        Me.m_SizeSource = Me.m_FloatingManager.ParentWindow
+        AddHandler Me.m_SizeSource.SizeChanged, AddressOf ParentWindow_SizeChanged
         'distribuisce i povery su dimensionchanged le dimensioni devono essere bloccate
+        Me_DimensionChanged()
+    End Sub
+
+    Private Sub Me_Unloaded(sender As Object, e As System.Windows.RoutedEventArgs) Handles MyBase.Unloaded
+        If Me.m_SizeSource IsNot Nothing Then
+            RemoveHandler Me.m_SizeSource.SizeChanged, AddressOf ParentWindow_SizeChanged
+            Me.m_SizeSource = Nothing
+        End If
+    End Sub
+
+    Private Sub ParentWindow_SizeChanged(sender As Object, e As SizeChangedEventArgs)
         Me_DimensionChanged()
     End Sub
 
