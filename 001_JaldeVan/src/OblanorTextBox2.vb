@@ -350,10 +350,10 @@ Public Class OblanorTextBox2
     '---------------------------------------------
     Public Property Padding As Int32
         Get
-            Return GetValue(OblanorTextBox2.PaddingProperty)
+            Return CInt(CType(GetValue(OblanorTextBox2.PaddingProperty), Thickness).Left)
         End Get
         Set(value As Int32)
-            SetValue(OblanorTextBox2.PaddingProperty, value)
+            SetValue(OblanorTextBox2.PaddingProperty, New Thickness(value))
         End Set
     End Property
     '---------------------------------------------
