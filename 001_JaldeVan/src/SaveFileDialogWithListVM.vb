@@ -195,7 +195,7 @@ Public Class SaveFileDialogWithListVM
         ' if filename isn't nullorwhitespace the name is assigned 
         If Not String.IsNullOrWhiteSpace(m_FileName) Then
             ' A blank FileName leaves any name already typed.
-            m_WriteFileName = m_FileName
+            m_WriteFileName = If(IsFolder, Path.GetFileName(m_FileName), Path.GetFileNameWithoutExtension(m_FileName))
         End If
         NotifyPropertyChanged("WriteFileName")
 
@@ -267,7 +267,7 @@ Public Class SaveFileDialogWithListVM
                 ' FileName may be a full path or a name relative to Directory, while the list
                 ' holds full paths.
                 If m_FileList.Contains(m_FileName) Then : SelectedFile = m_FileName
-                ElseIf m_FileList.Contains(m_sDirectory & "\" & m_FileName) Then : SelectedFile = m_sDirectory & "\" & m_FileName
+                ElseIf m_FileList.Contains(Path.Combine(m_sDirectory, m_FileName)) Then : SelectedFile = Path.Combine(m_sDirectory, m_FileName)
                 End If
             Else
                 ' An exact path match is still required, so a FileName without extension selects
@@ -276,8 +276,8 @@ Public Class SaveFileDialogWithListVM
                     Dim sCurrPath As String = m_FileList(i)
                     If sCurrPath = m_FileName Then
                         SelectedFile = m_FileName
-                    ElseIf sCurrPath = (m_sDirectory & "\" & m_FileName) Then
-                        SelectedFile = m_sDirectory & "\" & m_FileName
+                    ElseIf sCurrPath = Path.Combine(m_sDirectory, m_FileName) Then
+                        SelectedFile = Path.Combine(m_sDirectory, m_FileName)
                     End If
                 Next
             End If
