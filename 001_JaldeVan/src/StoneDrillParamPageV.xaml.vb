@@ -875,7 +875,7 @@ Partial Public Class StoneDrillParamPageV
         Return DirectCast(element.GetValue(HeaderVisibilityProperty), DataGridHeadersVisibility)
     End Function
     ''' <summary> Gets or sets <seealso cref="StoneDrillParamPageV"/>'s HeaderVisibility.</summary>
-    Public Shared Sub SetHeaderVisibility(element As WaterjettingParamPageV, value As DataGridHeadersVisibility)
+    Public Shared Sub SetHeaderVisibility(element As StoneDrillParamPageV, value As DataGridHeadersVisibility)
         element.SetValue(HeaderVisibilityProperty, value)
     End Sub
     ''' <summary> Gets or sets <seealso cref="StoneDrillParamPageV"/>'s HeaderVisibility.</summary>
