@@ -903,7 +903,7 @@ Public Class StoneMillParamPageV
     Public Shared Function GetHeaderVisibility(element As StoneMillParamPageV) As DataGridHeadersVisibility
         Return element.GetValue(HeaderVisibilityProperty)
     End Function
-    Public Shared Sub SetHeaderVisibility(element As WaterjettingParamPageV, value As DataGridHeadersVisibility)
+    Public Shared Sub SetHeaderVisibility(element As StoneMillParamPageV, value As DataGridHeadersVisibility)
         element.SetValue(HeaderVisibilityProperty, value)
     End Sub
     Public Property HeaderVisibility As DataGridHeadersVisibility
