@@ -1026,7 +1026,7 @@ DependencyProperty.RegisterAttached("BackgroundDataGridRow", GetType(Brush), Get
     Public Shared Function GetHeaderVisibility(element As StoneSawParamPageV) As DataGridHeadersVisibility
         Return DirectCast(element.GetValue(HeaderVisibilityProperty), DataGridHeadersVisibility)
     End Function
-    Public Shared Sub SetHeaderVisibility(element As WaterjettingParamPageV, value As DataGridHeadersVisibility)
+    Public Shared Sub SetHeaderVisibility(element As StoneSawParamPageV, value As DataGridHeadersVisibility)
         element.SetValue(HeaderVisibilityProperty, value)
     End Sub
     Public Property HeaderVisibility() As DataGridHeadersVisibility
