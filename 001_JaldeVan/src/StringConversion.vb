@@ -51,8 +51,11 @@ Public Module StringConversion
         If Not StringToDouble(sVal, dVal) Then
             Return False
         End If
-        ' CInt rounds half to even (2.5 gives 2, 3.5 gives 4) and throws OverflowException
-        ' outside the Integer range.
+        ' CInt rounds half to even (2.5 gives 2, 3.5 gives 4); values outside the Integer
+        ' range, or not a number, make the parse fail.
+        If Double.IsNaN(dVal) OrElse Math.Round(dVal) < Integer.MinValue OrElse Math.Round(dVal) > Integer.MaxValue Then
+            Return False
+        End If
         nVal = CInt(dVal)
         Return True
     End Function

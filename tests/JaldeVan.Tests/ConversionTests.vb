@@ -12,6 +12,7 @@ Public Class ConversionTests
         Dim nVal As Integer
         Assert.True(StringConversion.StringToInt("5/2", nVal))
         Assert.Equal(2, nVal)
+        Assert.False(StringConversion.StringToInt("2^40", nVal))
         Assert.Equal("100", StringConversion.DoubleToString(100, 3))
         Assert.Equal("2.500", StringConversion.DoubleToString(2.5, -3))
         Environment.SetEnvironmentVariable("OBLANOR_UNITS", "inch")
