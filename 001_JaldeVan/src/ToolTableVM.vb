@@ -197,7 +197,7 @@ Public Class Position
                         Exit Sub
                     End If
                     If valid Then
-                        If Not Me.ExitToolAssociationList([exit] - 1).IsOccupied Then
+                        If [exit] > Me.ExitToolAssociationList.Count OrElse Not Me.ExitToolAssociationList([exit] - 1).IsOccupied Then
                             For i As Integer = 0 To Me.ExitToolAssociationList.Count - 1
                                 If i = [exit] - 1 Then
                                     Me.ExitToolAssociationList(i).IsEnabledPos = True
