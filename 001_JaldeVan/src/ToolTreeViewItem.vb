@@ -365,6 +365,7 @@ Public Class ToolTreeViewItem
                 Dim DBValue As Integer = 0
                 ' The stored coolant is an id and is mapped to its list position. With type 512
                 ' the list offers only ids 0 and 2, so stored id 2 becomes index 1.
+                OblanorSetCurrentContext(ToolDbWindowVM.m_ProjectSceneContext)
                 OblanorTdbGetCurrToolParam(8195, DBValue)
                 DBValue = IdNameStruct.IndFromId(DBValue, CoolantList)
                 m_IsModifiedSelCoolant = (value <> DBValue)
@@ -703,7 +704,7 @@ Public Class ToolTreeViewItem
                     m_delErrorOnTool(True)
                     m_delIsEnabledBtns(False, False, True)
                 Else
-                    m_IsModifiedLen = (Math.Abs(PropDist - DBDist) > 0.005)
+                    m_IsModifiedDist = (Math.Abs(PropDist - DBDist) > 0.005)
                     m_delErrorOnTool(Not IsValid)
                     m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
                 End If
@@ -857,8 +858,10 @@ Public Class ToolTreeViewItem
             'update Clockwise and CounterClockwise
             If Not value.Contains("-") Then
                 m_CW_IsChecked = True
+                m_CCW_IsChecked = False
             Else
                 m_CCW_IsChecked = True
+                m_CW_IsChecked = False
             End If
             NotifyPropertyChanged("CW_IsChecked")
             NotifyPropertyChanged("CCW_IsChecked")
@@ -975,7 +978,7 @@ Public Class ToolTreeViewItem
                 Dim PropValue As Double = 0.0
                 OblanorSetCurrentContext(ToolDbWindowVM.m_ProjectSceneContext)
                 OblanorTdbGetCurrToolParam(16398, DBValue)
-                StringConversion.StringToLen(value, PropValue)
+                StringConversion.StringToDouble(value, PropValue)
                 m_IsModifiedMaxSpeed = (Math.Abs(PropValue - DBValue) > 0.01)
                 ' Speed is re-validated because its limit is MaxSpeed.
                 If (Not GetValidationError("Speed")) Or GetNonNumericTextBox(m_MaxSpeed) Then
@@ -1059,7 +1062,7 @@ Public Class ToolTreeViewItem
                 Dim PropValue As Double = 0.0
                 OblanorSetCurrentContext(ToolDbWindowVM.m_ProjectSceneContext)
                 OblanorTdbGetCurrToolParam(16400, DBValue)
-                StringConversion.StringToLen(value, PropValue)
+                StringConversion.StringToDouble(value, PropValue)
                 m_IsModifiedMaxAbsorption = (Math.Abs(PropValue - DBValue) > 0.005)
                 If GetNonNumericTextBox(m_MaxAbsorption) Then
                     m_delErrorOnTool(True)
@@ -1225,10 +1228,11 @@ Public Class ToolTreeViewItem
 
                         If Not OblanorLuaCallFunction("STU.IsValidTcPosFromHead") Then
                             nErr1 = 999
-                        End If
-                        OblanorLuaGetGlobBoolVar("STU.ISVALID", bRes1)
-                        If Not OblanorLuaGetGlobIntVar("STU.ERR", nErr1) Then
-                            nErr1 = 999
+                        Else
+                            OblanorLuaGetGlobBoolVar("STU.ISVALID", bRes1)
+                            If Not OblanorLuaGetGlobIntVar("STU.ERR", nErr1) Then
+                                nErr1 = 999
+                            End If
                         End If
                         If nErr1 = 0 AndAlso bRes1 <> False Then
                             If m_TcPosList.Count - 1 >= nLastCheckedTcPos AndAlso String.Compare(m_TcPosList(nLastCheckedTcPos).Name, sCheckedTcPos) = 0 Then
@@ -1300,7 +1304,7 @@ Public Class ToolTreeViewItem
                 OblanorTdbGetCurrToolParam(32772, DBValue)
                 m_IsModifiedUserNotes = (value <> DBValue)
                 m_delIsEnabledBtns(IsValid And Not IsModified, IsValid, True)
-                If Not m_SuspendToolDrawUpdate AndAlso value.Equals(DBValue) Then
+                If Not m_SuspendToolDrawUpdate Then
                     UpdateSceneToolDraw()
                 End If
                 NotifyPropertyChanged("UserNotes")
@@ -2453,8 +2457,8 @@ Public Class ToolTreeViewItem
         NamePar = value
     End Sub
     ''' <summary>
-    ''' Copies every field into the current tool record without saving it. SelectedHead must be a
-    ''' valid index, because the head name is read from HeadList without a range check.
+    ''' Copies every field into the current tool record without saving it. The head is written
+    ''' only when SelectedHead is a valid index in HeadList.
     ''' </summary>
     Friend Sub WriteToolParam()
         'set current context
@@ -2550,7 +2554,9 @@ Public Class ToolTreeViewItem
         'Name draw file
         OblanorTdbSetCurrToolParam(32768, Draw)
         'head
-        OblanorTdbSetCurrToolParam(32769, HeadList(SelectedHead).HName)
+        If SelectedHead >= 0 AndAlso SelectedHead < HeadList.Count Then
+            OblanorTdbSetCurrToolParam(32769, HeadList(SelectedHead).HName)
+        End If
         'generic
         OblanorTdbSetCurrToolParam(32772, UserNotes)
         ' 25.11.2017 : TCPOS : TcPosList è la la lista dei tcpos SOLO dei tcpos associati alla tavola corrente, 
@@ -2653,7 +2659,7 @@ Public Class ToolTreeViewItem
     ''' Splits the stored user notes of the form "key=value;key;" into keys and values, so "A=1;B;"
     ''' gives A with "1" and B with "". Keys that ToolNotes.ini lists for this tool type become
     ''' NoteListBoxItems. All other keys stay as raw text in m_UserNotes, which afterwards holds
-    ''' only those leftovers. A key repeated in the notes makes Dictionary.Add throw.
+    ''' only those leftovers. A key repeated in the notes keeps the position of its first entry.
     ''' </summary>
     Public Sub GetNoteList()
         Dim sMachDir As String = ""
@@ -2689,7 +2695,7 @@ Public Class ToolTreeViewItem
                 CurrUserList.Add(LineSplitted(0))
                 ' The note's position in the stored string becomes its Id, and NotesList is later
                 ' sorted by it to keep the stored order.
-                UserNotesList.Add(LineSplitted(0), Cnt)
+                If Not UserNotesList.ContainsKey(LineSplitted(0)) Then UserNotesList.Add(LineSplitted(0), Cnt)
                 If LineSplitted.Count >= 2 Then
                     CurrValueList.Add(LineSplitted(1))
                 Else
@@ -3034,8 +3040,10 @@ HeadList(SelectedHead).HName, "")
         Dim sUserNotes As String = Me.UserNotes
         'Concat the selected note list in the UserNotes variables
         For Each element As NoteListBoxItem In NotesList
-            If element.Type.Equals("th") Then
+            If element.Type.Equals("th") OrElse element.Type.Equals("tl") Then
                 sUserNotes &= (element.Description & "=" & element.SelListValue & ";")
+            ElseIf element.Type.Equals("b") OrElse element.Type.Equals("br") Then
+                sUserNotes &= (element.Description & "=" & If(element.Value.Equals("True"), "1", "0") & ";")
             Else
                 sUserNotes &= (element.Description & "=" & element.Value & ";")
             End If
@@ -3344,6 +3352,7 @@ HeadList(SelectedHead).HName, "")
                             m_IsModifiedLen Or
                             m_IsModifiedTotLen Or
                             m_IsModifiedMaxMat Or
+                            m_IsModifiedDist Or
                             m_IsModifiedLonOffset Or
                             m_IsModifiedRadOffset Or
                           m_IsModifiedSpeed Or
@@ -3402,6 +3411,8 @@ HeadList(SelectedHead).HName, "")
         m_IsModifiedStepPar = False
         m_IsModifiedSideStep = False
         m_IsModifiedStemDiam = False
+        m_IsModifiedSelCoolant = False
+        m_IsModifiedDist = False
     End Sub
     Private m_NameError As String
 
@@ -3778,6 +3789,7 @@ HeadList(SelectedHead).HName, "")
         If dlgOpenFileDraw.ShowDialog().GetValueOrDefault(True) Then
             Dim sDrawFileName As String = IO.Path.GetFileName(dlgOpenFileDraw.FileName)
             Dim ToolsNameList As New List(Of String)
+            OblanorSetCurrentContext(ToolDbWindowVM.m_ProjectSceneContext)
             For Each fam As FamilyToolTreeViewItem In LibMap.refToolDbWindowVM.ToolsList
                 For Each t As ToolTreeViewItem In fam.Items
                     ' t.Draw is passed ByRef, so Visual Basic writes the result back through t's
@@ -3801,9 +3813,15 @@ HeadList(SelectedHead).HName, "")
                                                OblanorMsg(15003), MessageBoxButton.OK, MessageBoxImage.Information)
             Else
                 If Not IO.Path.GetDirectoryName(dlgOpenFileDraw.FileName) = ToolDbWindowVM.m_sToolDirPath Then
-                    ' File.Copy without overwrite throws if a file with that name is already in
-                    ' the tool folder. A file picked from that folder is used in place.
-                    IO.File.Copy(dlgOpenFileDraw.FileName, IO.Path.Combine(ToolDbWindowVM.m_sToolDirPath, sDrawFileName))
+                    ' A file with that name already in the tool folder, or a failed copy, is
+                    ' reported and the draw is left unchanged. A file picked from that folder is
+                    ' used in place.
+                    Try
+                        IO.File.Copy(dlgOpenFileDraw.FileName, IO.Path.Combine(ToolDbWindowVM.m_sToolDirPath, sDrawFileName))
+                    Catch ex As IO.IOException
+                        System.Windows.MessageBox.Show(ex.Message)
+                        Return
+                    End Try
                 End If
                 ' Assigned to the field directly, so m_IsModifiedDraw is not updated; the redraw
                 ' then notifies Draw.
