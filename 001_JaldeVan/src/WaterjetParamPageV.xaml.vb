@@ -799,7 +799,7 @@ Partial Public Class WaterjetParamPageV : Inherits System.Windows.Controls.UserC
     Public Shared Function GetHeaderVisibility(element As WaterjetParamPageV) As DataGridHeadersVisibility
         Return CType(element.GetValue(WaterjetParamPageV.HeaderVisibilityProperty), DataGridHeadersVisibility)
     End Function
-    Public Shared Sub SetHeaderVisibility(element As WaterjettingParamPageV, value As DataGridHeadersVisibility)
+    Public Shared Sub SetHeaderVisibility(element As WaterjetParamPageV, value As DataGridHeadersVisibility)
         element.SetValue(WaterjetParamPageV.HeaderVisibilityProperty, value)
     End Sub
     Public Property HeaderVisibility As DataGridHeadersVisibility
