@@ -250,7 +250,7 @@ Partial Public Class OblanorColorPickerVM
             Dim dRed As Double
             If StringConversion.StringToDouble(value, dRed) = True And dRed >= 0 And dRed <= 255 Then
                 m_Red = dRed
-                UpdateColor(CType(m_Red, Double))
+                UpdateColor(m_Red)
                 m_Fill = New SolidColorBrush(Color.FromRgb(CByte(m_Red), CByte(m_Green), CByte(m_Blue)))
                 SetCurrColorFill(m_Fill.Color)
                 NotifyPropertyChanged("Fill")
