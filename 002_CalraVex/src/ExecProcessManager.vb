@@ -307,10 +307,10 @@ Public Class ExecProcessManager
                 ReDim m_ThreadList(0 To m_MaxCamInstances - 1)
                 ReDim m_ThreadDataList(0 To m_MaxCamInstances - 1)
                 For i As Integer = 0 To m_MaxCamInstances - 1
-                    Dim n0 As Integer = i
-                    m_ThreadList(n0) = New Threading.Thread(Sub() ThreadFunction(n0))
-                    m_ThreadList(n0).SetApartmentState(Threading.ApartmentState.STA)
-                    m_ThreadList(n0).Start()
+                    Dim nSlot As Integer = i
+                    m_ThreadList(nSlot) = New Threading.Thread(Sub() ThreadFunction(nSlot))
+                    m_ThreadList(nSlot).SetApartmentState(Threading.ApartmentState.STA)
+                    m_ThreadList(nSlot).Start()
                     ' Thread starts are staggered by 100 ms.
                     Threading.Thread.Sleep(100)
                 Next
@@ -349,17 +349,17 @@ Public Class ExecProcessManager
                                 System.Threading.Thread.Sleep(100)
                             Loop
                             myThread = Nothing
-                            Dim n0 As Integer = n
-                            m_ThreadList(n) = New Threading.Thread(Sub() ThreadFunction(n0))
+                            Dim nSlot As Integer = n
+                            m_ThreadList(n) = New Threading.Thread(Sub() ThreadFunction(nSlot))
                             m_ThreadList(n).SetApartmentState(Threading.ApartmentState.STA)
                             m_ThreadList(n).Start()
                         End If
                     Else
-                        Dim n0 As Integer = n
-                        If n0 < m_ThreadList.Count Then
-                            m_ThreadList(n0) = New Threading.Thread(Sub() ThreadFunction(n0))
-                            m_ThreadList(n0).SetApartmentState(Threading.ApartmentState.STA)
-                            m_ThreadList(n0).Start()
+                        Dim nSlot As Integer = n
+                        If nSlot < m_ThreadList.Count Then
+                            m_ThreadList(nSlot) = New Threading.Thread(Sub() ThreadFunction(nSlot))
+                            m_ThreadList(nSlot).SetApartmentState(Threading.ApartmentState.STA)
+                            m_ThreadList(nSlot).Start()
                         End If
                     End If
                 End If
