@@ -306,13 +306,7 @@ Partial Public Class MachiningTreeViewItem
 						' Every note's Description is compared. A match leaves
 						' NotesList unchanged, but the entry is still removed from the combo
 						' below.
-						Dim bDuplicate As Boolean = False
-						For nNote As Integer = 0 To m_NotesList.Count - 1
-							If m_NotesList(nNote).Description = m_SelNoteItemCombo.Description Then
-								bDuplicate = True
-							End If
-						Next
-						If bDuplicate Then
+						If m_NotesList.Any(Function(Note) Note.Description = m_SelNoteItemCombo.Description) Then
 							Exit For
 						End If
 					End If
