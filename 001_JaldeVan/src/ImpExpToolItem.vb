@@ -36,11 +36,11 @@ Public Class ImpExpToolItem
                     'chiedo cosa fare
                     Select Case MessageBox.Show(OblanorInterface.OblanorMsg(31164), "", MessageBoxButton.YesNoCancel)
                         Case MessageBoxResult.Yes
-                            m_ChangeName = False
+                            ChangeName = False
                             m_Active = True
                         Case MessageBoxResult.No
                             MessageBox.Show(OblanorInterface.OblanorMsg(31165), "", MessageBoxButton.OK)
-                            m_ChangeName = True
+                            ChangeName = True
                             m_Active = True
                         Case Else
                             m_Active = False
@@ -53,10 +53,9 @@ Public Class ImpExpToolItem
                 End If
             Else
                 ' Unchecking clears the rename choice, so Name goes back to the plain name.
-                m_ChangeName = False
+                ChangeName = False
                 m_Active = False
             End If
-            NotifyPropertyChanged("Name")
             ' Runs on every assignment, even when the value did not change, so the OK button state
             ' is recomputed each time.
             If Not IsNothing(m_delEnableOkBtn) Then m_delEnableOkBtn.Invoke()
