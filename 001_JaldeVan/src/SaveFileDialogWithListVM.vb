@@ -263,11 +263,12 @@ Public Class SaveFileDialogWithListVM
         Next
 
         If Not String.IsNullOrWhiteSpace(m_FileName) Then
+            Dim sPathInDir As String = Path.Combine(m_sDirectory, m_FileName)
             If Path.HasExtension(m_FileName) Then
                 ' FileName may be a full path or a name relative to Directory, while the list
                 ' holds full paths.
                 If m_FileList.Contains(m_FileName) Then : SelectedFile = m_FileName
-                ElseIf m_FileList.Contains(Path.Combine(m_sDirectory, m_FileName)) Then : SelectedFile = Path.Combine(m_sDirectory, m_FileName)
+                ElseIf m_FileList.Contains(sPathInDir) Then : SelectedFile = sPathInDir
                 End If
             Else
                 ' An exact path match is still required, so a FileName without extension selects
@@ -276,8 +277,8 @@ Public Class SaveFileDialogWithListVM
                     Dim sCurrPath As String = m_FileList(i)
                     If sCurrPath = m_FileName Then
                         SelectedFile = m_FileName
-                    ElseIf sCurrPath = Path.Combine(m_sDirectory, m_FileName) Then
-                        SelectedFile = Path.Combine(m_sDirectory, m_FileName)
+                    ElseIf sCurrPath = sPathInDir Then
+                        SelectedFile = sPathInDir
                     End If
                 Next
             End If
