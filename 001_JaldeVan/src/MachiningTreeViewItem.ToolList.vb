@@ -443,8 +443,8 @@ Partial Public Class MachiningTreeViewItem
                         ' until LeaveTab is set elsewhere.
                         LeaveTab = Not LeaveTab
                     End If
-                    m_OscEnable = value
                 End If
+                m_OscEnable = value
                 If m_CurrMachTreeViewItemType = MachTreeViewItemType.MACH_DB Then
                     Dim StartElevDB As Boolean = False
                     OblanorMdbGetCurrMachiningParam(MachiningParamOscEnable, StartElevDB)
