@@ -320,7 +320,7 @@ Public Class WaterjetDbWindowVM
         End Get
     End Property
     Public Sub ModifySubMaterial(ByVal param As System.Object)
-        If Not IsNothing(SelMaterial.SelSubMaterial) Then
+        If Not IsNothing(SelMaterial) AndAlso Not IsNothing(SelMaterial.SelSubMaterial) Then
             NewMaterial_Visibility = Visibility.Collapsed
             NewSubMaterial_Visibility = Visibility.Visible
             sNewSubMaterial = SelMaterial.SelSubMaterial.Name
@@ -340,7 +340,7 @@ Public Class WaterjetDbWindowVM
         End Get
     End Property
     Public Sub DeleteSubMaterial(ByVal param As System.Object)
-        If Not IsNothing(SelMaterial.SelSubMaterial) Then
+        If Not IsNothing(SelMaterial) AndAlso Not IsNothing(SelMaterial.SelSubMaterial) Then
             SelMaterial.SubMaterialList.Remove(SelMaterial.SelSubMaterial)
             bIsModified = True
         End If
@@ -357,7 +357,7 @@ Public Class WaterjetDbWindowVM
         End Get
     End Property
     Public Sub NewWjParam(ByVal param As System.Object)
-        If Not IsNothing(SelMaterial.SelSubMaterial) Then
+        If Not IsNothing(SelMaterial) AndAlso Not IsNothing(SelMaterial.SelSubMaterial) Then
             Dim iIndex As Integer = 0
             If IsNothing(SelMaterial.SelSubMaterial.ParamList) Then
                 iIndex = 1
@@ -385,7 +385,7 @@ Public Class WaterjetDbWindowVM
         End Get
     End Property
     Public Sub DeleteWjParam(ByVal param As System.Object)
-        If Not IsNothing(SelMaterial.SelSubMaterial.SelWjParam) Then
+        If Not IsNothing(SelMaterial) AndAlso Not IsNothing(SelMaterial.SelSubMaterial) AndAlso Not IsNothing(SelMaterial.SelSubMaterial.SelWjParam) Then
             SelMaterial.SelSubMaterial.ParamList.Remove(SelMaterial.SelSubMaterial.SelWjParam)
             SelMaterial.SelSubMaterial.NotifyPropertyChanged("ParamList")
             bIsModified = True
