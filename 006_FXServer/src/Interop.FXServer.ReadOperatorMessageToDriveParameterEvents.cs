@@ -88,8 +88,8 @@ namespace FXServer
 			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
-				43, 143, 54, 110, 118, 224, 72, 74, 179, 252,
-				212, 185, 144, 158, 65, 79
+				224, 248, 135, 239, 187, 23, 167, 66, 181, 174,
+				136, 244, 31, 224, 109, 240
 			});
 			// The IID passed here picks which outgoing interface the container hands back. The
 			// sink class must implement that same interface.
@@ -366,22 +366,22 @@ namespace FXServer
 			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
-				0,
-				164,
-				191,
-				27,
+				234,
+				250,
+				195,
+				26,
+				153,
 				25,
-				145,
-				68,
-				75,
-				152,
-				110,
-				216,
-				139,
-				59,
+				220,
+				79,
+				147,
 				128,
-				222,
-				153
+				246,
+				82,
+				81,
+				184,
+				172,
+				73
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
 			m_ConnectionPoint = connectionPoint;
@@ -544,22 +544,22 @@ namespace FXServer
 			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
-				21,
-				10,
-				103,
-				179,
-				182,
-				225,
-				151,
-				72,
-				162,
-				201,
-				255,
-				14,
 				254,
-				140,
-				185,
-				50
+				92,
+				0,
+				217,
+				162,
+				114,
+				50,
+				76,
+				191,
+				201,
+				84,
+				59,
+				215,
+				78,
+				255,
+				238
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
 			m_ConnectionPoint = connectionPoint;
@@ -888,14 +888,14 @@ namespace FXServer
 			System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
 			Guid riid = new Guid(new byte[16]
 			{
-				147,
-				103,
-				229,
 				38,
-				193,
+				229,
+				103,
+				147,
 				214,
+				193,
 				159,
-				76,
+				79,
 				190,
 				232,
 				23,
@@ -903,7 +903,7 @@ namespace FXServer
 				72,
 				57,
 				56,
-				33
+				43
 			});
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out connectionPoint);
 			m_ConnectionPoint = connectionPoint;

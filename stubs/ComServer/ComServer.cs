@@ -37,13 +37,6 @@ namespace ComServer
             return m_Points[sourceInterface.GUID];
         }
 
-        /// <summary>The object answers iid too, with the connection point of the source interface
-        /// (a provider that asks for another IID than its event interface's Guid).</summary>
-        public void Answer(Guid iid, Type sourceInterface)
-        {
-            m_Points.Add(iid, Point(sourceInterface));
-        }
-
         public void FindConnectionPoint(ref Guid riid, out IConnectionPoint ppCP)
         {
             Lookups++;

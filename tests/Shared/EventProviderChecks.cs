@@ -24,14 +24,11 @@ internal static class EventProviderChecks
     /// one unadvises its own cookie and the other still fires; removing the last releases the
     /// connection point; subscribing again runs Init again, and each event's own last remove
     /// releases it too; Dispose unadvises every sink.
-    /// A provider that asks for another IID than its event interface's Guid is answered on askedIid.
     /// </summary>
-    public static void SubscribeRaiseRemoveDispose(Type eventInterface, Guid? askedIid = null)
+    public static void SubscribeRaiseRemoveDispose(Type eventInterface)
     {
         Type source = ((ComEventInterfaceAttribute)Attribute.GetCustomAttribute(eventInterface, typeof(ComEventInterfaceAttribute))).SourceInterface;
         var server = new ComObject(source);
-        if (askedIid.HasValue)
-            server.Answer(askedIid.Value, source);
         ConnectionPoint point = server.Point(source);
         object provider = ComObject.CreateEventProvider(eventInterface, server);
         EventInfo[] events = eventInterface.GetEvents();
